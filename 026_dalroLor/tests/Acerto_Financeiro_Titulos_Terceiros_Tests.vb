@@ -14,7 +14,7 @@ Public Class Acerto_Financeiro_Titulos_Terceiros_Tests
     <Fact>
     Public Sub Conta_de_debito_fica_vazia_quando_a_busca_do_cliente_falha()
         Dim Conta As String = Nothing
-        Tela_Teste.Na_Filial("i97_titulos_terceiros_conta",
+        Tela_Teste.Na_Filial("titulos_terceiros_conta",
             "CREATE TABLE TBL_EMPRESAS (CD_EMPRESA INT, X_GERA_CONTA_CTB_AUTOMATICA INT); INSERT INTO TBL_EMPRESAS VALUES (1, 1); " &
             "CREATE TABLE TBL_ENDERECO_CIDADES (CD_CIDADE INT, X_ESTRANGEIRA INT); INSERT INTO TBL_ENDERECO_CIDADES VALUES (3, NULL); " &
             "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, CD_CIDADE INT, NR_CPFCNPJ VARCHAR(20), NR_REGISTRO_INTERNACIONAL VARCHAR(20)); " &

@@ -47,7 +47,7 @@ Public Class Armamentos_Cadastros_Tests
     <Fact>
     Public Sub Tipo_de_armamento_segue_na_tela_quando_a_pesquisa_fecha_sem_escolha()
         Dim Codigo As String = "", Descricao As String = ""
-        Tela_Teste.Na_Filial("g6_tipo_armamento",
+        Tela_Teste.Na_Filial("tipo_armamento",
             Esquema("frmTipoArmamento",
                     "CREATE TABLE TBL_TIPO_ARMAMENTO (CD_CODIGO INT, CD_CLASSIFICACAO INT, DS_DESCRICAO VARCHAR(60), X_USA_CONTROLE_ARMAMENTO INT, " &
                     "CD_USUARIO INT, DT_CADASTRO TIMESTAMP, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
@@ -73,7 +73,7 @@ Public Class Armamentos_Cadastros_Tests
     <Fact>
     Public Sub Codigo_de_armamento_com_letra_nao_derruba_a_tela()
         Dim Codigo As String = Nothing
-        Tela_Teste.Na_Filial("g6_armamento",
+        Tela_Teste.Na_Filial("armamento",
             Esquema("frmArmamento",
                     "CREATE TABLE TBL_ARMAMENTO (CD_CODIGO INT, CD_PRODUTO INT, CD_MODELO INT, CD_MEDIDA INT, CD_CALIBRE INT, NR_CAPACIDADE INT, " &
                     "CD_USUARIO INT, DT_CADASTRO TIMESTAMP, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP)"),

@@ -18,7 +18,7 @@ Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
     <Fact>
     Public Sub Caixa_diario_da_auditoria_lanca_o_total_dos_servicos()
         Dim Valores As String() = Nothing
-        Tela_Teste.Na_Filial("g2_auditoria_mfd",
+        Tela_Teste.Na_Filial("auditoria_mfd",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, CD_CARTEIRA_PDV INT); INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (1, 5); " &
             "CREATE TABLE SEL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, CD_ENTIDADE_TEF INT, DS_ENTIDADE_TEF VARCHAR(30), NR_DIA_PADRAO_VENCIMENTO INT, " &
             "NR_DIA_PADRAO_DA_VIRADA INT, X_CAIXA_DIARIO INT, X_CONTAS_ARECEBER INT, PR_ADMINISTRADORA_TEF NUMERIC(5,2), X_TEF INT, X_TEF_POS INT, NR_PADRAO_GERAR_FINANCEIRO_TEF INT); " &
@@ -87,7 +87,7 @@ Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
     Public Sub Relatorio_da_avaliacao_leva_o_valor_medio_de_mercado()
         Dim Valores As String() = Nothing
         Dim Colunas As String = "CD_MATERIAL, DS_MATERIAL, VL_VENDA, VL_MINIMO_VENDA, VL_CUSTO_MEDIO, VL_CUSTO_REPOSICAO, DT_AVALIACAO, CD_AVALIADOR, DS_AVALIADOR, DS_OBS, CD_CONCORRENTE, DS_CONCORRENTE, VL_VENDA_CONCORRENTE"
-        Tela_Teste.Na_Filial("g2_avaliacao_mercado",
+        Tela_Teste.Na_Filial("avaliacao_mercado",
             Tela_Teste.Tabela_Relatorio("SEL_AVALIACAO_MERCADO_TMP", "CD_ID, " & Colunas) &
             "INSERT INTO SEL_AVALIACAO_MERCADO_TMP (CD_ID, CD_MATERIAL, VL_VENDA, VL_CUSTO_MEDIO, CD_CONCORRENTE, VL_VENDA_CONCORRENTE) VALUES (1, 50, 100, 80, 1, 120), (1, 50, 100, 80, 2, 90); " &
             Tela_Teste.Tabela_Relatorio("TMP_AVALIACAO_MERCADO", "CD_USUARIO, CD_AVALIACAO, " & Colunas & ", VL_MEDIO_MERCADO, PC_CUSTO_MEDIO_MENOR, PC_CUSTO_MEDIO_MAIOR, PC_CUSTO_MEDIO_CUSTO_MEDIO, NR_POSICAO"),

@@ -38,7 +38,7 @@ Public Class Autoriza_Analise_Credito_Tests
     Public Sub Confirmar_com_usuario_e_senha_certos_autoriza()
         Dim Usuario As String = Nothing, Autorizou As Boolean = False
         Dim Senha As String = New CriptografiaServico().Cifra("1234")
-        Dim Mensagens = Tela_Teste.Na_Filial("g1_autoriza_credito",
+        Dim Mensagens = Tela_Teste.Na_Filial("autoriza_credito",
             "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, DS_LOGIN VARCHAR(30), DS_SENHA VARCHAR(60), DS_USUARIO VARCHAR(30), " &
             "PR_MAXIMO_DESCONTO_SAIDAS INT, PR_MAXIMO_DESCONTO_FINANCEIRO INT, VL_MAXIMO_DESCONTO_FINANCEIRO INT, " &
             "X_PERMITE_FINALIZAR_CONFERENCIA_CEGA INT, X_PERMITE_LANCAR_PEDIDO_ORDEM_COMPRA_REPETIDA INT, X_AUTORIZA_NF_ENTRADA_QTDE_DIFERENTE_OC INT, " &
@@ -71,7 +71,7 @@ Public Class Autoriza_Analise_Credito_Tests
     <Fact>
     Public Sub Conta_nova_sem_DDA_grava_DDA_zero()
         Dim DDA As String() = Nothing
-        Tela_Teste.Na_Filial("g1_analise_credito_contas",
+        Tela_Teste.Na_Filial("analise_credito_contas",
             "CREATE TABLE TBL_ANALISE_CREDITO_CONTAS (CD_ENTIDADE INT, CD_USUARIO INT, CD_USUARIOAT INT, CD_BACEN INT, DS_GERENTE VARCHAR(60), " &
             "NR_AGENCIA VARCHAR(20), NR_CONTA VARCHAR(20), NR_DV INT, NR_AGENCIA_DV INT, NR_MODALIDADE_PAGAMENTO INT, NR_TELEFONE VARCHAR(20), " &
             "DT_ABERTURA TIMESTAMP, X_UTILIZA_DDA INT, X_CONTA_POUPANCA INT, X_CONTA_PADRAO INT, CD_ENTIDADE_FAVORECIDO INT)",

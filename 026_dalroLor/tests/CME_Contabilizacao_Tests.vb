@@ -16,7 +16,7 @@ Public Class CME_Contabilizacao_Tests
     <Fact>
     Public Sub Conta_colada_que_a_consulta_recusa_segura_o_foco()
         Dim Segurou As Boolean = False
-        Tela_Teste.Na_Filial("g5_cme_contabilizacao",
+        Tela_Teste.Na_Filial("cme_contabilizacao",
             "CREATE TABLE TBL_CONTABIL_TABELA_CONTABIL (CD_TABELA_CONTABIL INT, DS_TABELA_CONTABIL VARCHAR(60)); " &
             "INSERT INTO TBL_CONTABIL_TABELA_CONTABIL VALUES (1, 'COFINS RETIDO')",
             AddressOf Tela_Teste.Sem_Dialeto,

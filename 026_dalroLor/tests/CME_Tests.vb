@@ -14,7 +14,7 @@ Public Class CME_Tests
     <Fact>
     Public Sub Exclusao_recusada_mantem_o_historico_da_natureza()
         Dim Historico As String() = Nothing
-        Tela_Teste.Na_Filial("g4_cme_exclusao",
+        Tela_Teste.Na_Filial("cme_exclusao",
             "CREATE TABLE TBL_CME (CD_CME INT PRIMARY KEY, DS_CME VARCHAR(60)); " &
             "CREATE TABLE TBL_CME_LOG (CD_CME INT, DS_LOG VARCHAR(60)); " &
             "CREATE TABLE TBL_NOTAS (CD_NOTA INT, CD_CME INT REFERENCES TBL_CME (CD_CME)); " &
@@ -58,7 +58,7 @@ Public Class CME_Tests
     Public Sub Recalculo_com_falha_nas_notas_de_entrada_nao_anuncia_sucesso()
         Dim Mensagens As List(Of String) = Nothing
         Dim Colunas = "CD_STATUS INT, CD_CME INT, CD_EMPRESA INT, CD_NOTA INT, CD_ID INT, DT_EMISSAO TIMESTAMP, CD_FILIAL INT, CD_MATERIAL INT"
-        Mensagens = Tela_Teste.Na_Filial("g4_cme_recalculo",
+        Mensagens = Tela_Teste.Na_Filial("cme_recalculo",
             "CREATE TABLE TBL_MATERIAIS_KARDEX_CUSTO (CD_ORIGEM INT); CREATE TABLE TBL_MATERIAIS_KARDEX_ESTOQUE (CD_ORIGEM INT); " &
             "CREATE TABLE TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES (CD_ORIGEM INT); " &
             "CREATE TABLE SEL_CALCULA_ESTOQUE_NOTAS_EMITIDAS_SAIDAS (" & Colunas & "); " &
@@ -81,7 +81,7 @@ Public Class CME_Tests
     Public Sub Situacao_ISS_fora_da_lista_da_API_fica_marcada()
         Dim Erro As String = Nothing
         Dim Descricao As String = Nothing
-        Tela_Teste.Na_Filial("g4_cme_iss",
+        Tela_Teste.Na_Filial("cme_iss",
             "CREATE TABLE TBL_MATERIAIS_SITTRIBUTARIA_ISS (CD_SITTRIBUTARIA_ISS INT, DS_SITTRIBUTARIA_ISS VARCHAR(60)); " &
             "INSERT INTO TBL_MATERIAIS_SITTRIBUTARIA_ISS VALUES (12, 'OUTRA SITUACAO')",
             AddressOf Tela_Teste.Sem_Dialeto,

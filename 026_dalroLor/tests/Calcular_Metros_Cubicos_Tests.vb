@@ -14,7 +14,7 @@ Public Class Calcular_Metros_Cubicos_Tests
 
     ''' <summary>Runs Acao with the calculator and its caller, the counter quote screen.</summary>
     Private Shared Sub Com_Calculadora(Acao As Action(Of frm_Calcular_Metros_Cubicos, frm_Orcamentos_Balcao))
-        Tela_Teste.Na_Filial("g5_calcular_metros_cubicos", "CREATE TABLE SEM_TABELA (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("calcular_metros_cubicos", "CREATE TABLE SEM_TABELA (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = Cultura
                 Dim Forms = Tela_Teste.Formularios()

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Centro_Custos_Chaves_Pix_Tests
 
-    Private Const Esquema As String = "g6ccpix_teste"
+    Private Const Esquema As String = "centro_custos_chaves_pix_teste"
 
     Private Sub Abrir_Banco(Tabelas As String)
         ConexaoBd.CnBanco = New ADODB.Connection

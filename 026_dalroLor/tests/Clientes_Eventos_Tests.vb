@@ -13,7 +13,7 @@ Public Class Clientes_Eventos_Tests
     <Fact>
     Public Sub Contato_sem_telefone_preenche_nome_e_email()
         Dim Nome As String = Nothing, Email As String = Nothing, Telefone As String = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("g8_eventos_contato",
+        Dim Mostradas = Tela_Teste.Na_Filial("eventos_contato",
             "CREATE TABLE TBL_ENTIDADES_CONTATOS (CD_CONTATO INT, CD_ENTIDADE INT, DS_CONTATO VARCHAR(60), NR_DDD VARCHAR(3), " &
             "NR_TELEFONE VARCHAR(15), DS_EMAIL VARCHAR(60)); " &
             "INSERT INTO TBL_ENTIDADES_CONTATOS VALUES (7, 10, 'MARIA SOUZA', NULL, NULL, 'maria@cliente.com.br')",

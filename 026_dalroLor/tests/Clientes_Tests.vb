@@ -17,7 +17,7 @@ Public Class Clientes_Tests
         Variaveis.X_Permitir_Entidade_Duplicada = False
         Dim Mensagens As List(Of String) = Nothing
         Try
-            Mensagens = Tela_Teste.Na_Filial("g7_cliente_viajante",
+            Mensagens = Tela_Teste.Na_Filial("cliente_viajante",
                 "CREATE FUNCTION NUMEROS_STRING(VARCHAR) RETURNS VARCHAR AS 'SELECT $1' LANGUAGE SQL; " &
                 "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_CPFCNPJ VARCHAR(20), DS_ENTIDADE VARCHAR(60), NR_IE VARCHAR(20), " &
                 "DS_FILIAL_ENTIDADE VARCHAR(20), DS_DOCUMENTO_VIAJANTE VARCHAR(20)); " &
@@ -41,7 +41,7 @@ Public Class Clientes_Tests
     <Fact>
     Public Sub Forma_de_pagamento_colada_com_virgula_segura_o_campo()
         Dim Segurou As Boolean = False
-        Tela_Teste.Na_Filial("g7_cliente_forma_pagamento",
+        Tela_Teste.Na_Filial("cliente_forma_pagamento",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, DS_FORMA_PAGAMENTO VARCHAR(60), X_ATIVO INT); " &
             "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (15, 'BOLETO', 1)",
             AddressOf Tela_Teste.Sem_Dialeto,

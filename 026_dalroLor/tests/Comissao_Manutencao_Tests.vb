@@ -17,7 +17,7 @@ Public Class Comissao_Manutencao_Tests
     <Fact>
     Public Sub Valor_da_comissao_para_passa_por_item_de_total_zero()
         Dim Linhas As String() = Nothing
-        Tela_Teste.Na_Filial("g8_comissao_total_zero",
+        Tela_Teste.Na_Filial("comissao_total_zero",
             "CREATE TABLE TMP_MANUTENCAO_COMISSAO_FATURAMENTO (CD_ID INT, CD_USUARIO INT, VL_TOTAL NUMERIC(14,2), VL_COMISSAO NUMERIC(14,2), " &
             "PR_COMISSAO NUMERIC(14,2), X_ATUALIZAR INT); " &
             "INSERT INTO TMP_MANUTENCAO_COMISSAO_FATURAMENTO VALUES (1, 1, 0, 0, 0, 0), (2, 1, 500, 0, 0, 0)",

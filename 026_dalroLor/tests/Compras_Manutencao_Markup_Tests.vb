@@ -14,7 +14,7 @@ Public Class Compras_Manutencao_Markup_Tests
     <Fact>
     Public Sub Formula_com_pis_e_lucro_do_material_nulos_usa_lucro_do_subgrupo()
         Dim Formula As Object = Nothing
-        Tela_Teste.Na_Filial("i101g1_markup",
+        Tela_Teste.Na_Filial("markup",
             "CREATE TABLE TBL_EMPRESAS_FILIAIS_CONFIGURACOES_MARKUP (CD_EMPRESA INT, CD_FILIAL INT, X_ATUALIZA_CUSTO_PARA_CUSTO_OPERACAO INT, " &
             "X_ATUALIZA_TABELA_PRECO INT, X_CUSTO_ATUALIZA_TABELA_PRECO INT, X_ICMS INT, X_PIS_COFINS INT, NR_FORMA_CALCULO INT, " &
             "DS_REGRA_MARKUP VARCHAR(200), DS_REGRA_MARKUP_MINIMO VARCHAR(200), NR_PR_DESPESAS_FIXAS INT, NR_LUCRO_ESTIMADO INT, NR_LUCRO_MINIMO_ESTIMADO INT); " &

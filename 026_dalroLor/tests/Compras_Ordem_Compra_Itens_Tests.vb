@@ -37,7 +37,7 @@ Public Class Compras_Ordem_Compra_Itens_Tests
     <Fact>
     Public Sub Excluir_item_zera_o_frete_da_ordem_e_nao_o_da_cotacao()
         Dim Ordem As String() = Nothing, Cotacao As String() = Nothing
-        Tela_Teste.Na_Filial("i101g3_oc_excluir",
+        Tela_Teste.Na_Filial("oc_excluir",
             "CREATE TABLE TBL_PRE_CALCULO_IMPORTACAO (CD_ORDEM_COMPRA INT, CD_ITEM_ORDEM_COMPRA INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "CREATE TABLE TBL_COMPRAS_ORDEM_COMPRA_ITENS (CD_ORDEM_COMPRA INT, CD_ITEM INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_COMPRAS_ORDEM_COMPRA_ITENS (CD_ORDEM_COMPRA, CD_ITEM) VALUES (7, 1), (7, 2); " &
@@ -68,7 +68,7 @@ Public Class Compras_Ordem_Compra_Itens_Tests
     <Fact>
     Public Sub Gravar_recusado_nao_apaga_o_frete_da_ordem()
         Dim Ordem As String() = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i101g3_oc_gravar",
+        Dim Mostradas = Tela_Teste.Na_Filial("oc_gravar",
             "CREATE TABLE TBL_COMPRAS_ORDEM_COMPRA (CD_ORDEM_COMPRA INT, AL_ICMS_FRETEAP NUMERIC(14,2), VL_FRETEAP NUMERIC(14,2), " &
             "VL_FRETE NUMERIC(14,2), VL_OUTRAS NUMERIC(14,2), VL_DESCONTO NUMERIC(14,2)); " &
             "INSERT INTO TBL_COMPRAS_ORDEM_COMPRA VALUES (7, 0, 0, 10, 5, 2)",

@@ -13,7 +13,7 @@ Public Class Compras_Ordem_Compra_Tests
     <Fact>
     Public Sub Projecao_ja_gerada_e_achada_pela_ordem()
         Dim Projecoes As String() = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i101g2_ordem_compra_projecao",
+        Dim Mostradas = Tela_Teste.Na_Filial("ordem_compra_projecao",
             "CREATE TABLE TBL_CONFIGURACOES_COMPRAS (CD_FILIAL INT, CD_EMPRESA INT, X_CALCULAR_PARCELAS_DE_ACORDO_COM_DT_ENTREGA INT); " &
             "INSERT INTO TBL_CONFIGURACOES_COMPRAS VALUES (1, 1, 0); " &
             "CREATE TABLE TBL_FINANCEIRO_PROJECOES (CD_LANCAMENTO INT, CD_ORDEM_COMPRA INT); " &

@@ -11,7 +11,7 @@ Public Class Compras_Solicitacao_Transferencias_Tests
     <Fact>
     Public Sub Total_mostra_o_numero_de_itens_da_solicitacao()
         Dim Itens As String = Nothing
-        Tela_Teste.Na_Filial("i101g4_transferencias",
+        Tela_Teste.Na_Filial("solicitacao_transferencias",
             "CREATE FUNCTION ISNULL(BIGINT, INT) RETURNS BIGINT LANGUAGE SQL AS 'SELECT COALESCE($1, $2)'; " &
             "CREATE TABLE TBL_COMPRAS_SOLICITACAO (CD_SOLICITACAO INT); INSERT INTO TBL_COMPRAS_SOLICITACAO VALUES (5), (6); " &
             "CREATE TABLE TBL_COMPRAS_SOLICITACAO_ITENS (CD_SOLICITACAO INT, CD_ITEM INT); " &

@@ -14,7 +14,7 @@ Public Class Consulta_Documentos_Fiscais_Tests
     <Fact>
     Public Sub Faixa_de_valores_filtra_as_notas()
         Dim Documentos As New List(Of String)
-        Tela_Teste.Na_Filial("i101g5_documentos_fiscais",
+        Tela_Teste.Na_Filial("documentos_fiscais",
             "CREATE TABLE SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, NR_CPFCNPJ_CLIENTE VARCHAR(20), CD_FILIAL INT, DS_FILIAL VARCHAR(20), DS_CLIENTE VARCHAR(20), DT_EMISSAO TIMESTAMP, NR_DOCUMENTO INT, VL_TOTAL NUMERIC(14,2), CD_STATUS INT); " &
             "INSERT INTO SEL_NOTAS_FATURAMENTO VALUES (1, '', 1, 'F', 'C', '2026-11-03', 10, 150, 2), (2, '', 1, 'F', 'C', '2026-11-03', 11, 500, 2); " &
             "CREATE TABLE SEL_NOTAS_EMITIDAS (CD_NOTA INT, NR_CPFCNPJ_ENTIDADE VARCHAR(20), CD_FILIAL INT, DS_FILIAL VARCHAR(20), DS_ENTIDADE VARCHAR(20), DT_EMISSAO TIMESTAMP, NR_DOCUMENTO INT, VL_TOTAL NUMERIC(14,2), CD_STATUS INT); " &

@@ -13,7 +13,7 @@ Public Class Contabil_Cadastros_Tests
     <Fact>
     Public Sub Localizar_historico_existente_libera_o_menu()
         Dim Ativo As Boolean = False
-        Dim Mostradas = Tela_Teste.Na_Filial("i101g6_historicos",
+        Dim Mostradas = Tela_Teste.Na_Filial("historicos",
             Tela_Teste.Tabela_Relatorio("SEL_CONTABIL_HISTORICO", "CD_HISTORICO, DS_HISTORICO, CD_HISTORICO_VINCULADO, X_ATIVO, " &
                 "X_COMPLEMENTO, X_DOCUMENTO, X_ENTIDADE, X_PARCELA, X_CHEQUE, DT_CADASTRO, DT_ATUALIZACAO, X_USAR_OBSERVACOES_COMPLEMENTO, " &
                 "X_USAR_OBSERVACAO_COMPLEMENTO_LANCAMENTO_DIARIO, X_REFERENTE, X_UTILIZAR_SEPARADOR_DADOS, X_ESPECIE, X_COTACAO, " &

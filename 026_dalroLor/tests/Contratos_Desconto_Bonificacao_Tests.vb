@@ -16,7 +16,7 @@ Public Class Contratos_Desconto_Bonificacao_Tests
     <Fact>
     Public Sub Exclusao_de_item_de_desconto_renumera_os_demais_sem_repetir_numero()
         Dim Itens As String() = Nothing
-        Tela_Teste.Na_Filial("i97_contrato_desconto",
+        Tela_Teste.Na_Filial("contrato_desconto",
             "CREATE TABLE TBL_CONTRATOS_GESTAO_DESCONTO_BONIFICACAO (CD_ID SERIAL, CD_CONTRATO INT, CD_ITEM INT, PR_DESCONTO NUMERIC(14,2), " &
             "VL_DESCONTO NUMERIC(14,2), DT_INICIAL TIMESTAMP, DT_FINAL TIMESTAMP, DS_OBS VARCHAR(60)); " &
             "INSERT INTO TBL_CONTRATOS_GESTAO_DESCONTO_BONIFICACAO (CD_CONTRATO, CD_ITEM, PR_DESCONTO) VALUES (5, 3, 30), (5, 2, 20), (5, 1, 10)",

@@ -14,7 +14,7 @@ Public Class Contratos_Gestao_Gerar_Nota_Fiscal_Tests
     <Fact>
     Public Sub Observacao_do_contrato_vigente_vai_para_a_nota()
         Dim Observacao As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i101g7_gerar_nf_obs",
+        Dim Mensagens = Tela_Teste.Na_Filial("gerar_nf_obs",
             "CREATE TABLE TBL_CONTRATOS_GESTAO_DESCONTO_BONIFICACAO (CD_CONTRATO INT, DS_OBS VARCHAR(60), DT_INICIAL TIMESTAMP, DT_FINAL TIMESTAMP); " &
             "INSERT INTO TBL_CONTRATOS_GESTAO_DESCONTO_BONIFICACAO VALUES (7, 'Bonificacao de maio', '2024-05-01', '2024-05-31'), " &
             "(8, 'Outro contrato', '2024-05-01', '2024-05-31')",

@@ -14,7 +14,7 @@ Public Class Contratos_Gestao_Indices_Tests
     <Fact>
     Public Sub Renumeracao_apos_exclusao_mantem_a_ordem_sem_repetir_numero()
         Dim Itens As String() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i101g7_indices_hist",
+        Dim Mensagens = Tela_Teste.Na_Filial("indices_hist",
             "CREATE TABLE TBL_CONTRATOS_GESTAO_INDICES_HISTORICOS (CD_ID SERIAL, CD_INDICE INT, CD_ITEM INT, VL_INDICE NUMERIC(14,2)); " &
             "INSERT INTO TBL_CONTRATOS_GESTAO_INDICES_HISTORICOS (CD_INDICE, CD_ITEM, VL_INDICE) VALUES (4, 3, 30), (4, 1, 10)",
             AddressOf Tela_Teste.Sem_Dialeto,

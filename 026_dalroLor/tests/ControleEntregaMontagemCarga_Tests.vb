@@ -13,7 +13,7 @@ Public Class ControleEntregaMontagemCarga_Tests
     <Fact>
     Public Sub Pesquisa_com_lista_de_clientes_lista_as_entregas_de_cada_um()
         Dim Listados As New List(Of String)
-        Tela_Teste.Na_Filial("i103g1_montagem_clientes",
+        Tela_Teste.Na_Filial("montagem_clientes",
             "CREATE TABLE SEL_ENTREGAS (CD_LANCAMENTO INT, NR_DOCUMENTO INT, DT_EMISSAO TIMESTAMP, CD_CLIENTE INT, DS_OBS VARCHAR(30), DS_ORIGEM VARCHAR(10), CD_FILIAL INT, CD_VENDEDOR INT, CD_SERIE_NF INT); " &
             "INSERT INTO SEL_ENTREGAS (CD_LANCAMENTO, NR_DOCUMENTO, CD_CLIENTE, DS_ORIGEM) VALUES (1, 100, 1, 'Venda'), (2, 200, 2, 'Venda'), (3, 300, 12, 'Venda'); " &
             "CREATE TABLE SEL_ENTREGA_ITENS (CD_LANCAMENTO INT, NR_QUANTIDADE NUMERIC, NR_QUANTIDADE_DISPONIVEL_CARGA NUMERIC, DS_ORIGEM VARCHAR(10)); " &
@@ -40,7 +40,7 @@ Public Class ControleEntregaMontagemCarga_Tests
     <Fact>
     Public Sub Desmarcar_uma_venda_deixa_o_item_do_PDV_de_mesmo_lancamento()
         Dim Restantes As New List(Of String)
-        Tela_Teste.Na_Filial("i103g1_montagem_origem",
+        Tela_Teste.Na_Filial("montagem_origem",
             "CREATE TABLE SEL_ENTREGA_ITENS (CD_LANCAMENTO INT, DS_ORIGEM VARCHAR(10), CD_MATERIAL INT, CD_ITEM INT); " &
             "INSERT INTO SEL_ENTREGA_ITENS VALUES (7, 'Venda', 10, 1)",
             AddressOf Tela_Teste.Sem_Dialeto,

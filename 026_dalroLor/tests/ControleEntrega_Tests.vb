@@ -13,7 +13,7 @@ Public Class ControleEntrega_Tests
     <Fact>
     Public Sub Serie_inexistente_antes_de_uma_valida_mantem_o_erro()
         Dim Preso As Boolean = False, Erro As String = Nothing
-        Tela_Teste.Na_Filial("i101g8_entrega_serie",
+        Tela_Teste.Na_Filial("entrega_serie",
             "CREATE TABLE TBL_EMPRESAS_FILIAIS_SERIE_NOTAS (CD_SERIE INT, DS_SERIE VARCHAR(30)); " &
             "INSERT INTO TBL_EMPRESAS_FILIAIS_SERIE_NOTAS VALUES (5, 'SERIE 5')",
             AddressOf Tela_Teste.Sem_Dialeto,

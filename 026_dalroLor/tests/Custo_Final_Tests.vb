@@ -13,7 +13,7 @@ Public Class Custo_Final_Tests
     <Fact>
     Public Sub Regra_com_aliquota_FCP_ST_de_nota_emitida_atualiza_o_custo()
         Dim Custos As String() = Nothing
-        Tela_Teste.Na_Filial("i91g_custo_final_fcp_st",
+        Tela_Teste.Na_Filial("custo_final_fcp_st",
             "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, VL_CUSTO_FINAL NUMERIC(15,2)); " &
             "INSERT INTO TBL_MATERIAIS VALUES (7, 0); " &
             "CREATE TABLE TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA INT, CD_ID INT, CD_MATERIAL INT, VL_UNITARIO NUMERIC(15,2), VL_CUSTO_FINAL NUMERIC(15,2)); " &

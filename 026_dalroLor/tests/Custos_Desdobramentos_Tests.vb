@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Custos_Desdobramentos_Tests
 
-    Private Const Esquema As String = "t35_custos_desdobramentos"
+    Private Const Esquema As String = "custos_desdobramentos"
 
     Private Shared Function Traducao(Sql As String) As String
         Return Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

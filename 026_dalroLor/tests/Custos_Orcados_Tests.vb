@@ -20,7 +20,7 @@ Public Class Custos_Orcados_Tests
     <Fact>
     Public Sub Periodo_que_contem_um_lancamento_existente_e_sobreposto()
         Dim Encontrado As Integer
-        Dim Mostradas = Tela_Teste.Na_Filial("i87e_custos_periodo",
+        Dim Mostradas = Tela_Teste.Na_Filial("custos_periodo",
             "CREATE TABLE SEL_CUSTOS_ORCADOS (CD_ID INT, CD_EMPRESA INT, CD_FILIAL INT, CD_CONTA_GERENCIAL INT, CD_CENTRO_CUSTO INT, " &
             "CD_ENTIDADE INT, DT_INICIO TIMESTAMP, DT_FIM TIMESTAMP, VL_ORCADO NUMERIC(12,2)); " &
             "INSERT INTO SEL_CUSTOS_ORCADOS VALUES (6, 1, 1, 7, 3, NULL, '2026-03-01', '2026-03-31', 1000)",
@@ -58,7 +58,7 @@ Public Class Custos_Orcados_Tests
         ' by regime 3, are left out: their read is reported as failed and leaves the defaults.
         Dim Fontes As String = String.Concat({"SRE_CUSTOS_COMPRAS_TITULOS_APAGAR_BAIXAS", "SRE_CUSTOS_TITULOS_ARECEBER_BAIXAS", "SRE_CUSTOS_LANCAMENTOS_DIARIOS_SAIDA",
                                               "SRE_CUSTOS_LANCAMENTOS_DIARIOS_ENTRADA", "SRE_CUSTOS_TRANSFERENCIAS", "SRE_CUSTOS_CONTABIL_LANCAMENTOS_CTB"}.Select(Function(Fonte) Tabela_Relatorio(Fonte, Origem)))
-        Tela_Teste.Na_Filial("i103_custos_classificacao",
+        Tela_Teste.Na_Filial("custos_classificacao",
             Tabela_Relatorio("TBL_EMPRESAS_FILIAIS", "CD_EMPRESA, CD_FILIAL, CD_CONTA_CTB_JURO_REC, CD_HISTORICO_JURO_REC, DS_SOFTWARE_NFSE, X_NOME_VENDA_MATERIAIS, " &
                 "CD_ALMOXARIFADO_PADRAO, CD_HISTORICO_ADIANTAMENTO_CLIENTE, CD_HISTORICO_ADIANTAMENTO_FORNECEDOR, NR_REGIME_APURACAO_CUSTOS INT, " &
                 "NR_CASAS_DECIMAIS_QUANTIDADES, NR_CASAS_DECIMAIS_VALOR_UNITARIO, NR_CASAS_DECIMAIS_QUANTIDADES_ENTRADA, NR_CASAS_DECIMAIS_VALOR_UNITARIO_ENTRADA, " &

@@ -33,7 +33,7 @@ Public Class Empresa_Configuracao_Exportacao_CTB_Tests
         Dim Registro_A As Integer = -1
         Dim Editar As Boolean = False
         Dim Colunas_Opcoes = Colunas.Split(","c).Select(Function(c) c.Trim()).Where(Function(c) c.StartsWith("X_") OrElse c.StartsWith("NR_") OrElse c.StartsWith("CD_MOVIMENTO")).ToArray()
-        Tela_Teste.Na_Filial("g4_exportacao_ctb_cancelar",
+        Tela_Teste.Na_Filial("exportacao_ctb_cancelar",
             Tela_Teste.Tabela_Relatorio("TBL_EMPRESAS_CONFIGURACAO_EXPORTACAO_CTB", Colunas) &
             "INSERT INTO TBL_EMPRESAS_CONFIGURACAO_EXPORTACAO_CTB (CD_EMPRESA, " & String.Join(", ", Colunas_Opcoes) & ") VALUES (1, " &
             String.Join(", ", Colunas_Opcoes.Select(Function(c) If(c = "X_REGISTRO_A", "1", "0"))) & ")",

@@ -14,7 +14,7 @@ Public Class Entidades_Conta_Contabil_Tests
     <Fact>
     Public Sub Excluir_tira_a_conta_excluida_da_grade()
         Dim Listadas As Integer = -1
-        Tela_Teste.Na_Filial("i103g6_conta_contabil",
+        Tela_Teste.Na_Filial("conta_contabil",
             "CREATE TABLE TBL_ENTIDADES_CONTA_CONTABEIS (CD_ID INT, CD_ENTIDADE INT, CD_EMPRESA INT, CD_CONTA_CTB_CLI INT, CD_CONTA_CTB_FOR INT, " &
                 "CD_USUARIO INT, CD_USUARIOAT INT, DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_ENTIDADES_CONTA_CONTABEIS (CD_ID, CD_ENTIDADE, CD_EMPRESA, CD_CONTA_CTB_CLI) VALUES (1, 7, 1, 10), (2, 7, 1, 20); " &

@@ -20,7 +20,7 @@ Public Class Entidades_Excluir_Todos_Tests
     <InlineData(GetType(frm_Entidades_Equipamentos), "TBL_ENTIDADES_EQUIPAMENTOS")>
     Public Sub Usuario_sem_direito_de_excluir_nao_exclui_todos(Tipo As Type, Tabela As String)
         Dim Restantes As String() = Nothing
-        Tela_Teste.Na_Filial("g7_excluir_todos", "CREATE TABLE " & Tabela & " (CD_ID INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
+        Tela_Teste.Na_Filial("excluir_todos", "CREATE TABLE " & Tabela & " (CD_ID INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
                                                  "INSERT INTO " & Tabela & " (CD_ID) VALUES (1), (2)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = CType(Activator.CreateInstance(Tipo), Form)

@@ -15,7 +15,7 @@ Public Class Estoque_Numeros_Serie_Tests
         Dim Saidas As String() = Nothing
         Dim Colunas = "CD_ENTRADA INT, CD_NOTA INT, CD_LANCAMENTO INT, CD_REQUISICAO INT, CD_EMPRESA INT, CD_FILIAL INT, CD_MATERIAL INT, " &
                       "DS_NR_SERIE VARCHAR(20), DS_OBS VARCHAR(20), DT_ATUALIZACAO TIMESTAMP, X_ENTRADA INT"
-        Tela_Teste.Na_Filial("i91g_series_devolvidas",
+        Tela_Teste.Na_Filial("series_devolvidas",
             "CREATE TABLE SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA (" & Colunas & "); " &
             String.Concat({"NOTAS_EMITIDAS", "NOTAS_EMITIDAS_SAIDAS", "NOTAS_FATURAMENTO", "REQUISICAO", "ORDEM_PRODUCAO",
                            "ORDEM_PRODUCAO_PRODUTO_PRODUZIDO", "ORDEM_SERVICO"}.

@@ -18,9 +18,9 @@ Public Class Eventos_Cadastros_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g6_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g6_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_cadastros_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA eventos_cadastros_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO eventos_cadastros_teste")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), DT_ULTIMA_VENDA TIMESTAMP, X_FATURAMENTO_BLOQUEADO_EXTENSO VARCHAR(3))")
                     ConexaoBd.CnBanco.Execute("INSERT INTO SEL_ENTIDADES VALUES (1, 'BLOQUEADA', '2026-11-25', 'SIM'), (2, 'PARADA HA 100 DIAS', '2026-08-23', 'NÃO'), " &
                                               "(3, 'PARADA HA 45 DIAS', '2026-10-17', 'NÃO'), (4, 'COMPROU ONTEM', '2026-11-30', 'NÃO')")
@@ -69,7 +69,7 @@ Public Class Eventos_Cadastros_Tests
                                       Color.Empty}, Cores.ToArray())
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_cadastros_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)
@@ -84,9 +84,9 @@ Public Class Eventos_Cadastros_Tests
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_limite CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g6_limite")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g6_limite")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS limite_credito CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA limite_credito")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO limite_credito")
                     ' Item 3 of client 5 was deleted; the table gives its rows back as they were written, not by item.
                     ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_ENTIDADES_LIMITE_CREDITO (CD_ENTIDADE INT, CD_ITEM INT, NR_DOCUMENTO INT)")
                     ConexaoBd.CnBanco.Execute("INSERT INTO TBL_ENTIDADES_LIMITE_CREDITO VALUES (5, 4, 40), (5, 1, 10), (6, 1, 60), (5, 2, 20)")
@@ -104,7 +104,7 @@ Public Class Eventos_Cadastros_Tests
                     Loop
                     Rs.Close()
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_limite CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS limite_credito CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)
@@ -125,9 +125,9 @@ Public Class Eventos_Cadastros_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h26_edoc CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h26_edoc")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h26_edoc")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS configuracao_edoc CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA configuracao_edoc")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO configuracao_edoc")
                     ConexaoBd.CnBanco.Execute("CREATE FUNCTION ISNULL(BIGINT, INT) RETURNS INT LANGUAGE SQL AS 'SELECT COALESCE($1, $2)::INT'")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_CONFIGURACOES_EDOC_CLIENTES (CD_ID INT, CD_FILIAL INT); INSERT INTO TBL_CONFIGURACOES_EDOC_CLIENTES VALUES (1, 2)")
                     Using Tela As New frmConfiguracoesEdocClientes
@@ -136,7 +136,7 @@ Public Class Eventos_Cadastros_Tests
                         Tela.Gravar()
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h26_edoc CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS configuracao_edoc CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)

@@ -17,9 +17,9 @@ Public Class Eventos_Estoque_Pendencias_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g7_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g7_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g7_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_estoque_pendencias_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA eventos_estoque_pendencias_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO eventos_estoque_pendencias_teste")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_ORCAMENTOS_ITENS_PESQUISA (CD_ORCAMENTO INT, CD_ITEM INT, CD_MATERIAL INT, DS_MATERIAL VARCHAR(60), " &
                                               "NR_QUANTIDADE NUMERIC(12,2), VL_UNITARIO NUMERIC(12,2), VL_TOTAL NUMERIC(12,2), PR_DESCONTO NUMERIC(12,2), VL_DESCONTO NUMERIC(12,2))")
                     ConexaoBd.CnBanco.Execute("INSERT INTO SEL_ORCAMENTOS_ITENS_PESQUISA VALUES (15, 1, 7, 'PARAFUSO SEXTAVADO', 10, 5, 50, 10, 5), (15, 2, 8, 'ARRUELA LISA', 4, 2, 8, 0, 0)")
@@ -67,7 +67,7 @@ Public Class Eventos_Estoque_Pendencias_Tests
                         Assert.True(Tela.IsDisposed)
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g7_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_estoque_pendencias_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)

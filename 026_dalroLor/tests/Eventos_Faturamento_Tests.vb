@@ -18,9 +18,9 @@ Public Class Eventos_Faturamento_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g1_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g1_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_faturamento_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA eventos_faturamento_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO eventos_faturamento_teste")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, DS_ESPECIE_NF VARCHAR(10), NR_DOCUMENTO VARCHAR(10), NR_CHAVE_NFE VARCHAR(44), " &
                                               "CD_STATUS_NFE_RETORNO VARCHAR(5), CD_STATUS_NFSE VARCHAR(5), BTN_VISUALIZAR_FALHA_VALIDACAO VARCHAR(20), DS_ERRO_VALIDACAO VARCHAR(200), X_TRANSMITIR INT)")
                     ConexaoBd.CnBanco.Execute("INSERT INTO SEL_NOTAS_FATURAMENTO VALUES (10, 'NFE', '501', 'K10', '100', '0', '', '', 0), " &
@@ -75,7 +75,7 @@ Public Class Eventos_Faturamento_Tests
                         Levantar(Grade, "OnCellContentClick", New DataGridViewCellEventArgs(Botao, 1))
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_faturamento_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)
@@ -94,9 +94,9 @@ Public Class Eventos_Faturamento_Tests
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_entrega CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g1_entrega")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g1_entrega")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS conferencia_entrega CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA conferencia_entrega")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO conferencia_entrega")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), NR_INDICE_CALCULO_QUANTIDADE_PESO NUMERIC(9,4), CD_CODBARRA VARCHAR(20), " &
                                               "CD_IDENTIFICACAO VARCHAR(20), X_ATIVO INT, CD_FILIAL_MATERIAL VARCHAR(20))")
                     ConexaoBd.CnBanco.Execute("INSERT INTO SEL_MATERIAIS VALUES (7, 'PARAFUSO', 0, '789', '', 1, NULL)")
@@ -132,7 +132,7 @@ Public Class Eventos_Faturamento_Tests
                         Contagens.Add(Contagem())
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_entrega CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS conferencia_entrega CASCADE")
                     ConexaoBd.CnBanco.Close()
                     Tela_Teste.Definir_Principal(Nothing)
                 End Try

@@ -35,9 +35,9 @@ Public Class Eventos_Vendas_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g4_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g4_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g4_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_vendas_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA eventos_vendas_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO eventos_vendas_teste")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE TMP_PEDIDOS_FATURAMENTO_AGRUPADO (CD_PEDIDO INT, DS_CLIENTE VARCHAR(40), X_FATURAR INT)")
                     ConexaoBd.CnBanco.Execute("INSERT INTO TMP_PEDIDOS_FATURAMENTO_AGRUPADO VALUES (501, 'ALFA', 0), (502, 'BETA', 0), (503, 'ALFA', 0)")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, NR_DOCUMENTO VARCHAR(10), DS_ORIGEM_NF VARCHAR(3), CD_STATUS_NFE_RETORNO VARCHAR(5), X_IMPRIMIR INT)")
@@ -92,7 +92,7 @@ Public Class Eventos_Vendas_Tests
                         Assert.Equal({0, 0, 0}, Marcadas())
                     End Using
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g4_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS eventos_vendas_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                 End Try
             End Sub)

@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Filiais_Material_Tests
 
-    Private Const Esquema As String = "h75g9_teste"
+    Private Const Esquema As String = "filiais_material_teste"
 
     ''' <summary>
     ''' Product 5 limited to the branches of Lista: on branch 1 it is found only when 1 is one of the list's codes,

@@ -14,7 +14,7 @@ Public Class Filial_Configuracoes_Tests
     Public Sub Cancelar_edicao_da_Serasa_recarrega_a_configuracao_salva()
         Dim Email As String = Nothing
         Dim Ativo As Boolean = False
-        Dim Mostradas = Tela_Teste.Na_Filial("i103g8_serasa",
+        Dim Mostradas = Tela_Teste.Na_Filial("serasa",
             "CREATE TABLE TBL_EMPRESAS_FILIAIS_CONFIGURACOES_SERASA (CD_ID INT, CD_FILIAL INT, CD_EMPRESA INT, DS_EMAIL VARCHAR(60), DS_EMAIL_SENHA VARCHAR(60)); " &
             "INSERT INTO TBL_EMPRESAS_FILIAIS_CONFIGURACOES_SERASA VALUES (4, 1, 1, 'credito@filial.com.br', NULL)",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -16,7 +16,7 @@ Public Class Financeiro_Acerto_Cooperados_Tests
     <Fact>
     Public Sub Marcar_todos_conta_uma_vez_o_titulo_ja_marcado()
         Dim Receber As String = "", Saldo As String = ""
-        Tela_Teste.Na_Filial("g4_acerto_cooperados_todos", "CREATE TABLE SEM_TITULOS (CD_LANCAMENTO INT)", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("acerto_cooperados_todos", "CREATE TABLE SEM_TITULOS (CD_LANCAMENTO INT)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
                 Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Acerto_Cooperados)()

@@ -15,7 +15,7 @@ Public Class Financeiro_Baixa_Titulos_Baixa_Multipla_Tests
     <Fact>
     Public Sub Adiantamento_de_todas_as_filiais_e_contas_cobre_o_total()
         Dim Inferior As Object = Nothing
-        Tela_Teste.Na_Filial("g5_baixa_multipla_adto",
+        Tela_Teste.Na_Filial("baixa_multipla_adto",
             "CREATE TABLE TBL_ENTIDADES_ADIANTAMENTOS (CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, X_ADTO_CLIENTE INT, " &
                 "CD_CONTA_CORRENTE_SAIDA INT, VL_ENTRADA NUMERIC(14,2), VL_SAIDA NUMERIC(14,2)); " &
             "INSERT INTO TBL_ENTIDADES_ADIANTAMENTOS VALUES (1, 1, 7, 1, 5, 300, 0), (1, 2, 7, 1, 6, 400, 0)",

@@ -18,7 +18,7 @@ Public Class Financeiro_Baixa_Titulos_Baixa_Tests
     Public Sub Saldo_de_adiantamento_soma_todas_as_filiais_e_contas()
         Dim Saldo As String = ""
         Dim Anterior As Boolean = Variaveis.X_Exibir_Adiantamentos_Todas_Filiais
-        Dim Mensagens = Tela_Teste.Na_Filial("g4_baixa_titulos_adiantamentos",
+        Dim Mensagens = Tela_Teste.Na_Filial("baixa_titulos_adiantamentos",
             "CREATE TABLE TBL_ENTIDADES_ADIANTAMENTOS (CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, X_ADTO_CLIENTE INT, X_ADTO_FORNECEDOR INT, " &
             "VL_ENTRADA NUMERIC(14,2), VL_SAIDA NUMERIC(14,2), CD_CONTA_CORRENTE_ENTRADA INT, CD_CONTA_CORRENTE_SAIDA INT); " &
             "INSERT INTO TBL_ENTIDADES_ADIANTAMENTOS VALUES (1, 1, 7, 1, 0, 100, 0, 10, 10), (1, 2, 7, 1, 0, 50, 0, 11, 11)",

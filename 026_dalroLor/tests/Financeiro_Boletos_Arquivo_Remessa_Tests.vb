@@ -23,7 +23,7 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     <Fact>
     Public Sub O_adiantamento_de_um_usuario_nao_muda_a_remessa_de_outro_usuario()
         Dim Valores As String() = Nothing
-        Tela_Teste.Na_Filial("g6_remessa_adiantamento",
+        Tela_Teste.Na_Filial("remessa_adiantamento",
             "CREATE TABLE TMP_FINANCEIRO_BOLETOS_REMESSA (CD_USUARIO INT, CD_ENTIDADE INT, VL_ADIANTAMENTO NUMERIC(15,2)); " &
             "INSERT INTO TMP_FINANCEIRO_BOLETOS_REMESSA VALUES (1, 5, 0), (2, 5, 99); " &
             "CREATE TABLE TBL_ENTIDADES_ADIANTAMENTOS (CD_EMPRESA INT, CD_ENTIDADE INT, X_ADTO_CLIENTE INT, VL_ENTRADA NUMERIC(15,2), VL_SAIDA NUMERIC(15,2)); " &
@@ -44,12 +44,12 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     ''' </summary>
     <Fact>
     Public Sub Mercantil_sem_convenio_nao_gera_nem_avanca_a_remessa()
-        Dim Pasta = Path.Combine(Path.GetTempPath(), "g8_remessa_" & Guid.NewGuid().ToString("N"))
+        Dim Pasta = Path.Combine(Path.GetTempPath(), "mercantil_remessa_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Pasta)
         Dim Arquivo = Path.Combine(Pasta, "remessa.txt")
         Dim Remessa As String() = Nothing
         Try
-            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "g8_remessa_sem_convenio",
+            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "mercantil_sem_convenio",
                 "CREATE TABLE TBL_FINANCEIRO_BOLETOS_CONVENIOS (CD_CONVENIO INT, DS_CAMINHO_REMESSA VARCHAR(200), NR_REMESSA INT); " &
                 "INSERT INTO TBL_FINANCEIRO_BOLETOS_CONVENIOS VALUES (7, '" & Pasta & "', 41); " &
                 "CREATE TABLE SRE_FINANCEIRO_BOLETOS_CONVENIO (CD_CONVENIO INT)",
@@ -75,12 +75,12 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     ''' </summary>
     <Fact>
     Public Sub Itau_sem_convenio_nao_deixa_arquivo_nem_marca_titulos()
-        Dim Pasta = Path.Combine(Path.GetTempPath(), "g7_remessa_" & Guid.NewGuid().ToString("N"))
+        Dim Pasta = Path.Combine(Path.GetTempPath(), "itau_remessa_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Pasta)
         Dim Arquivo = Path.Combine(Pasta, "remessa.txt")
         Dim Remessa As String() = Nothing, Gerou As String() = Nothing
         Try
-            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "g7_remessa_sem_convenio",
+            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "itau_sem_convenio",
                 "CREATE TABLE TBL_FINANCEIRO_BOLETOS_CONVENIOS (CD_CONVENIO INT, DS_CAMINHO_REMESSA VARCHAR(200), NR_REMESSA INT); " &
                 "INSERT INTO TBL_FINANCEIRO_BOLETOS_CONVENIOS VALUES (5, '" & Pasta & "', 41); " &
                 "CREATE TABLE SRE_FINANCEIRO_BOLETOS_CONVENIO (CD_CONVENIO INT); " &
@@ -114,11 +114,11 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     ''' </summary>
     <Fact>
     Public Sub Sicoob_240_conta_os_registros_soma_acima_de_21_milhoes_e_nao_repete_o_bairro()
-        Dim Pasta = Path.Combine(Path.GetTempPath(), "i107_sicoob240_" & Guid.NewGuid().ToString("N"))
+        Dim Pasta = Path.Combine(Path.GetTempPath(), "sicoob240_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Pasta)
         Dim Arquivo = Path.Combine(Pasta, "remessa.txt")
         Try
-            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "i107_sicoob240",
+            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "sicoob240",
                 "CREATE TABLE TBL_FINANCEIRO_BOLETOS_CONVENIOS (CD_CONVENIO INT, DS_CAMINHO_REMESSA VARCHAR(200), NR_REMESSA INT, NR_CONVENIO_LIDER VARCHAR(20)); " &
                 "INSERT INTO TBL_FINANCEIRO_BOLETOS_CONVENIOS VALUES (7, '" & Pasta & "', 41, ''); " &
                 Tela_Teste.Tabela_Relatorio("SRE_FINANCEIRO_BOLETOS_CONVENIO", "CD_CONVENIO INT, NR_CPFCNPJ_FILIAL VARCHAR(18), NR_AGENCIA INT, " &

@@ -83,7 +83,7 @@ Public Class Financeiro_Boletos_Arquivo_Retorno_Bancos_Tests
     ''' </summary>
     <Fact>
     Public Sub Viacred_nao_leva_valores_do_boleto_anterior_e_aceita_original_agrupado_nulo()
-        Dim Staged = Importar("i107_viacred", "085", "Ler_Retorno_Viacred", Agrupado_Nosso_Documento,
+        Dim Staged = Importar("viacred", "085", "Ler_Retorno_Viacred", Agrupado_Nosso_Documento,
             Linha(1, "02RETORNO", 77, "085VIACRED"),
             Linha(Detalhe.Concat({1, "7", 41, "000700", 47, "000001", 63, "00000012345", 117, "00001234"}).ToArray()),
             Linha(Detalhe.Concat({1, "7", 41, "000999", 47, "000001", 63, "00000099999"}).ToArray()),
@@ -98,7 +98,7 @@ Public Class Financeiro_Boletos_Arquivo_Retorno_Bancos_Tests
     ''' </summary>
     <Fact>
     Public Sub BB_acha_pelo_nosso_numero_sem_codigo_de_lancamento_e_nao_leva_o_anterior()
-        Dim Staged = Importar("i107_bb", "001", "Ler_Retorno_BB", "CAST(X_LOCALIZADO AS VARCHAR) || '|' || CAST(CD_LANCAMENTO AS VARCHAR) || '|' || " & Agrupado_Nosso_Documento,
+        Dim Staged = Importar("bb", "001", "Ler_Retorno_BB", "CAST(X_LOCALIZADO AS VARCHAR) || '|' || CAST(CD_LANCAMENTO AS VARCHAR) || '|' || " & Agrupado_Nosso_Documento,
             Linha(1, "02RETORNO", 77, "001BANCO DO BRASIL"),
             Linha(Detalhe.Concat({1, "7", 32, "1234567", 63, "01234567", 71, "0000000123", 117, "00001234"}).ToArray()),
             Linha(Detalhe.Concat({1, "7", 32, "1234567", 63, "01234567", 71, "0000000999"}).ToArray()))
@@ -111,7 +111,7 @@ Public Class Financeiro_Boletos_Arquivo_Retorno_Bancos_Tests
     ''' </summary>
     <Fact>
     Public Sub Mercantil_grava_datas_e_juros_como_no_arquivo()
-        Dim Staged = Importar("i107_mercantil", "389", "Ler_Retorno_Mercantil",
+        Dim Staged = Importar("mercantil", "389", "Ler_Retorno_Mercantil",
             "TO_CHAR(DT_VENCIMENTO, 'YYYY-MM-DD') || '|' || TO_CHAR(DT_CREDITO, 'YYYY-MM-DD') || '|' || CAST(VL_JURO AS VARCHAR)",
             Linha(1, "02RETORNO", 77, "389MERCANTIL"),
             Linha(Detalhe.Concat({1, "1", 147, "250314", 202, "0000000012345", 296, "250315", 280, "0000000000100"}).ToArray()))

@@ -76,7 +76,7 @@ Public Class Financeiro_Boletos_Arquivo_Retorno_Tests
     ''' </summary>
     <Fact>
     Public Sub AutBank_nao_leva_o_original_agrupado_anterior_e_aceita_original_nulo()
-        Dim Staged = Importar("i107_autbank", "Ler_Retorno_AutBank",
+        Dim Staged = Importar("autbank", "Ler_Retorno_AutBank",
             "CAST(CD_LANCAMENTO AS VARCHAR) || '|' || CAST(VL_PARCELA_ORIGINAL_TITULO_AGRUPADO AS VARCHAR)", Arquivo("700", "999", "701"))
         Assert.Equal({"700|50.00", "0|0.00", "701|0.00"}, Staged)
     End Sub
@@ -87,7 +87,7 @@ Public Class Financeiro_Boletos_Arquivo_Retorno_Tests
     ''' </summary>
     <Fact>
     Public Sub Santander_nao_marca_como_baixado_o_boleto_sem_titulo_apos_um_baixado()
-        Dim Staged = Importar("i107_santander", "Ler_Retorno_Santander",
+        Dim Staged = Importar("santander", "Ler_Retorno_Santander",
             "CAST(CD_LANCAMENTO AS VARCHAR) || '|' || CAST(X_BAIXADO AS VARCHAR) || '|' || CAST(VL_PARCELA_ORIGINAL_TITULO_AGRUPADO AS VARCHAR)",
             Arquivo("700", "999"))
         Assert.Equal({"700|1|50.00", "0|0|0.00"}, Staged)

@@ -13,7 +13,7 @@ Public Class Financeiro_Boletos_Comando_Tests
     <Fact>
     Public Sub Excluir_comando_remove_so_o_do_banco_na_tela()
         Dim Restantes As String() = Nothing
-        Tela_Teste.Na_Filial("i107_comando_excluir",
+        Tela_Teste.Na_Filial("comando_excluir",
             "CREATE TABLE TBL_FINANCEIRO_BOLETOS_COMANDOS (CD_COMANDO INT, NR_BANCO VARCHAR(3), DS_COMANDO VARCHAR(40), CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_FINANCEIRO_BOLETOS_COMANDOS VALUES (3, '001', 'REMESSA', 1, NULL), (3, '237', 'REMESSA', 1, NULL)",
             Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), "GETDATE()", "NOW()", Compare:=CompareMethod.Text),

@@ -13,7 +13,7 @@ Public Class Financeiro_Boletos_Especies_Tests
     <Fact>
     Public Sub Excluir_especie_remove_so_a_do_banco_na_tela()
         Dim Restantes As String() = Nothing
-        Tela_Teste.Na_Filial("i107_especies_excluir",
+        Tela_Teste.Na_Filial("especies_excluir",
             "CREATE TABLE TBL_FINANCEIRO_BOLETOS_ESPECIES (CD_ESPECIE INT, NR_BANCO VARCHAR(3), DS_ESPECIE VARCHAR(40), CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_FINANCEIRO_BOLETOS_ESPECIES VALUES (3, '001', 'DUPLICATA', 1, NULL), (3, '237', 'DUPLICATA', 1, NULL)",
             Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), "GETDATE()", "NOW()", Compare:=CompareMethod.Text),

@@ -13,7 +13,7 @@ Public Class Financeiro_Cheques_Emitidos_Baixas_Tests
     ''' </summary>
     <Fact>
     Public Sub Transferencia_automatica_so_dos_cheques_marcados()
-        Dim Mostradas = Tela_Teste.Na_Filial("i107_cheques_baixas_transf",
+        Dim Mostradas = Tela_Teste.Na_Filial("cheques_baixas_transf",
             "CREATE TABLE TBL_FINANCEIRO_CHEQUES_EMITIDOS (CD_LANCAMENTO INT, CD_CONTA_CORRENTE_TRANSFERENCIA INT, DT_BAIXA TIMESTAMP, CD_HISTORICO INT, NR_DOCUMENTO INT); " &
             "INSERT INTO TBL_FINANCEIRO_CHEQUES_EMITIDOS VALUES (10, 5, '2026-12-19', 1, 100), (11, 5, '2026-11-02', 1, 101); " &
             "CREATE TABLE TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR (CD_USUARIO INT, CD_LANCAMENTO INT, X_BAIXAR INT); " &

@@ -12,7 +12,7 @@ Public Class Financeiro_Cheques_Emitidos_Tests
     ''' </summary>
     <Fact>
     Public Sub Gravar_sem_valor_pede_para_corrigir_os_campos()
-        Dim Mostradas = Tela_Teste.Na_Filial("i107_cheques_emitidos_valor", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mostradas = Tela_Teste.Na_Filial("cheques_emitidos_valor", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Cheques_Emitidos)()
                     Tela_Teste.Achar(Of TextBox)(Tela, "txt_Filial").Text = "1"

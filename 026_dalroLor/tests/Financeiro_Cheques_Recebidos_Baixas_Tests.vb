@@ -22,7 +22,7 @@ Public Class Financeiro_Cheques_Recebidos_Baixas_Tests
     <Fact>
     Public Sub Pesquisa_so_com_documento_e_data_finais_e_lista_de_filiais_com_separador_sobrando()
         Dim Listados As String() = Nothing
-        Tela_Teste.Na_Filial("i107_cheques_baixas_pesquisa",
+        Tela_Teste.Na_Filial("cheques_baixas_pesquisa",
             "CREATE TABLE SEL_FINANCEIRO_CHEQUES_RECEBIDOS (CD_LANCAMENTO INT, CD_CLIENTE INT, CD_EMPRESA INT, CD_FILIAL INT, DS_CLIENTE VARCHAR(40), " &
                 "DT_EMISSAO TIMESTAMP, DT_BOMPARA TIMESTAMP, NR_DOCUMENTO INT, CD_CONTA_CORRENTE INT, DS_CONTA_CORRENTE VARCHAR(40), " &
                 "VL_CHEQUE NUMERIC(14,2), DS_OBS VARCHAR(40), X_BAIXADO INT); " &
@@ -56,7 +56,7 @@ Public Class Financeiro_Cheques_Recebidos_Baixas_Tests
     <Fact>
     Public Sub Conta_de_outra_empresa_exibida_em_todas_filiais_e_recusada()
         Dim Recusadas As New List(Of Boolean)
-        Dim Mensagens = Tela_Teste.Na_Filial("i107_cheques_baixas_conta_empresa",
+        Dim Mensagens = Tela_Teste.Na_Filial("cheques_baixas_conta_empresa",
             "CREATE TABLE SEL_FINANCEIRO_CONTA_CORRENTE (CD_CONTA_CORRENTE INT, DS_CONTA_CORRENTE VARCHAR(40), CD_CONTA_CTB INT, DS_CONTA VARCHAR(40), " &
                 "X_ATIVO INT, CD_FILIAL INT, CD_EMPRESA INT, X_EXIBIR_TODAS_FILIAIS INT); " &
             "INSERT INTO SEL_FINANCEIRO_CONTA_CORRENTE VALUES (8, 'CAIXA MATRIZ', 101, 'CAIXA', 1, 5, 1, 1), (9, 'CAIXA OUTRA EMPRESA', 201, 'CAIXA', 1, 5, 2, 1)",

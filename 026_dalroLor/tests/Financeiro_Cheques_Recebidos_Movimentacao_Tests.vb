@@ -14,7 +14,7 @@ Public Class Financeiro_Cheques_Recebidos_Movimentacao_Tests
     <Fact>
     Public Sub Conta_de_outra_empresa_exibida_em_todas_filiais_e_recusada()
         Dim Recusadas As New List(Of Boolean)
-        Dim Mensagens = Tela_Teste.Na_Filial("i107_cheques_movimentacao_conta_empresa",
+        Dim Mensagens = Tela_Teste.Na_Filial("cheques_movimentacao_conta_empresa",
             "CREATE TABLE SEL_FINANCEIRO_CONTA_CORRENTE (CD_CONTA_CORRENTE INT, DS_CONTA_CORRENTE VARCHAR(40), CD_CONTA_CTB INT, DS_CONTA VARCHAR(40), " &
                 "X_ATIVO INT, CD_FILIAL INT, CD_EMPRESA INT, X_EXIBIR_TODAS_FILIAIS INT); " &
             "INSERT INTO SEL_FINANCEIRO_CONTA_CORRENTE VALUES (8, 'CAIXA MATRIZ', 101, 'CAIXA', 1, 5, 1, 1), (9, 'CAIXA OUTRA EMPRESA', 201, 'CAIXA', 1, 5, 2, 1)",

@@ -13,7 +13,7 @@ Public Class Financeiro_Conciliacao_Extrato_Manual_Tests
     <Fact>
     Public Sub Filial_da_empresa_digitada_e_conta_de_outra_empresa()
         Dim Filial_Segurou As Boolean = True, Conta_Segurou As Boolean = False
-        Tela_Teste.Na_Filial("i107_extrato_manual",
+        Tela_Teste.Na_Filial("extrato_manual",
             "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_EMPRESA INT, CD_FILIAL INT, DS_FILIAL VARCHAR(60)); " &
             "INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 'MATRIZ'), (2, 3, 'LOJA TRES'); " &
             "CREATE TABLE SEL_FINANCEIRO_CONTA_CORRENTE (CD_CONTA_CORRENTE INT, CD_EMPRESA INT, CD_FILIAL INT, X_ATIVO INT, " &

@@ -13,7 +13,7 @@ Public Class Financeiro_Conciliacao_Tests
     <Fact>
     Public Sub Filial_da_empresa_digitada_e_aceita()
         Dim Segurou As Boolean = True, Descricao As String = Nothing
-        Tela_Teste.Na_Filial("i107_conciliacao_filial",
+        Tela_Teste.Na_Filial("conciliacao_filial",
             "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_EMPRESA INT, CD_FILIAL INT, DS_FILIAL VARCHAR(60)); " &
             "INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 'MATRIZ'), (2, 3, 'LOJA TRES')",
             AddressOf Tela_Teste.Sem_Dialeto,
@@ -35,7 +35,7 @@ Public Class Financeiro_Conciliacao_Tests
     <Fact>
     Public Sub Conta_de_todas_as_filiais_de_outra_empresa_e_recusada()
         Dim Segurou As Boolean = False
-        Tela_Teste.Na_Filial("i107_conciliacao_conta",
+        Tela_Teste.Na_Filial("conciliacao_conta",
             "CREATE TABLE SEL_FINANCEIRO_CONTA_CORRENTE (CD_CONTA_CORRENTE INT, CD_EMPRESA INT, CD_FILIAL INT, X_ATIVO INT, " &
             "X_EXIBIR_TODAS_FILIAIS INT, DS_CONTA_CORRENTE VARCHAR(60), CD_CONTA_CTB INT, DS_CONTA VARCHAR(60)); " &
             "INSERT INTO SEL_FINANCEIRO_CONTA_CORRENTE VALUES (9, 2, 5, 1, 1, 'BANCO DA EMPRESA 2', 1, 'BANCOS')",

@@ -13,7 +13,7 @@ Public Class Financeiro_DDA_Arquivo_Remessa_Tests
     <Fact>
     Public Sub Linhas_digitaveis_invalidas_sao_todas_apontadas()
         Dim Mensagem As String = Nothing
-        Tela_Teste.Na_Filial("i107_dda_remessa_linhas",
+        Tela_Teste.Na_Filial("dda_remessa_linhas",
             "CREATE TABLE TMP_FINANCEIRO_DDA_REMESSA (CD_USUARIO INT, X_GEROU_DDA INT, CD_LANCAMENTO INT, NR_PARCELA INT, " &
             "DS_CODIGO_BARRA VARCHAR(60), DS_LINHA_DIGITAVEL VARCHAR(60), DS_FORMA_PAGAMENTO_DDA VARCHAR(2)); " &
             "INSERT INTO TMP_FINANCEIRO_DDA_REMESSA VALUES (1, 1, 700, 1, NULL, '123', NULL), (1, 1, 701, 1, NULL, '456', '31')",

@@ -13,7 +13,7 @@ Public Class Financeiro_DDA_Arquivo_Retorno_Tests
     <Fact>
     Public Sub Estornar_titulo_tira_a_linha_do_retorno()
         Dim Retorno As String() = Nothing, Baixas As String() = Nothing, Linhas As Integer = -1
-        Tela_Teste.Na_Filial("i107_dda_retorno_estorno",
+        Tela_Teste.Na_Filial("dda_retorno_estorno",
             "CREATE TABLE TMP_FINANCEIRO_DDA_RETORNO (CD_RETORNO INT, CD_USUARIO INT, NR_CPFCNPJ_FAVORECIDO VARCHAR(20), DS_NOME_FAVORECIDO VARCHAR(60), " &
             "DS_IDENTIFICACAO_OCORRENCIA VARCHAR(60), DT_VENCIMENTO TIMESTAMP, DT_CREDITO TIMESTAMP, NR_DOCUMENTO VARCHAR(20), NR_NOSSO_NUMERO VARCHAR(20), " &
             "VL_TITULO NUMERIC(15,2), VL_PAGO NUMERIC(15,2), VL_SALDO NUMERIC(15,2), CD_LANCAMENTO INT, NR_PARCELA INT, VL_DESCONTO NUMERIC(15,2), " &

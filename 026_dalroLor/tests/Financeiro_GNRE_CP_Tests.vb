@@ -10,7 +10,7 @@ Public Class Financeiro_GNRE_CP_Tests
     <Fact>
     Public Sub Formas_de_pagamento_de_compra_sao_aceitas()
         Dim Aceitas As New List(Of String)
-        Tela_Teste.Na_Filial("i107_gnre_cp_frpagto",
+        Tela_Teste.Na_Filial("gnre_cp_frpagto",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, DS_FORMA_PAGAMENTO VARCHAR(60), X_SOMENTE_VENDA INT, X_SOMENTE_COMPRA INT, X_ATIVO INT); " &
             "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (3, 'BOLETO FORNECEDOR', 0, 1, 1), (4, 'DINHEIRO', 1, 1, 1)",
             AddressOf Tela_Teste.Sem_Dialeto,

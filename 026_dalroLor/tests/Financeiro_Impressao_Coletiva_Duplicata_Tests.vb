@@ -44,7 +44,7 @@ Public Class Financeiro_Impressao_Coletiva_Duplicata_Tests
     ''' <summary>Searched up to 10/12/2026 with no initial date: the titles issued up to then are staged.</summary>
     <Fact>
     Public Sub Data_final_sem_data_inicial_traz_os_titulos_ate_ela()
-        Dim Titulos = Pesquisa("i107_duplicata_data",
+        Dim Titulos = Pesquisa("duplicata_data",
             Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal_Emissao").Text = "10/12/2026")
         Assert.Equal({"1", "2", "3"}, Titulos)
     End Sub
@@ -52,7 +52,7 @@ Public Class Financeiro_Impressao_Coletiva_Duplicata_Tests
     ''' <summary>Branches typed as "1;2": only the titles of branches 1 and 2 are staged.</summary>
     <Fact>
     Public Sub Filiais_separadas_por_ponto_e_virgula_filtram_os_titulos()
-        Dim Titulos = Pesquisa("i107_duplicata_filiais",
+        Dim Titulos = Pesquisa("duplicata_filiais",
             Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_Filial").Text = "1;2")
         Assert.Equal({"1", "2", "4"}, Titulos)
     End Sub

@@ -14,7 +14,7 @@ Public Class Financeiro_Lancamentos_Diarios_Tests
     <Fact>
     Public Sub Conta_corrente_de_outra_empresa_exibida_em_todas_filiais_e_recusada()
         Dim Recusada_Mesma_Empresa As Boolean = True, Recusada_Outra_Empresa As Boolean = False, Descricao As String = ""
-        Dim Mensagens = Tela_Teste.Na_Filial("i107_lancamentos_conta_empresa",
+        Dim Mensagens = Tela_Teste.Na_Filial("lancamentos_conta_empresa",
             "CREATE TABLE SEL_FINANCEIRO_CONTA_CORRENTE (CD_CONTA_CORRENTE INT, DS_CONTA_CORRENTE VARCHAR(40), CD_CONTA_CTB INT, DS_CONTA VARCHAR(40), " &
             "X_ATIVO INT, CD_FILIAL INT, CD_EMPRESA INT, X_EXIBIR_TODAS_FILIAIS INT); " &
             "INSERT INTO SEL_FINANCEIRO_CONTA_CORRENTE VALUES (8, 'CAIXA MATRIZ', 101, 'CAIXA', 1, 5, 1, 1), (9, 'CAIXA OUTRA EMPRESA', 201, 'CAIXA', 1, 5, 2, 1)",
@@ -40,7 +40,7 @@ Public Class Financeiro_Lancamentos_Diarios_Tests
     ''' </summary>
     <Fact>
     Public Sub Salvar_sem_filial_pede_para_corrigir_os_campos()
-        Dim Mensagens = Tela_Teste.Na_Filial("i107_lancamentos_sem_filial", "CREATE TABLE T_VAZIA (C INT)",
+        Dim Mensagens = Tela_Teste.Na_Filial("lancamentos_sem_filial", "CREATE TABLE T_VAZIA (C INT)",
             AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Lancamentos_Diarios)()

@@ -31,7 +31,7 @@ Public Class Financeiro_Manutencao_Tests
     <Fact>
     Public Sub Cheques_emitidos_em_aberto_incluem_os_bons_para_hoje()
         Dim Listados As String() = Nothing
-        Tela_Teste.Na_Filial("i109_manutencao_cheques_hoje",
+        Tela_Teste.Na_Filial("manutencao_cheques_hoje",
             Temporaria &
             "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, X_PESQUISA_TITULOS_CP INT); " &
             "INSERT INTO TBL_USUARIOS VALUES (1, 1); " &
@@ -68,7 +68,7 @@ Public Class Financeiro_Manutencao_Tests
         Dim Baixa As String() = Nothing
         Dim Contabil As String() = Nothing
         Dim Competencia As String() = Nothing
-        Tela_Teste.Na_Filial("i109_manutencao_baixa_data",
+        Tela_Teste.Na_Filial("manutencao_baixa_data",
             Temporaria &
             "CREATE TABLE TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS (CD_LANCAMENTO INT, CD_ID INT, DT_PAGAMENTO TIMESTAMP, CD_USUARIOAT INT); " &
             "INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS VALUES (10, 7, '2024-02-10', 0); " &

@@ -13,7 +13,7 @@ Public Class Financeiro_Moedas_Cotacao_Tests
     <Fact>
     Public Sub Renumera_as_cotacoes_restantes_pela_ordem_dos_itens()
         Dim Itens As String() = Nothing
-        Tela_Teste.Na_Filial("i109_moedas_cotacao_itens",
+        Tela_Teste.Na_Filial("moedas_cotacao_itens",
             "CREATE TABLE TBL_FINANCEIRO_MOEDAS_COTACAO (CD_MOEDA INT, CD_ITEM INT, DT_COTACAO TIMESTAMP, VL_COTACAO NUMERIC(14,5)); " &
             "INSERT INTO TBL_FINANCEIRO_MOEDAS_COTACAO VALUES (5, 3, '2026-03-01', 5.3), (5, 1, '2026-01-01', 5.1)",
             AddressOf Tela_Teste.Sem_Dialeto,

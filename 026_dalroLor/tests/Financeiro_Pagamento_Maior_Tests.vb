@@ -15,7 +15,7 @@ Public Class Financeiro_Pagamento_Maior_Tests
         Dim Recusada As Boolean = True
         Dim Conta As String = Nothing
         Dim Nome As String = Nothing
-        Tela_Teste.Na_Filial("i109_pagamento_maior_contabil",
+        Tela_Teste.Na_Filial("pagamento_maior_contabil",
             "CREATE TABLE TBL_CONTABIL_PLANO_CONTAS (CD_CONTA INT, DS_CONTA VARCHAR(40), CD_EMPRESA INT, X_TIPO INT, X_ATIVO INT); " &
             "INSERT INTO TBL_CONTABIL_PLANO_CONTAS VALUES (101, 'CAIXA GERAL', 1, 0, 1)",
             AddressOf Tela_Teste.Sem_Dialeto,

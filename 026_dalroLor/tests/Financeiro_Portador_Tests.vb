@@ -17,7 +17,7 @@ Public Class Financeiro_Portador_Tests
     <Fact>
     Public Sub Gravar_com_codigo_apagado_altera_o_portador_carregado()
         Dim Portadores As String() = Nothing
-        Tela_Teste.Na_Filial("i109_portador_codigo",
+        Tela_Teste.Na_Filial("portador_codigo",
             "CREATE TABLE TBL_FINANCEIRO_PORTADOR (CD_PORTADOR INT PRIMARY KEY, DS_PORTADOR VARCHAR(40)); " &
             "INSERT INTO TBL_FINANCEIRO_PORTADOR VALUES (5, 'BANCO A')",
             AddressOf Tela_Teste.Sem_Dialeto,

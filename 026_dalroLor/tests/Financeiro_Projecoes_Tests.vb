@@ -19,7 +19,7 @@ Public Class Financeiro_Projecoes_Tests
     <Fact>
     Public Sub Sem_cabecalho_gerado_nenhuma_parcela_vai_ao_titulo_zero()
         Dim Parcelas As String() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i109_projecoes_cp",
+        Dim Mensagens = Tela_Teste.Na_Filial("projecoes_cp",
             Tela_Teste.Tabela_Relatorio("SEL_GERA_TITULOS_APAGAR_FINANCEIRO_PROJECOES", "CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO, DT_LANCAMENTO, DS_OBS, VL_LANCAMENTO, DS_REFERENTE") &
             Tela_Teste.Tabela_Relatorio("TBL_FINANCEIRO_TITULOS_APAGAR", "CD_LANCAMENTO SERIAL, CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO_PROJECAO, CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_LANCAMENTO, DS_OBS, NR_DOCUMENTO, VL_TITULO, DS_ESPECIE, DS_REFERENTE") &
             Tela_Teste.Tabela_Relatorio("TBL_FINANCEIRO_PROJECOES_PARCELAS", "CD_LANCAMENTO, NR_PARCELA, DT_VENCIMENTO, VL_PARCELA") &

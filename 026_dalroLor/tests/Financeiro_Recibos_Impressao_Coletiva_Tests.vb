@@ -14,7 +14,7 @@ Public Class Financeiro_Recibos_Impressao_Coletiva_Tests
     <Fact>
     Public Sub Pesquisa_so_com_a_data_final_lista_os_recibos()
         Dim Linhas As Integer = -1
-        Dim Mostradas = Tela_Teste.Na_Filial("i109_recibos_coletiva",
+        Dim Mostradas = Tela_Teste.Na_Filial("recibos_coletiva",
             Tela_Teste.Tabela_Relatorio("SEL_FINANCEIRO_RECIBO", "CD_RECIBO, CD_USUARIO, CD_FILIAL, DS_FILIAL, CD_ENTIDADE, DS_ENTIDADE, NR_DOCUMENTO, VL_RECIBO, DT_RECIBO") &
             "INSERT INTO SEL_FINANCEIRO_RECIBO VALUES (3, 1, 1, 'MATRIZ', 40, 'CLIENTE', 12, 250, '2026-05-04')",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -65,7 +65,7 @@ Public Class Financeiro_Renegociacao_Tests
     <Fact>
     Public Sub Primeira_renegociacao_grava_juros_e_multa_em_valor()
         Dim Gravados As String() = Nothing
-        Tela_Teste.Na_Filial("i109c_renegociacao", "CREATE TABLE TMP_FINANCEIRO_RENEGOCIACAO (CD_USUARIO INT, X_ATUALIZAR INT, CD_LANCAMENTO INT, NR_PARCELA INT, " &
+        Tela_Teste.Na_Filial("renegociacao", "CREATE TABLE TMP_FINANCEIRO_RENEGOCIACAO (CD_USUARIO INT, X_ATUALIZAR INT, CD_LANCAMENTO INT, NR_PARCELA INT, " &
                   "CD_ID_PARCELA INT, DT_VENCIMENTO TIMESTAMP, VL_PARCELA NUMERIC(12,2), VL_SALDO NUMERIC(12,2), VL_SALDO_JUROS NUMERIC(12,2), " &
                   "VL_DESCONTO NUMERIC(12,2), VL_JUROS_MENSAL NUMERIC(12,2), VL_MULTA_MENSAL NUMERIC(12,2)); " &
                   "INSERT INTO TMP_FINANCEIRO_RENEGOCIACAO VALUES (1, 1, 5, 1, 50, '2026-11-10', 400, 400, 412, 0, 8, 4); " &

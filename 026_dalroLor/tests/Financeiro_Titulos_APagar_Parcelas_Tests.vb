@@ -12,7 +12,7 @@ Public Class Financeiro_Titulos_APagar_Parcelas_Tests
     <Fact>
     Public Sub Renumerar_parcelas_lidas_fora_de_ordem_da_numeros_distintos()
         Dim Numeros As String() = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i109_apagar_parcelas_numero",
+        Dim Mostradas = Tela_Teste.Na_Filial("apagar_parcelas_numero",
             "CREATE TABLE TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS (CD_LANCAMENTO INT, NR_PARCELA INT); " &
             "INSERT INTO TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS VALUES (7, 3), (7, 1)",
             AddressOf Tela_Teste.Sem_Dialeto,
@@ -33,7 +33,7 @@ Public Class Financeiro_Titulos_APagar_Parcelas_Tests
     <Fact>
     Public Sub Grade_seleciona_a_parcela_pelo_numero_com_numeracao_falhada()
         Dim Selecionadas As New List(Of String)
-        Dim Mostradas = Tela_Teste.Na_Filial("i109_apagar_parcelas_grade",
+        Dim Mostradas = Tela_Teste.Na_Filial("apagar_parcelas_grade",
             Tela_Teste.Tabela_Relatorio("SEL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO, NR_PARCELA, DT_VENCIMENTO, VL_PARCELA, DT_ACEITE_BOLETO, DT_CADASTRO, DT_ATUALIZACAO, DS_LOGIN, DS_LOGINAT") &
             "INSERT INTO SEL_FINANCEIRO_TITULOS_APAGAR_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCELA) VALUES (7, 1, 10), (7, 3, 10), (7, 4, 10)",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -13,7 +13,7 @@ Public Class Forma_Pagamento_Tests
     <Fact>
     Public Sub Intervalos_restantes_sao_renumerados_na_ordem_dos_itens()
         Dim Intervalos As String() = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i109_forma_pagamento_dias",
+        Dim Mostradas = Tela_Teste.Na_Filial("forma_pagamento_dias",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS (CD_FORMA_PAGAMENTO INT, CD_ITEM INT, NR_DIAS INT, NR_DIAS_LIMITE INT); " &
             "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS VALUES (5, 4, 120, 0), (5, 1, 30, 0), (5, 3, 90, 0)",
             AddressOf Tela_Teste.Sem_Dialeto,

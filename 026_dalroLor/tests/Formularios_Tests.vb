@@ -19,7 +19,7 @@ Public Class Formularios_Tests
         Dim Codigo As String = Nothing
         Dim Copia = Path.GetTempFileName()
         Try
-            Tela_Teste.Na_Filial("i109e_formularios",
+            Tela_Teste.Na_Filial("formularios",
                 "CREATE TABLE SEL_FORMULARIOS (CD_FORMULARIO INT, CD_USUARIO INT, DS_LOGIN VARCHAR(20), CD_USUARIOAT INT, CD_MODULO INT, " &
                 "DS_MODULO VARCHAR(40), DS_LOGINAT VARCHAR(20), DS_FORMULARIO VARCHAR(60), DS_NOMEFORM VARCHAR(60), DS_ENDERECO_FORMULARIO VARCHAR(60), " &
                 "DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP, DS_NOME_RELATORIO VARCHAR(60), IM_RELATORIO BYTEA, X_STATUS INT, " &

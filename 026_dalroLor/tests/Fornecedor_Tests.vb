@@ -42,7 +42,7 @@ Public Class Fornecedor_Tests
     <InlineData("2.5", "9")>
     Public Sub Fornecedor_sem_RAT_ou_com_transportador_nao_marcado_carrega_os_campos_seguintes(Rat As String, Transportador As String)
         Dim Usuario As String = Nothing
-        Tela_Teste.Na_Filial("i109e_fornecedor_localizar",
+        Tela_Teste.Na_Filial("fornecedor_localizar",
             Fornecedores() &
             "UPDATE SEL_FORNECEDORES SET PR_RAT_FUNRURAL = " & Rat & ", CD_TRANSPORTADOR = " & Transportador & "; " &
             "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), X_TRANSPORTADOR INT); " &
@@ -71,7 +71,7 @@ Public Class Fornecedor_Tests
     <Fact>
     Public Sub Empresa_sem_marca_de_conta_de_adiantamento_ainda_da_a_conta()
         Dim Conta As Object = Nothing
-        Tela_Teste.Na_Filial("i109e_fornecedor_empresa",
+        Tela_Teste.Na_Filial("fornecedor_empresa",
             "CREATE TABLE TBL_EMPRESAS (CD_EMPRESA INT, X_GERAR_CONTA_ADIANTAMENTO_FORNECEDOR_AUTOMATICO INT, " &
             "CD_CONTA_CTB_ADIANTAMENTO_FORNECEDOR_AUTOMATICO INT, CD_CONTA_CTB_ADIANTAMENTO_CLIENTE_AUTOMATICO INT); " &
             "INSERT INTO TBL_EMPRESAS VALUES (1, NULL, 123, NULL)",

@@ -13,7 +13,7 @@ Public Class Funcoes_Desconto_Tests
     <Fact>
     Public Sub Desconto_no_cabecalho_da_ordem_de_servico_zera_o_desconto_de_todos_os_itens()
         Dim Restantes As String() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i91c_zerar_desconto",
+        Dim Mensagens = Tela_Teste.Na_Filial("zerar_desconto",
             "CREATE TABLE TBL_ORDEM_SERVICO_ITENS (CD_ID INT, CD_ORDEM INT, CD_ITEM INT, PR_DESCONTO NUMERIC(10,2), VL_DESCONTO NUMERIC(10,2)); " &
             "INSERT INTO TBL_ORDEM_SERVICO_ITENS VALUES (11, 7, 1, 5, 1.5), (12, 7, 2, 10, 3)",
             AddressOf Tela_Teste.Sem_Dialeto,

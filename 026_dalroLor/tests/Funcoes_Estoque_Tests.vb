@@ -15,7 +15,7 @@ Public Class Funcoes_Estoque_Tests
     Public Sub Falta_no_almoxarifado_mantem_as_faltas_anteriores()
         Dim Materiais As String() = Nothing
         Dim Controle = Variaveis.X_Controle_por_Almoxarifado
-        Tela_Teste.Na_Filial("t91_estoque_almoxarifado",
+        Tela_Teste.Na_Filial("estoque_almoxarifado",
             "CREATE TABLE SEL_MATERIAIS_KARDEX_ESTOQUE_ALMOXARIFADO (CD_ALMOXARIFADO INT, DS_ALMOXARIFADO VARCHAR(40), CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), " &
             "NR_ENTRADA NUMERIC(15,2), NR_SAIDA NUMERIC(15,2), CD_FILIAL INT, CD_EMPRESA INT); " &
             "INSERT INTO SEL_MATERIAIS_KARDEX_ESTOQUE_ALMOXARIFADO VALUES (7, 'CENTRAL', 10, 'PARAFUSO', 2, 0, 1, 1), (7, 'CENTRAL', 20, 'PORCA', 1, 0, 1, 1); " &

@@ -24,7 +24,7 @@ Public Class Funcoes_Grade_Tributaria_Tests
     <Fact>
     Public Sub Produto_sem_aliquota_interna_ainda_tem_a_grade()
         Dim Linhas As Integer = -1
-        Dim Mensagens = Tela_Teste.Na_Filial("g6_grade_tributaria_1",
+        Dim Mensagens = Tela_Teste.Na_Filial("grade_tributaria_1",
             Tabelas &
             "INSERT INTO SEL_MATERIAIS VALUES (7, NULL, 3, NULL); " &
             Tela_Teste.Tabela_Relatorio("SEL_GRADE_TRIBUTARIA_ITENS", "CD_EMPRESA, CD_FILIAL, CD_GRADE, CD_ESTADO, CD_CLASSIFICACAO, CD_TIPODOCUMENTO, DS_UF, " &

@@ -14,7 +14,7 @@ Public Class Funcoes_Tabela_Preco_Tests
     <Fact>
     Public Sub Forma_de_pagamento_sem_carteira_usa_o_preco_da_tabela()
         Dim Preco As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("t91_tabela_preco",
+        Dim Mensagens = Tela_Teste.Na_Filial("tabela_preco",
             "CREATE TABLE SEL_TABELA_PRECOS_ITENS (CD_TABELA_PRECO INT, CD_FILIAL INT, CD_EMPRESA INT, CD_MATERIAL INT, CD_FORMA_PAGAMENTO INT, CD_CARTEIRA INT, CD_MOEDA INT, VL_UNITARIO NUMERIC(15,2)); " &
             "INSERT INTO SEL_TABELA_PRECOS_ITENS VALUES (3, 1, 1, 10, 2, NULL, NULL, 45)",
             AddressOf Tela_Teste.Sem_Dialeto,

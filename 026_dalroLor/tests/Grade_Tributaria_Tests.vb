@@ -17,7 +17,7 @@ Public Class Grade_Tributaria_Tests
     <Fact>
     Public Sub Filial_inexistente_fica_marcada_ate_uma_filial_cadastrada()
         Dim Erro_Inexistente As String = Nothing, Erro_Cadastrada As String = Nothing, Descricao As String = Nothing
-        Tela_Teste.Na_Filial("i109_grade_filial",
+        Tela_Teste.Na_Filial("grade_filial",
             "CREATE TABLE SEL_EMPRESAS_FILIAIS (CD_EMPRESA INT, CD_FILIAL INT, DS_FILIAL VARCHAR(60), DS_UF VARCHAR(2), X_PAF_ECF INT, X_INTEGRACAO_WEBSERVICE INT, " &
             "DS_URL_WEBSERVICE VARCHAR(60), CD_EMPRESA_MIVORIO INT, CD_FILIAL_MIVORIO INT, NR_EAN NUMERIC(14)); " &
             "INSERT INTO SEL_EMPRESAS_FILIAIS (CD_EMPRESA, CD_FILIAL, DS_FILIAL) VALUES (1, 1, 'MATRIZ')", AddressOf Traduzir,
@@ -40,7 +40,7 @@ Public Class Grade_Tributaria_Tests
     <Fact>
     Public Sub Item_com_icms_margem_lucro_apagado_fica_zero()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i109_grade_itens_margem", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("grade_itens_margem", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Grade_Tributaria_Itens)()
                     Dim Campo = Tela_Teste.Achar(Of TextBox)(Tela, "txt_PrICMS_Lucro")

@@ -25,7 +25,7 @@ Public Class Historico_Clientes_Tests
     <Fact>
     Public Sub Contratos_so_com_data_final_sao_listados()
         Dim Linhas As Integer = -1
-        Na_Tela("i109_hist_cli_contratos",
+        Na_Tela("hist_cli_contratos",
             "CREATE TABLE SEL_CONTRATOS_GESTAO (CD_CONTRATO INT, CD_ENTIDADE INT, DT_INICIO TIMESTAMP, DT_FIM TIMESTAMP, DS_ENTIDADE VARCHAR(40), " &
             "DS_SERVICO VARCHAR(40), DS_OBS VARCHAR(40), CD_SERVICO INT, CD_INDICE INT, DS_INDICE VARCHAR(40)); " &
             "INSERT INTO SEL_CONTRATOS_GESTAO (CD_CONTRATO, CD_ENTIDADE, DT_INICIO, DS_ENTIDADE) VALUES (1, 5, '2024-01-10', 'CLIENTE')",
@@ -48,7 +48,7 @@ Public Class Historico_Clientes_Tests
     <Fact>
     Public Sub Eventos_sem_cliente_listam_so_os_tipos_permitidos()
         Dim Eventos As New List(Of String)
-        Na_Tela("i109_hist_cli_eventos",
+        Na_Tela("hist_cli_eventos",
             "CREATE TABLE SEL_USUARIOS_TIPO_EVENTOS (CD_CODUSUARIO INT, CD_TIPO INT); " &
             "INSERT INTO SEL_USUARIOS_TIPO_EVENTOS VALUES (1, 3); " &
             "CREATE TABLE SEL_ENTIDADES_EVENTOS (CD_EVENTO INT, CD_ENTIDADE INT, CD_TIPO_EVENTO INT, DT_EVENTO TIMESTAMP, DS_LOGIN_USUARIO_EVENTO VARCHAR(20), " &

@@ -15,7 +15,7 @@ Public Class Importacao_Financeira_Tests
     ''' </summary>
     <Fact>
     Public Sub Linha_com_erro_seguida_de_linha_valida_nao_finaliza_a_importacao()
-        Dim Arquivo = Path.Combine(Path.GetTempPath(), "i91d_importacao_financeira.txt")
+        Dim Arquivo = Path.Combine(Path.GetTempPath(), "importacao_financeira.txt")
         File.WriteAllLines(Arquivo, {"A|12345678901||||X|1|100|||20240105",
                                      "A|12345678901||||2|1|100|||20240105"})
         Dim Finalizada As Boolean = True
@@ -51,7 +51,7 @@ Public Class Importacao_Financeira_Tests
                 Tela_Teste.Principal_Sem_Login()
                 System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
                 Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
-                Tela_Teste.Em_Esquema("h109h_teste", "CREATE TABLE TBL_VAZIA (A INT)", AddressOf Tela_Teste.Sem_Dialeto,
+                Tela_Teste.Em_Esquema("importacao_financeira_teste", "CREATE TABLE TBL_VAZIA (A INT)", AddressOf Tela_Teste.Sem_Dialeto,
                     Sub()
                         ' The server's date is read on the program's connection entry, whose search path is public.
                         ConexaoBd.CnBanco.Execute("CREATE OR REPLACE FUNCTION public.GETDATE () RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'")

@@ -12,7 +12,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Importar_CTe_Tests
 
-    Private Const Esquema As String = "h71a_teste"
+    Private Const Esquema As String = "importar_cte_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

@@ -107,7 +107,7 @@ Public Class Importar_Cupom_Folha_Tests
         Assert.Equal({"8|0|" & Format(8, "#0.00000"), "8|0|" & Format(8, "#0.00000")}, Passos.ToArray())
     End Sub
 
-    Private Const Esquema As String = "h71b_teste"
+    Private Const Esquema As String = "importar_cupom_folha_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Importar_Lancamentos_Tests
 
-    Private Const Esquema As String = "h71c_teste"
+    Private Const Esquema As String = "importar_lancamentos_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Return Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

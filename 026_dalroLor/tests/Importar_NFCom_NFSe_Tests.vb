@@ -14,7 +14,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Importar_NFCom_NFSe_Tests
 
-    Private Const Esquema As String = "h71d_teste"
+    Private Const Esquema As String = "importar_nfcom_nfse_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Return Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

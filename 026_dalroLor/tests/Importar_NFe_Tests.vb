@@ -12,7 +12,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Importar_NFe_Tests
 
-    Private Const Esquema As String = "h71e_teste"
+    Private Const Esquema As String = "importar_nfe_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
@@ -28,7 +28,7 @@ Public Class Importar_NFe_Tests
     <Fact>
     Public Sub Cadastro_de_produtos_acha_o_nome_com_apostrofo_e_da_a_cada_produto_novo_o_seu_codigo_de_barras()
         Dim Codigos As New List(Of String)
-        Dim Xml As String = Path.Combine(Path.GetTempPath(), "h71e_nfe.xml")
+        Dim Xml As String = Path.Combine(Path.GetTempPath(), "importar_nfe.xml")
         File.WriteAllText(Xml, "<nfeProc><NFe><infNFe><emit><CNPJ>12345678000195</CNPJ><xNome>FORNECEDOR TESTE</xNome>" &
                                "<enderEmit><xLgr>RUA A</xLgr><nro>10</nro><xBairro>CENTRO</xBairro><cMun>4314902</cMun><CEP>90000000</CEP></enderEmit>" &
                                "<IE>123</IE></emit></infNFe></NFe></nfeProc>")
@@ -164,7 +164,7 @@ Public Class Importar_NFe_Tests
     ''' </summary>
     <Fact>
     Public Sub Leitura_do_xml_da_a_cada_item_o_seu_icms_da_uf_de_destino()
-        Dim Xml As String = Path.Combine(Path.GetTempPath(), "h71e_nfe_ufdest.xml")
+        Dim Xml As String = Path.Combine(Path.GetTempPath(), "importar_nfe_ufdest.xml")
         File.WriteAllText(Xml, "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe43270112345678000195550010000000011000000010"">" &
                                "<ide><nNF>1</nNF><serie>1</serie></ide><emit><CNPJ>12345678000195</CNPJ><xNome>FORNECEDOR TESTE</xNome></emit>" &
                                "<dest><CPF>12345678909</CPF><xNome>CONSUMIDOR</xNome></dest>" &

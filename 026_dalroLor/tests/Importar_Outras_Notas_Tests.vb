@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Importar_Outras_Notas_Tests
 
-    Private Const Esquema As String = "h71f_teste"
+    Private Const Esquema As String = "importar_outras_notas_teste"
 
     ''' <summary>
     ''' A note of the company's own branch, imported with its internal codes: product 5 of the XML is registered
@@ -21,7 +21,7 @@ Public Class Importar_Outras_Notas_Tests
     <Fact>
     Public Sub Cadastro_de_produtos_com_codigo_interno_ja_usado_ganha_codigo_novo_e_segue_com_os_demais()
         Dim Produtos As New List(Of String)
-        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "h71f_nfe.xml")
+        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "outras_notas_nfe.xml")
         File.WriteAllText(Arquivo, "<NFe><infNFe><emit><CNPJ>11222333000181</CNPJ><xNome>FILIAL UM</xNome><enderEmit><xLgr>RUA A</xLgr><nro>1</nro>" &
                                    "<xBairro>CENTRO</xBairro><cMun>4314902</cMun><CEP>90000000</CEP></enderEmit><IE>123</IE></emit></infNFe></NFe>")
         Dim Mensagens = Tela_Teste.Executar(

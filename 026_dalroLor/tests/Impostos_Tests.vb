@@ -14,7 +14,7 @@ Imports dalroLor.Imposto.Interface
 ''' </summary>
 Public Class Impostos_Tests
 
-    Private Const Esquema As String = "htax_impostos"
+    Private Const Esquema As String = "impostos"
 
     ''' <summary>A next link that always has a rate of its own, and counts the items handed to it.</summary>
     Private NotInheritable Class Proximo_Com_Taxa

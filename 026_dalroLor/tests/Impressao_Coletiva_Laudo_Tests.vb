@@ -21,9 +21,9 @@ Public Class Impressao_Coletiva_Laudo_Tests
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h71g_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h71g_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h71g_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS impressao_coletiva_laudo_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA impressao_coletiva_laudo_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO impressao_coletiva_laudo_teste")
                     ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), X_VENDEDOR INT, DS_FILIAIS_ACESSO VARCHAR(60), DS_FILIAL_ENTIDADE VARCHAR(60))")
                     ' Seller 7 works in branches 12 and 20 only; 8 and 9 work in branch 2 among others.
                     ConexaoBd.CnBanco.Execute("INSERT INTO TBL_ENTIDADES VALUES (7, 'VENDEDOR DAS FILIAIS 12 E 20', 1, '12;20', NULL), " &
@@ -43,7 +43,7 @@ Public Class Impressao_Coletiva_Laudo_Tests
                     End Using
                 Finally
                     Variaveis.Codigo_Filial = Filial_Anterior
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h71g_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS impressao_coletiva_laudo_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                     Tela_Teste.Definir_Principal(Nothing)
                 End Try
@@ -64,9 +64,9 @@ Public Class Impressao_Coletiva_Laudo_Tests
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
                 Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h71g_teste CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h71g_teste")
-                    ConexaoBd.CnBanco.Execute("SET search_path TO h71g_teste")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS impressao_coletiva_laudo_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA impressao_coletiva_laudo_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO impressao_coletiva_laudo_teste")
                     ' Item 3 of lot 5 was deleted; the table gives its rows back as they were written, not by item.
                     ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS (CD_LOTE INT, CD_ITEM INT, DS_RESULTADO VARCHAR(20))")
                     ConexaoBd.CnBanco.Execute("INSERT INTO SEL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS VALUES (5, 4, 'UMIDADE'), (5, 1, 'PH'), (6, 1, 'CINZAS'), (5, 2, 'DENSIDADE')")
@@ -84,7 +84,7 @@ Public Class Impressao_Coletiva_Laudo_Tests
                     Loop
                     Rs.Close()
                 Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h71g_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS impressao_coletiva_laudo_teste CASCADE")
                     ConexaoBd.CnBanco.Close()
                     Tela_Teste.Definir_Principal(Nothing)
                 End Try

@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Integracao_Mivorio_Tributario_Tests
 
-    Private Const Esquema As String = "h71h_teste"
+    Private Const Esquema As String = "integracao_mivorio_tributario_teste"
 
     Private Shared Sub Executar_Opcoes(Tela As Form, ParamArray Opcoes As Integer())
         Dim Lista = Achar(Of CheckedListBox)(Tela, "ckd_Opcoes")

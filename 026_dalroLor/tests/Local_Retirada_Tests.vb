@@ -13,7 +13,7 @@ Public Class Local_Retirada_Tests
     <Fact>
     Public Sub Codigo_que_nao_e_numero_e_marcado_como_inexistente()
         Dim Texto As String = Nothing, Erro As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i91d_local_retirada", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mensagens = Tela_Teste.Na_Filial("local_retirada", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Dim Caixa As New TextBox With {.Text = "1A"}
                 Dim Rotulo As New Label With {.Text = "DEPÓSITO CENTRAL"}

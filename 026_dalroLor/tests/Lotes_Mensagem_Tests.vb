@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Lotes_Mensagem_Tests
 
-    Private Const Esquema As String = "h73g1_lotes"
+    Private Const Esquema As String = "lotes"
 
     ''' <summary>Lot 3, its quantity of product 20, and the table and view of its invoice items.</summary>
     Private Const Lote_E_Itens As String =

@@ -15,7 +15,7 @@ Public Class Manutencao_Contratos_Tests
     Public Sub Log_do_valor_fixo_guarda_o_novo_como_atual()
         Dim Linhas As String() = Nothing
         Dim Log_Anterior = ConexaoBd.CnBanco_Log
-        Dim Mensagens = Tela_Teste.Na_Filial("g6_manutencao_contratos_1",
+        Dim Mensagens = Tela_Teste.Na_Filial("manutencao_contratos_1",
             "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
             "CREATE TABLE TBL_CONTRATOS_GESTAO_VALORES_FIXOS (CD_CONTRATO INT, CD_SERVICO INT, VL_VALOR NUMERIC(15,2), CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP, DT_REAJUSTE_VALOR TIMESTAMP); " &
             "INSERT INTO TBL_CONTRATOS_GESTAO_VALORES_FIXOS (CD_CONTRATO, CD_SERVICO, VL_VALOR) VALUES (7, 4, 100); " &

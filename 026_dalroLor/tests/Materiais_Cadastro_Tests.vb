@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Cadastro_Tests
 
-    Private Const Esquema As String = "h73g2_teste"
+    Private Const Esquema As String = "materiais_cadastro_teste"
 
     ''' <summary>
     ''' A new product's screen holds the proposed code 7, which another user has saved meanwhile; deleting the unsaved

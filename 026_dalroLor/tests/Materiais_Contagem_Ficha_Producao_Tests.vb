@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Contagem_Ficha_Producao_Tests
 
-    Private Const Esquema As String = "h73g5_teste"
+    Private Const Esquema As String = "materiais_contagem_ficha_producao_teste"
 
     ''' <summary>
     ''' Count 7 holds items 1 and 2 when a collector file is imported whose line has no valid quantity: the import
@@ -17,7 +17,7 @@ Public Class Materiais_Contagem_Ficha_Producao_Tests
     ''' </summary>
     <Fact>
     Public Sub Importacao_do_coletor_que_falha_mantem_os_itens_ja_contados()
-        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "h73g5_coletor.txt")
+        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "contagem_coletor.txt")
         File.WriteAllText(Arquivo, "100,DOZE" & vbCrLf)
         Dim Itens As String = ""
         Tela_Teste.Executar(
@@ -41,7 +41,7 @@ Public Class Materiais_Contagem_Ficha_Producao_Tests
     ''' </summary>
     <Fact>
     Public Sub Importacao_do_coletor_grava_o_estoque_de_cada_produto()
-        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "h73g5_coletor_estoque.txt")
+        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "contagem_coletor_estoque.txt")
         File.WriteAllText(Arquivo, "100,5" & vbCrLf & "200,3" & vbCrLf)
         Dim Itens As String = ""
         Tela_Teste.Executar(

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Estoque_Tests
 
-    Private Const Esquema As String = "h73g4_teste"
+    Private Const Esquema As String = "materiais_estoque_teste"
 
     ''' <summary>
     ''' Runs Pesquisar of the minimum stock per branch over sales and requisitions of material 7 (branch 1 sells 6,

@@ -12,7 +12,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Etiquetas_Agrotoxicos_Tests
 
-    Private Const Esquema As String = "h73g3_teste"
+    Private Const Esquema As String = "materiais_etiquetas_agrotoxicos_teste"
 
     ''' <summary>Runs Acao on the test's own schema, made of the tables Tabelas creates, and drops it afterwards.</summary>
     Private Shared Sub No_Banco(Tabelas As String, Acao As Action)
@@ -123,7 +123,7 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
     <Fact>
     Public Sub Importacao_do_coletor_nao_mexe_nas_etiquetas_de_outro_usuario()
         Dim Linhas As New List(Of String)
-        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "h73g3_coletor.txt")
+        Dim Arquivo As String = Path.Combine(Path.GetTempPath(), "etiquetas_coletor.txt")
         File.WriteAllText(Arquivo, "789,3" & vbCrLf)
         Try
             No_Banco(Etiquetas & "; INSERT INTO TMP_MATERIAIS_ETIQUETAS (CD_MATERIAL, CD_USUARIO, CD_CODBARRA, NR_QUANTIDADE) VALUES (5, 2, '789', 5)",

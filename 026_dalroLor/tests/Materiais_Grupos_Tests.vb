@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Grupos_Tests
 
-    Private Const Esquema As String = "h73g7_teste"
+    Private Const Esquema As String = "materiais_grupos_teste"
 
     Private Sub Abrir_Banco(Tabelas As String)
         ConexaoBd.CnBanco = New ADODB.Connection

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Promocao_Manutencao_Tests
 
-    Private Const Esquema As String = "h73g6_teste"
+    Private Const Esquema As String = "materiais_promocao_manutencao_teste"
 
     Private Shared Sub Abrir_Banco()
         Tela_Teste.Principal_Sem_Login()
@@ -91,7 +91,7 @@ Public Class Materiais_Promocao_Manutencao_Tests
     ''' </summary>
     <Fact>
     Public Sub Lista_valtra_que_nao_converte_nao_e_dada_como_importada()
-        Dim Arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), "h73g6_valtra.txt")
+        Dim Arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), "promocao_valtra.txt")
         IO.File.WriteAllText(Arquivo, "?AGCONET" & vbCrLf)
         Dim Mensagens = Tela_Teste.Executar(
             Sub()
@@ -145,7 +145,7 @@ Public Class Materiais_Promocao_Manutencao_Tests
     <Fact>
     Public Sub Importacao_da_tabela_de_preco_so_com_codigo_final_pega_os_produtos_ate_ele()
         Dim Importados As String() = Nothing
-        Dim Arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), "h73g6_precos.txt")
+        Dim Arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), "promocao_precos.txt")
         IO.File.WriteAllText(Arquivo, "0000000000123".PadRight(70) & "000000001250" & vbCrLf)
         Tela_Teste.Executar(
             Sub()

@@ -14,7 +14,7 @@ Public Class Materiais_SubGrupo_Tests
     <Fact>
     Public Sub Abrir_a_tela_prepara_o_recordset_do_subgrupo()
         Dim Subgrupo As ADODB.Recordset = Nothing
-        Tela_Teste.Na_Filial("i91a_subgrupo_abrir", "CREATE TABLE SEM_SUBGRUPO (CD_SUBGRUPO INT)", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("subgrupo_abrir", "CREATE TABLE SEM_SUBGRUPO (CD_SUBGRUPO INT)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela As New frm_Materiais_SubGrupo
                     Levantar(Tela, "OnLoad", EventArgs.Empty)

@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Materiais_Tabelas_Fiscais_Tests
 
-    Private Const Esquema As String = "h73g8_teste"
+    Private Const Esquema As String = "materiais_tabelas_fiscais_teste"
 
     ''' <summary>Opens the test database on a fresh schema of this test, its tables made by Tabelas.</summary>
     Private Shared Sub Abrir_Banco(ParamArray Tabelas As String())

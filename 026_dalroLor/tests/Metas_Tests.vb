@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Metas_Tests
 
-    Private Const Esquema As String = "h73g9_teste"
+    Private Const Esquema As String = "metas_teste"
 
     ''' <summary>
     ''' A user who may add and change but not delete, in edit mode (its edit button off), clicks Remover on a row of
@@ -98,7 +98,7 @@ Public Class Metas_Tests
     <Fact>
     Public Sub Meta_de_outra_filial_ja_existente_e_recusada()
         Dim Metas As String() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("g7_metas_filial", "CREATE TABLE TBL_ENTIDADES_METAS (CD_META SERIAL, CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), " &
+        Dim Mensagens = Tela_Teste.Na_Filial("metas_filial", "CREATE TABLE TBL_ENTIDADES_METAS (CD_META SERIAL, CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), " &
                                                              "NR_ANO INT, CD_USUARIO INT, CD_USUARIOAT INT, CD_MATERIAL INT, DS_MATERIAL VARCHAR(60), CD_SUBGRUPO INT, DS_SUBGRUPO VARCHAR(60)); " &
                                                              "INSERT INTO TBL_ENTIDADES_METAS (CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, NR_ANO) VALUES (1, 2, 7, 2027)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()

@@ -33,7 +33,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Faturamento_numera_as_duplicatas_da_cobranca_em_sequencia()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_faturamento_duplicatas",
+        Tela_Teste.Na_Filial("faturamento_duplicatas",
             "CREATE TABLE Empresa (Codigo INT, Importa_Lancamento_Fiscal_Saida BOOLEAN, Importa_Parceiro_Endereco BOOLEAN, Importa_Faturas BOOLEAN, Importa_Cobrancas BOOLEAN," &
             " Importa_Itens_NFe BOOLEAN, Importa_Servicos BOOLEAN, Importa_Complementos BOOLEAN, Importa_Codigo_Barras BOOLEAN, Importa_Transportadora BOOLEAN);" &
             "INSERT INTO Empresa VALUES (1, FALSE, FALSE, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
@@ -57,7 +57,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Faturamento_envia_o_desconto_do_item_vendido_abaixo_do_valor()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_faturamento_desconto",
+        Tela_Teste.Na_Filial("faturamento_desconto",
             "CREATE TABLE Empresa (Codigo INT, Importa_Lancamento_Fiscal_Saida BOOLEAN, Importa_Parceiro_Endereco BOOLEAN, Importa_Faturas BOOLEAN, Importa_Cobrancas BOOLEAN," &
             " Importa_Itens_NFe BOOLEAN, Importa_Servicos BOOLEAN, Importa_Complementos BOOLEAN, Importa_Codigo_Barras BOOLEAN, Importa_Transportadora BOOLEAN);" &
             "INSERT INTO Empresa VALUES (1, FALSE, FALSE, FALSE, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE);" &
@@ -88,7 +88,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     ''' </summary>
     <Fact>
     Public Sub Outras_saidas_sem_dados_da_empresa_deixam_a_proxima_exportacao_abrir_o_arquivo()
-        Dim Mensagens = Tela_Teste.Na_Filial("i91e_vendas_sem_empresa", Empresa_Sem_Secoes, AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mensagens = Tela_Teste.Na_Filial("vendas_sem_empresa", Empresa_Sem_Secoes, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Dim Exportacao As New Mivorio_Tributario
                 Exportacao.LctoFisSai_Outras_Notas_Saidas(10, True)
@@ -104,7 +104,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Outras_saidas_com_dados_da_nota_gravam_a_nota_no_arquivo()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_vendas_nota", Empresa_Sem_Secoes &
+        Tela_Teste.Na_Filial("vendas_nota", Empresa_Sem_Secoes &
             "INSERT INTO CADEMP VALUES (1, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
             "CREATE TABLE NFISCAL (Cd_Lancamento INT, Nr_Nota_Fiscal INT, Nr_Sequencia INT, Cd_Modelo_Nota VARCHAR(2), Nr_Documento INT, NM_Empresa VARCHAR(40)," &
             " Data_Emissao VARCHAR(10), Cd_Operacao_Fiscal VARCHAR(5), Es_Nota_Fiscal VARCHAR(1), X_Nr_Finalidade_NfE INT, Dt_Contabilidade VARCHAR(10), X_ECF VARCHAR(5)," &
@@ -125,7 +125,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Outras_saidas_sem_nota_referenciada_nao_gravam_nota_referenciada()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_vendas_referenciada", Empresa_Sem_Secoes &
+        Tela_Teste.Na_Filial("vendas_referenciada", Empresa_Sem_Secoes &
             "INSERT INTO CADEMP VALUES (1, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
             "CREATE TABLE NFISCAL_REFERENCIADA (Cd_Lancamento INT, Chave_Nfe_Referenciada VARCHAR(44), Cd_Lancamento_Referenciado INT)",
             AddressOf Tela_Teste.Sem_Dialeto,
@@ -143,7 +143,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Inventario_da_empresa_e_filial_grava_o_estoque_do_material()
         Dim Texto As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i91e_inventario",
+        Dim Mensagens = Tela_Teste.Na_Filial("inventario",
             "CREATE TABLE Business_View_WS_Mivorio_Inventario (CodMaterial INT, Cod_Empresa INT, Cod_Filial VARCHAR(5), QtdEstoque NUMERIC(12,2), Vlr_Contabil NUMERIC(12,2));" &
             "INSERT INTO Business_View_WS_Mivorio_Inventario VALUES (7, 1, '1', 12.5, 30)",
             AddressOf Tela_Teste.Sem_Dialeto,
@@ -163,7 +163,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     Public Sub Transferencias_gravam_o_valor_em_moeda_estrangeira_com_decimais()
         Dim Texto As String = Nothing
         Directory.CreateDirectory(Path.Combine(Pasta(), "arqxml"))
-        Tela_Teste.Na_Filial("i91e_transferencias",
+        Tela_Teste.Na_Filial("exportacao_transferencias",
             "CREATE TABLE CTA_LANCAMENTO_DIARIO_XML (Cd_Lancamento_Diario INT, St_Erro VARCHAR(20), Ds_Complemento VARCHAR(40), Dt_Lancamento VARCHAR(10), Cd_Plano_Conta INT," &
             " Cd_Documento VARCHAR(10), Cd_Conta_Debito INT, Cd_Conta_Credito INT, Vl_Lancamento NUMERIC(12,2), Cd_Centro_Custo INT, Vl_Moeda_Estrangeira NUMERIC(12,2));" &
             "INSERT INTO CTA_LANCAMENTO_DIARIO_XML VALUES (5, 'N', 'TRANSFERENCIA', '2026-12-01', 1, NULL, 10, 20, 100, 3, 1.5)",
@@ -182,7 +182,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Lancamentos_diarios_gravam_o_tipo_e_o_historico_de_cada_lancamento()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_lancamentos_diarios",
+        Tela_Teste.Na_Filial("lancamentos_diarios",
             "CREATE TABLE lcto_ctb (codigo_lancamento_lctobanco INT, Tipo_Lancamento INT, Historico VARCHAR(40), Data_Lancamento VARCHAR(10), Grupo_Movimento INT, Complemento VARCHAR(10)," &
             " Conta_Debito INT, Conta_Credito INT, Numero_Nota INT, Complemento_Historico VARCHAR(40), Valor_Lancamento NUMERIC(12,2));" &
             "INSERT INTO lcto_ctb VALUES (5, 2, 'TARIFA', '2026-12-01', 8, '', 10, 20, 1, '', 10), (5, 1, 'AJUSTE', '2026-12-01', 8, '', 10, 20, 2, '', 20)",
@@ -203,7 +203,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     <Fact>
     Public Sub Conta_contabil_do_cliente_e_achada_pelo_codigo_da_conta()
         Dim Texto As String = Nothing
-        Tela_Teste.Na_Filial("i91e_pessoa_conta",
+        Tela_Teste.Na_Filial("pessoa_conta",
             "CREATE TABLE clientes_fornecedores (codigo INT, nome VARCHAR(40));" &
             "INSERT INTO clientes_fornecedores VALUES (3, 'MERCADO CENTRAL');" &
             "CREATE TABLE assoc_clientes (codigo_cliente INT, cod_contacontabil_plano_contas INT);" &

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Modulos_Tests
 
-    Private Const Esquema As String = "t33_modulos"
+    Private Const Esquema As String = "modulos"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

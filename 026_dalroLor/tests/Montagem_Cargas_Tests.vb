@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Montagem_Cargas_Tests
 
-    Private Const Esquema As String = "h75g1_teste"
+    Private Const Esquema As String = "montagem_cargas_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Sub Com_Banco(Tabelas As String, Acao As Action)

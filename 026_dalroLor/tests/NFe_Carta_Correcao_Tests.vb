@@ -25,7 +25,7 @@ Public Class NFe_Carta_Correcao_Tests
         Tela_Teste.Executar(
             Sub()
                 Tela_Teste.Principal_Sem_Login()
-                Tela_Teste.Em_Esquema("h93g7_teste",
+                Tela_Teste.Em_Esquema("nfe_carta_correcao_teste",
                     "CREATE TABLE SEL_NFE_FATURAMENTO_CARTA_CARRECAO (CD_LANCAMENTO INT, CD_ITEM INT, NR_CPFCNPJ_FILIAL VARCHAR(20), " &
                     "NR_CHAVE_NFE VARCHAR(44), DT_CORRECAO TIMESTAMP, HR_CORRECAO TIMESTAMP, DS_CORRECAO VARCHAR(255)); " &
                     "INSERT INTO SEL_NFE_FATURAMENTO_CARTA_CARRECAO VALUES (31, 2, '12.345.678/0001-99', '" & Chave & "', " &

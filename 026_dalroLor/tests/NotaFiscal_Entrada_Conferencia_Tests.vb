@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class NotaFiscal_Entrada_Conferencia_Tests
 
-    Private Const Esquema As String = "h75g5_teste"
+    Private Const Esquema As String = "notafiscal_entrada_conferencia_teste"
 
     ''' <summary>
     ''' A filled check or check item saved while its table can't be opened: the save's error handler takes the failure,

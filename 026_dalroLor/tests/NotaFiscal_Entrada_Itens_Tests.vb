@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class NotaFiscal_Entrada_Itens_Tests
 
-    Private Const Esquema As String = "h75g6_teste"
+    Private Const Esquema As String = "notafiscal_entrada_itens_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' </summary>
 Public Class NotaFiscal_Entrada_Lancamento_Tests
 
-    Private Const Esquema As String = "h75g4_teste"
+    Private Const Esquema As String = "notafiscal_entrada_lancamento_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

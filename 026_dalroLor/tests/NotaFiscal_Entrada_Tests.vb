@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class NotaFiscal_Entrada_Tests
 
-    Private Const Esquema As String = "h75g3_teste"
+    Private Const Esquema As String = "notafiscal_entrada_teste"
 
     ''' <summary>Runs Acao on a new inbound invoice screen, on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Na_Tela(Tabelas As String, Acao As Action(Of frm_NotaFiscal_Entrada)) As List(Of String)

@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Notas_Faturamento_Emissao_Tests
 
-    Private Const Esquema As String = "h75g8_teste"
+    Private Const Esquema As String = "notas_faturamento_emissao_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

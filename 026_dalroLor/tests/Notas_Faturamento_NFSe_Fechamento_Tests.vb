@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Notas_Faturamento_NFSe_Fechamento_Tests
 
-    Private Const Esquema As String = "i77g4_teste"
+    Private Const Esquema As String = "notas_faturamento_nfse_fechamento_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which is dropped after.</summary>
     Private Shared Function Com_Banco(Acao As Action) As List(Of String)

@@ -14,7 +14,7 @@ Public Class Notas_Faturamento_Servicos_Comissao_Tests
     <Fact>
     Public Sub Excluir_comissao_renumera_so_o_item_de_servico_atual()
         Dim Itens As String() = Nothing
-        Tela_Teste.Na_Filial("i91a_comissao_renumerar",
+        Tela_Teste.Na_Filial("comissao_renumerar",
             "CREATE TABLE TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES (CD_LANCAMENTO INT, CD_ITEM_VENDA INT, CD_ITEM INT); " &
             "INSERT INTO TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES VALUES (1, 1, 1), (1, 1, 3), (1, 2, 1), (1, 2, 2)",
             AddressOf Tela_Teste.Sem_Dialeto,

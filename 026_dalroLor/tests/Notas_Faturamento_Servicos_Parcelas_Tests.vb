@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Notas_Faturamento_Servicos_Parcelas_Tests
 
-    Private Const Esquema As String = "i77g5_teste"
+    Private Const Esquema As String = "notas_faturamento_servicos_parcelas_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

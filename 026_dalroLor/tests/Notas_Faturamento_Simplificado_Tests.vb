@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Notas_Faturamento_Simplificado_Tests
 
-    Private Const Esquema As String = "i77g6_teste"
+    Private Const Esquema As String = "notas_faturamento_simplificado_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

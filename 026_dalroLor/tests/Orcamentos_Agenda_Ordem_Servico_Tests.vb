@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Agenda_Ordem_Servico_Tests
 
-    Private Const Esquema As String = "i79g2_teste"
+    Private Const Esquema As String = "orcamentos_agenda_ordem_servico_teste"
 
     ''' <summary>SQL Server's dialect as this screen writes it, for PostgreSQL.</summary>
     Private Shared Function Traducao(Sql As String) As String

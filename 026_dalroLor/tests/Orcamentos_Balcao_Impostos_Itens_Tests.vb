@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Balcao_Impostos_Itens_Tests
 
-    Private Const Esquema As String = "i79g3_teste"
+    Private Const Esquema As String = "orcamentos_balcao_impostos_itens_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Balcao_Ordem_Compra_Cancelamento_Tests
 
-    Private Const Esquema As String = "i79g5_teste"
+    Private Const Esquema As String = "orcamentos_balcao_ordem_compra_cancelamento_teste"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

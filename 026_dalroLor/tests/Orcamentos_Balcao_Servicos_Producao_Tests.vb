@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Balcao_Servicos_Producao_Tests
 
-    Private Const Esquema As String = "i79g4_teste"
+    Private Const Esquema As String = "orcamentos_balcao_servicos_producao_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)

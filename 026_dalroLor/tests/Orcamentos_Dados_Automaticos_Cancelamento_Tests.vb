@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
 
-    Private Const Esquema As String = "i79g6_teste"
+    Private Const Esquema As String = "orcamentos_dados_automaticos_cancelamento_teste"
 
     ''' <summary>The tables the two cancel routines read and clear for sales invoice 50, empty.</summary>
     Private Const Tabelas As String =

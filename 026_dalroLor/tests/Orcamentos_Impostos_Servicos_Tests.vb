@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Impostos_Servicos_Tests
 
-    Private Const Esquema As String = "i79g1_teste"
+    Private Const Esquema As String = "orcamentos_impostos_servicos_teste"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Replace(Tela_Teste.Sem_Dialeto(Sql), "@@IDENTITY", "lastval()")

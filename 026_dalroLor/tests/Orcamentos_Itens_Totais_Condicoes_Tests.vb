@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Orcamentos_Itens_Totais_Condicoes_Tests
 
-    Private Const Esquema As String = "i79g7_teste"
+    Private Const Esquema As String = "orcamentos_itens_totais_condicoes_teste"
 
     ''' <summary>The quote's items as the view SEL_ORCAMENTOS_ITENS gives them to the screen.</summary>
     Private Const Itens As String =

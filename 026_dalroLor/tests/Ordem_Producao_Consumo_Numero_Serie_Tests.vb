@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Producao_Consumo_Numero_Serie_Tests
 
-    Private Const Esquema As String = "i81_producao_1"
+    Private Const Esquema As String = "producao_1"
 
     Private Shared Sub Chamar(Tela As Form, Metodo As String)
         Tela.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)

@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Producao_Controle_Lotes_Tests
 
-    Private Const Esquema As String = "i81_producao_2"
+    Private Const Esquema As String = "producao_2"
 
     Private Shared Sub Definir(Tela As Form, Campo As String, Valor As Object)
         GetType(frm_Ordem_Producao_Controle_Lotes).GetField(Campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)

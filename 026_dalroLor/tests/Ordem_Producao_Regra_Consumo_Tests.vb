@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Producao_Regra_Consumo_Tests
 
-    Private Const Esquema As String = "i79g9_teste"
+    Private Const Esquema As String = "ordem_producao_regra_consumo_teste"
 
     ''' <summary>
     ''' Product 7 is 3 wide and its sheet's rule is "@NR_LARGURA_PRODUTO * 2"; no consumption table has items. The rule

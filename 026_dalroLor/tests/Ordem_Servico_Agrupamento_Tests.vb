@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Servico_Agrupamento_Tests
 
-    Private Const Esquema As String = "i81_osmisc_2"
+    Private Const Esquema As String = "osmisc_2"
 
     Private Shared Sub Chamar(Tela As frm_Ordem_Servico_Agrupamento, Metodo As String, ParamArray Argumentos As Object())
         GetType(frm_Ordem_Servico_Agrupamento).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(Tela, Argumentos)

@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Servico_Impostos_Tests
 
-    Private Const Esquema As String = "i81_os_1"
+    Private Const Esquema As String = "os_1"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

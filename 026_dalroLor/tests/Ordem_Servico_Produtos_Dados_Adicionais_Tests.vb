@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Servico_Produtos_Dados_Adicionais_Tests
 
-    Private Const Esquema As String = "i81_osprod_1"
+    Private Const Esquema As String = "osprod_1"
 
     ''' <summary>The columns of the order's items that the screen reads from SEL_ORDEM_SERVICO_ITENS.</summary>
     Private Const Colunas As String =

@@ -8,7 +8,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Servico_Produtos_Fechamento_Tests
 
-    Private Const Esquema As String = "i81_osprod_2"
+    Private Const Esquema As String = "osprod_2"
 
     Private Shared Function Propriedade(Tela As Form, Nome As String) As Object
         Return Tela.GetType().GetProperty(Nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela)

@@ -12,7 +12,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Ordem_Servico_Simplificado_Tests
 
-    Private Const Esquema As String = "i81_simplificado_1"
+    Private Const Esquema As String = "simplificado_1"
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Replace(Tela_Teste.Sem_Dialeto(Sql), "@@IDENTITY", "lastval()")

@@ -44,7 +44,7 @@ Public Class Outras_Notas_Itens_Tests
     <Fact>
     Public Sub Dados_adicionais_mostram_o_item_da_ordem_de_compra_gravado()
         Dim Item_OC As String = Nothing
-        Com_Banco("i83b_dados_adicionais_1",
+        Com_Banco("dados_adicionais_1",
             "CREATE TABLE SEL_NOTAS_EMITIDAS_ITENS (CD_ID INT, DS_PEDIDO_COMPRA_NFE VARCHAR(20), DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP, " &
             "NR_ITEM_ORDEM_COMPRA INT, DS_LOGIN VARCHAR(20), DS_LOGINAT VARCHAR(20)); " &
             "INSERT INTO SEL_NOTAS_EMITIDAS_ITENS VALUES (5, 'PC-88', NULL, NULL, 3, NULL, NULL); " &
@@ -79,7 +79,7 @@ Public Class Outras_Notas_Itens_Tests
     <Fact>
     Public Sub Excluir_adicao_nao_apaga_as_adicoes_de_outra_nota()
         Dim Adicoes As String() = Nothing
-        Com_Banco("i83b_adicao_1",
+        Com_Banco("adicao_1",
             "CREATE TABLE TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES (CD_ID SERIAL, CD_NOTA INT, CD_ITEM_NF INT, CD_ITEM INT, " &
             "CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES (CD_NOTA, CD_ITEM_NF, CD_ITEM) VALUES (20, 1, 1), (20, 1, 2), (21, 1, 1); " &

@@ -44,7 +44,7 @@ Public Class Outras_Notas_Observacoes_Tests
         Const Colunas_Redespacho As String = "NULL::VARCHAR AS NR_DOCUMENTO, NULL::VARCHAR AS DS_TRANSPORTADOR_REDESPACHO, NULL::VARCHAR AS DS_ENDERECO_TRANSPORTADOR_REDESPACHO, " &
                                              "NULL::VARCHAR AS NR_NUMERO_TRANSPORTADOR_REDESPACHO, NULL::VARCHAR AS DS_CIDADE_TRANSPORTADOR_REDESPACHO, " &
                                              "NULL::VARCHAR AS DS_UF_TRANSPORTADOR_REDESPACHO, NULL::VARCHAR AS NR_IE_TRANSPORTADOR_REDESPACHO, NULL::VARCHAR AS NR_CPFCNPJ_TRANSPORTADOR_REDESPACHO, "
-        Dim Mensagens = Na_Nota("i81_outras_1",
+        Dim Mensagens = Na_Nota("outras_1",
             "CREATE TABLE TBL_NOTAS_EMITIDAS (CD_NOTA INT, CD_NOTA_FATURAMENTO_VENDA_ORDEM INT, DS_OBS VARCHAR(1000)); " &
             "INSERT INTO TBL_NOTAS_EMITIDAS VALUES (20, 70, NULL); " &
             "CREATE TABLE TBL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, DS_OBS VARCHAR(1000)); " &
@@ -72,7 +72,7 @@ Public Class Outras_Notas_Observacoes_Tests
     <Fact>
     Public Sub Adicoes_trocam_os_impostos_das_observacoes_que_mudaram()
         Dim Obs As String() = Nothing
-        Dim Mensagens = Na_Nota("i81_outras_2",
+        Dim Mensagens = Na_Nota("outras_2",
             "CREATE TABLE TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES (CD_NOTA INT); " &
             "INSERT INTO TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES VALUES (20); " &
             "CREATE TABLE TBL_NOTAS_EMITIDAS (CD_NOTA INT, DS_OBS VARCHAR(1000)); " &
@@ -124,7 +124,7 @@ Public Class Outras_Notas_Observacoes_Tests
         Dim Ajustes As String() = Nothing
         Variaveis.Cod_Grupo_Usuario = ""
         Variaveis.X_Permissoes_Usuario_por_Filial = False
-        Dim Mensagens = Na_Nota_Aberta("i83a_ajuste",
+        Dim Mensagens = Na_Nota_Aberta("ajuste",
             "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
             "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('frm_Outras_Notas_Ajuste', 1, TRUE, TRUE, TRUE); " &
             "CREATE TABLE TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA INT, CD_ITEM INT, VL_BASE_ICMS NUMERIC(15,2), VL_TOTAL NUMERIC(15,2), VL_AJUSTE_BASE_ICMS NUMERIC(15,2) DEFAULT 0); " &
@@ -150,7 +150,7 @@ Public Class Outras_Notas_Observacoes_Tests
     <Fact>
     Public Sub Servico_gravado_com_frete_na_nota_zera_o_frete()
         Dim Frete As String() = Nothing, Frete_Tela As String = Nothing
-        Dim Mensagens = Na_Nota_Aberta("i83a_servicos",
+        Dim Mensagens = Na_Nota_Aberta("observacoes_servicos",
             "CREATE TABLE TBL_NOTAS_EMITIDAS (CD_NOTA INT, VL_FRETE NUMERIC(15,2), VL_SEGURO NUMERIC(15,2), VL_OUTRAS NUMERIC(15,2)); " &
             "INSERT INTO TBL_NOTAS_EMITIDAS VALUES (20, 50, 0, 0)",
             Sub(Nota)

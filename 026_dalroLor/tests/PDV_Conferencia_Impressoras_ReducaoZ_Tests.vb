@@ -48,7 +48,7 @@ Public Class PDV_Conferencia_Impressoras_ReducaoZ_Tests
     <Fact>
     Public Sub Segunda_leitura_do_produto_deixa_a_diferenca_do_que_falta()
         Dim Linhas As String() = Nothing
-        Conferir("i83c_conferencia_1",
+        Conferir("conferencia_1",
             "INSERT INTO TMP_PDV_ITENS_CONTROLE_ENTREGA (CD_ITEM, CD_MATERIAL, CD_USUARIO, NR_QUANTIDADE, NR_QUANTIDADE_DIFERENCA) VALUES (1, 7, 1, 3, 3)",
             2,
             Sub() Linhas = Tela_Teste.Linhas("SELECT CAST(NR_QUANTIDADE_COLETOR AS INT) || ' ' || CAST(NR_QUANTIDADE_DIFERENCA AS INT) FROM TMP_PDV_ITENS_CONTROLE_ENTREGA"))
@@ -61,7 +61,7 @@ Public Class PDV_Conferencia_Impressoras_ReducaoZ_Tests
     <Fact>
     Public Sub Produto_em_duas_linhas_e_contado_uma_vez_por_leitura()
         Dim Linhas As String() = Nothing
-        Conferir("i83c_conferencia_2",
+        Conferir("conferencia_2",
             "INSERT INTO TMP_PDV_ITENS_CONTROLE_ENTREGA (CD_ITEM, CD_MATERIAL, CD_USUARIO, NR_QUANTIDADE, NR_QUANTIDADE_DIFERENCA) VALUES (1, 7, 1, 2, 2), (2, 7, 1, 1, 1)",
             1,
             Sub() Linhas = Tela_Teste.Linhas("SELECT CAST(NR_QUANTIDADE_COLETOR AS INT) FROM TMP_PDV_ITENS_CONTROLE_ENTREGA ORDER BY CD_ITEM"))
@@ -93,7 +93,7 @@ Public Class PDV_Conferencia_Impressoras_ReducaoZ_Tests
     <Fact>
     Public Sub Renumeracao_de_itens_ISSQN_guardados_fora_de_ordem_nao_repete_item()
         Dim Itens As String() = Nothing
-        Tela_Teste.Na_Filial("i83c_issqn_1",
+        Tela_Teste.Na_Filial("issqn_1",
             "CREATE TABLE TBL_PDV_REDUCAO_Z_ALIQUOTAS_ISSQN (CD_ID INT, CD_LANCAMENTO INT, CD_ITEM INT); " &
             "INSERT INTO TBL_PDV_REDUCAO_Z_ALIQUOTAS_ISSQN VALUES (30, 5, 3), (10, 5, 1)",
             AddressOf Tela_Teste.Sem_Dialeto,

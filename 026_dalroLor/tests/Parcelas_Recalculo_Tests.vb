@@ -16,7 +16,7 @@ Public Class Parcelas_Recalculo_Tests
     <Fact>
     Public Sub Recalculo_de_todas_as_parcelas_soma_o_total()
         Dim Valores As String() = Nothing
-        Tela_Teste.Na_Filial("i91g_parcelas_recalculo",
+        Tela_Teste.Na_Filial("parcelas_recalculo",
             "CREATE TABLE TBL_PEDIDOS_PARCELAS (CD_PEDIDO INT, NR_PARCELA INT, VL_PARCELA NUMERIC(15,2)); " &
             "INSERT INTO TBL_PEDIDOS_PARCELAS VALUES (5, 1, 40), (5, 2, 30), (5, 3, 30); " &
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, VL_ADICIONAL_PARCELAS NUMERIC(15,2), PR_ADICIONAL_PARCELAS NUMERIC(15,2), " &

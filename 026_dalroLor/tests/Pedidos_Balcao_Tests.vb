@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Pedidos_Balcao_Tests
 
-    Private Const Esquema As String = "i83e_balcao"
+    Private Const Esquema As String = "balcao"
 
     Private Shared Function Traducao(Sql As String) As String
         Return Replace(Tela_Teste.Sem_Dialeto(Sql), "ISNULL(", "COALESCE(")

@@ -41,7 +41,7 @@ Public Class Pedidos_Faturamento_Agrupado_Desconto_Tests
     <Fact>
     Public Sub Pesquisa_de_notas_com_filial_terminada_em_separador_lista_a_filial()
         Dim Notas As String() = Nothing
-        Com_Banco("i83f_1",
+        Com_Banco("agrupado_desconto_1",
             "CREATE TABLE SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, CD_CLIENTE INT, DS_CLIENTE VARCHAR(40), " & Colunas_Nota & "); " &
             "CREATE TABLE SEL_NOTAS_EMITIDAS (CD_NOTA INT, CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(40), " & Colunas_Nota & "); " &
             "INSERT INTO SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO, CD_CLIENTE, DS_CLIENTE, CD_FILIAL, CD_EMPRESA, DS_ESPECIE_NF, NR_DOCUMENTO, DT_EMISSAO, VL_TOTAL, CD_STATUS) " &
@@ -66,7 +66,7 @@ Public Class Pedidos_Faturamento_Agrupado_Desconto_Tests
     <Fact>
     Public Sub Rateio_do_credito_que_falha_nao_deixa_a_observacao_gravada()
         Dim Obs As String() = Nothing
-        Com_Banco("i83f_2",
+        Com_Banco("agrupado_desconto_2",
             "CREATE TABLE TBL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, DS_OBS VARCHAR(1000)); " &
             "INSERT INTO TBL_NOTAS_FATURAMENTO VALUES (10, '')",
             Sub()
@@ -89,7 +89,7 @@ Public Class Pedidos_Faturamento_Agrupado_Desconto_Tests
     <Fact>
     Public Sub Desconto_acima_do_valor_maximo_da_forma_de_pagamento_pede_autorizacao()
         Dim Total As String = ""
-        Dim Mensagens = Com_Banco("i83f_3",
+        Dim Mensagens = Com_Banco("agrupado_desconto_3",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, PR_INDICE_VENDA NUMERIC(15,2), PR_MAXIMO_DESCONTO NUMERIC(15,2), VL_MAXIMO_DESCONTO NUMERIC(15,2)); " &
             "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (5, 0, 0, 50)",
             Sub()

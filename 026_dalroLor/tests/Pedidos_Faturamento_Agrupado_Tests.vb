@@ -32,7 +32,7 @@ Public Class Pedidos_Faturamento_Agrupado_Tests
     <Fact>
     Public Sub Titulo_em_moeda_estrangeira_desconta_a_taxa_antes_da_cotacao()
         Dim Titulos As String() = Nothing
-        Com_Banco("i85a_agrupado_1",
+        Com_Banco("agrupado_1",
             "CREATE TABLE SEL_GERA_TITULOS_ARECEBER_NOTAS_FATURAMENTO (CD_EMPRESA INT, CD_FILIAL INT, CD_CLIENTE INT, CD_VENDEDOR INT, CD_CARTEIRA INT, " &
             "CD_FORMA_PAGAMENTO INT, CD_LANCAMENTO INT, CD_USUARIO INT, CD_USUARIOAT INT, DT_EMISSAO DATE, NR_PARCELAS INT, DS_OBS VARCHAR(100), " &
             "VL_TOTAL NUMERIC(15,2), PR_DESCONTO_FINANCEIRO NUMERIC(6,2), VL_ADMINISTRADORA_TEF NUMERIC(15,2), CD_MOEDA INT, VL_COTACAO NUMERIC(15,4)); " &
@@ -67,7 +67,7 @@ Public Class Pedidos_Faturamento_Agrupado_Tests
     <Fact>
     Public Sub Carga_sem_pedidos_nao_lista_notas()
         Dim Notas As String() = Nothing
-        Com_Banco("i85a_agrupado_2",
+        Com_Banco("agrupado_2",
             "CREATE TABLE SEL_CARGAS_NOTAS_FISCAIS (CD_LANCAMENTO INT, CD_ORIGEM INT, CD_STATUS INT, CD_CARGA INT); " &
             "INSERT INTO SEL_CARGAS_NOTAS_FISCAIS VALUES (10, 2, 1, 3); " &
             "CREATE TABLE SEL_NOTAS_FATURAMENTO (CD_LANCAMENTO INT, CD_CLIENTE INT, DS_CLIENTE VARCHAR(40), " & Colunas_Nota & "); " &

@@ -40,7 +40,7 @@ Public Class Pedidos_Impressao_Coletiva_Tests
     ''' <summary>Orders of 01/12 and 20/12 searched up to 10/12 with no initial date: the order of 01/12 is listed.</summary>
     <Fact>
     Public Sub Data_final_sem_data_inicial_lista_os_pedidos_ate_ela()
-        Dim Pedidos = Pesquisa("i85a_impressao_1",
+        Dim Pedidos = Pesquisa("impressao_1",
             Sub(Tela)
                 Achar(Of TextBox)(Tela, "txt_DtInicial_Emissao").Text = ""
                 Achar(Of TextBox)(Tela, "txt_DtFinal_Emissao").Text = "10/12/2026"
@@ -51,7 +51,7 @@ Public Class Pedidos_Impressao_Coletiva_Tests
     ''' <summary>Orders 1 and 2 searched for load 4, which holds no order (order 1 is on load 3): none is listed.</summary>
     <Fact>
     Public Sub Carga_sem_pedidos_nao_lista_pedidos()
-        Dim Pedidos = Pesquisa("i85a_impressao_2",
+        Dim Pedidos = Pesquisa("impressao_2",
             Sub(Tela)
                 Achar(Of TextBox)(Tela, "txt_Carga").Text = "4"
             End Sub)

@@ -33,7 +33,7 @@ Public Class Pedidos_Parcelas_Tests
     <Fact>
     Public Sub Total_do_pedido_e_carregado()
         Dim Com_Produtos As String() = Nothing, Sem_Produtos As String() = Nothing
-        Tela_Teste.Na_Filial("i85a_parcelas_1",
+        Tela_Teste.Na_Filial("parcelas_1",
             "CREATE TABLE tb_pedidos_produtos (id_produto SERIAL, num_pedido INT, vl_unitario NUMERIC(15,2), qtd_produto NUMERIC(15,2), desconto_rateado NUMERIC(15,2)); " &
             "INSERT INTO tb_pedidos_produtos (num_pedido, vl_unitario, qtd_produto, desconto_rateado) VALUES (9, 10, 2, 1.5)",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -21,7 +21,7 @@ Public Class Pedidos_Servicos_Tests
     Public Sub Gravar_sem_codigo_de_servico_pede_para_corrigir_o_campo()
         Dim Forms = Tela_Teste.Formularios()
         Dim Pedidos As FieldInfo = Forms.GetType().GetField("m_frm_Pedidos", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        Dim Mensagens = Tela_Teste.Na_Filial("i85e_servicos", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mensagens = Tela_Teste.Na_Filial("pedidos_servicos", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
                 Using Pedido = Tela_Teste.Desenhada(Of frm_Pedidos)(), Tela = Tela_Teste.Desenhada(Of frm_Pedidos_Servicos)()

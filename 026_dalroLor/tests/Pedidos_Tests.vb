@@ -74,7 +74,7 @@ Public Class Pedidos_Tests
     <Fact>
     Public Sub Um_so_tipo_de_item_configurado_gera_a_ordem_de_producao()
         Dim Ordens As String() = Nothing
-        No_Pedido("i83d_pedidos_1",
+        No_Pedido("pedidos_1",
             Tabelas_Producao &
             "INSERT INTO SEL_PEDIDOS_ITENS VALUES (9, 1, 'P', 7, NULL, 'PORTA', 'UN', 2, 2.1, 0.8, NULL, NULL), (9, 2, 'S', 8, NULL, 'MONTAGEM', 'UN', 1, 0, 0, NULL, NULL)",
             Sub(Tela)
@@ -92,7 +92,7 @@ Public Class Pedidos_Tests
     <Fact>
     Public Sub Item_sem_medidas_entra_na_sua_ordem_de_producao()
         Dim Ordens As String() = Nothing, Medidas As String() = Nothing
-        No_Pedido("i83d_pedidos_2",
+        No_Pedido("pedidos_2",
             Tabelas_Producao &
             "INSERT INTO SEL_PEDIDOS_ITENS VALUES (9, 1, 'P', 7, NULL, 'PAINEL', 'UN', 3, NULL, NULL, NULL, NULL)",
             Sub(Tela)
@@ -112,7 +112,7 @@ Public Class Pedidos_Tests
     <Fact>
     Public Sub Pre_venda_que_falha_no_meio_nao_fica_gravada()
         Dim Pre_Vendas As String() = Nothing, Status As String() = Nothing
-        No_Pedido("i83d_pedidos_3",
+        No_Pedido("pedidos_3",
             "CREATE TABLE TBL_STATUS_GLOBAL (CD_STATUS INT, X_FINALIZACAO INT); " &
             "INSERT INTO TBL_STATUS_GLOBAL VALUES (1, 0), (5, 1); " &
             "CREATE TABLE TBL_PEDIDOS (CD_PEDIDO INT, CD_VENDEDOR INT, CD_CLIENTE INT, CD_CARTEIRA INT, CD_FORMA_PAGAMENTO INT, CD_STATUS INT, DT_EMISSAO TIMESTAMP, " &

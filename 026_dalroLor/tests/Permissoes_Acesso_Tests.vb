@@ -16,7 +16,7 @@ Public Class Permissoes_Acesso_Tests
     Public Sub Direitos_que_nao_se_leem_recusam_a_tela_sem_erro_no_menu()
         Dim Falha = Record.Exception(
             Sub()
-                Tela_Teste.Na_Filial("i91f_permissoes_acesso", "CREATE TABLE SEM_PERMISSOES (CD_CODUSUARIO INT)", AddressOf Tela_Teste.Sem_Dialeto,
+                Tela_Teste.Na_Filial("permissoes_acesso", "CREATE TABLE SEM_PERMISSOES (CD_CODUSUARIO INT)", AddressOf Tela_Teste.Sem_Dialeto,
                     Sub()
                         Variaveis.Cod_Grupo_Usuario = ""
                         Variaveis.X_Permissoes_Usuario_por_Filial = False

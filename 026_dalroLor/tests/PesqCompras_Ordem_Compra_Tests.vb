@@ -15,7 +15,7 @@ Public Class PesqCompras_Ordem_Compra_Tests
     <Fact>
     Public Sub Ordem_sem_itens_nao_mostra_os_itens_da_ordem_anterior()
         Dim Usuarios As String() = Nothing
-        Tela_Teste.Na_Filial("i85e_ordem_compra",
+        Tela_Teste.Na_Filial("ordem_compra",
             "CREATE TABLE TBL_COMPRAS_ORDEM_COMPRA_ITENS (CD_ORDEM_COMPRA INT, CD_ITEM INT, CD_MATERIAL INT); " &
             "INSERT INTO TBL_COMPRAS_ORDEM_COMPRA_ITENS VALUES (7, 1, 30); " &
             "CREATE TABLE TMP_COMPRAS_ORDEM_COMPRA_ITENS_PESQUISA (CD_ITEM INT, CD_MATERIAL INT, CD_USUARIO INT); " &

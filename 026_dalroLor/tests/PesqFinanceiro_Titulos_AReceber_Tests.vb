@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class PesqFinanceiro_Titulos_AReceber_Tests
 
-    Private Const Esquema As String = "i85e_areceber"
+    Private Const Esquema As String = "areceber"
 
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
         Return Tela_Teste.Na_Filial(Esquema, Tabelas,

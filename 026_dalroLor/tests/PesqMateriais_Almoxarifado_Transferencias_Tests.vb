@@ -15,7 +15,7 @@ Public Class PesqMateriais_Almoxarifado_Transferencias_Tests
     <Fact>
     Public Sub Pesquisa_sem_transferencias_esvazia_a_grade_de_itens()
         Dim Itens_Antes As Integer = -1, Itens_Depois As Integer = -1
-        Dim Mensagens = Tela_Teste.Na_Filial("i85f_transferencias_1",
+        Dim Mensagens = Tela_Teste.Na_Filial("transferencias_1",
             "CREATE TABLE SEL_MATERIAIS_ALMOXARIFADO_TRANSFERENCIAS (CD_TRANSFERENCIA INT, CD_FILIAL INT, CD_EMPRESA INT, CD_STATUS INT, DS_STATUS VARCHAR(30), " &
             "DS_OBS VARCHAR(100), DT_TRANSFERENCIA TIMESTAMP); " &
             "INSERT INTO SEL_MATERIAIS_ALMOXARIFADO_TRANSFERENCIAS VALUES (1, 1, 1, 1, 'ABERTA', NULL, '2026-12-01'); " &

@@ -35,7 +35,7 @@ Public Class PesqMateriais_Tests
     <Fact>
     Public Sub Selecao_multipla_para_o_relatorio_de_materiais_vai_ao_campo_de_produtos()
         Dim Produto As String = Nothing, Pedido As String = Nothing
-        Tela_Teste.Na_Filial("i85f_pesqmateriais_1", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("pesqmateriais_1", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Relatorio = Tela_Teste.Desenhada(Of frm_Rel_Materiais)()
                     Padrao(Relatorio)
@@ -67,7 +67,7 @@ Public Class PesqMateriais_Tests
     <Fact>
     Public Sub Total_do_estoque_soma_as_filiais_que_a_grade_mostra()
         Dim Filiais As Integer = -1, Total As Object = Nothing
-        Tela_Teste.Na_Filial("i85f_pesqmateriais_2",
+        Tela_Teste.Na_Filial("pesqmateriais_2",
             "CREATE TABLE SEL_CONSULTA_ESTOQUE_KARDEX (CD_MATERIAL INT, CD_FILIAL INT, DS_FILIAL VARCHAR(30), X_ATIVA INT, NR_INDICE_FILIAL INT, " &
             "NR_ESTOQUE NUMERIC(12,2), NR_ESTOQUE_MINIMO_GERAL NUMERIC(12,2) DEFAULT 0, NR_ESTOQUE_DISPONIVEL NUMERIC(12,2) DEFAULT 0, " &
             "NR_ESTOQUE_RESERVADO NUMERIC(12,2) DEFAULT 0, NR_QUANTIDADE_ALMOXARIFADO NUMERIC(12,2) DEFAULT 0, NR_QUANTIDADE_ENTREGA NUMERIC(12,2) DEFAULT 0, " &

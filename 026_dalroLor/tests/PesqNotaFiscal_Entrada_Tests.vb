@@ -10,7 +10,7 @@ Imports dalroLor
 ''' </summary>
 Public Class PesqNotaFiscal_Entrada_Tests
 
-    Private Const Esquema As String = "i85g_pesq_entrada"
+    Private Const Esquema As String = "pesq_entrada"
 
     ''' <summary>
     ''' The user's temporary table holds entries 10 and 20, each with 10 of material 7; an authorized note returned 4 of

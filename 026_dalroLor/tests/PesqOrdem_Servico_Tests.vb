@@ -11,7 +11,7 @@ Imports dalroLor
 ''' </summary>
 Public Class PesqOrdem_Servico_Tests
 
-    Private Const Esquema As String = "i85g_pesq_os"
+    Private Const Esquema As String = "pesq_os"
 
     Private Shared Function Traducao(Sql As String) As String
         Return Regex.Replace(Tela_Teste.Sem_Dialeto(Sql), "^SELECT .* FROM SEL_ORDEM_SERVICO WHERE ", "SELECT CD_ORDEM FROM SEL_ORDEM_SERVICO WHERE ", RegexOptions.Singleline)

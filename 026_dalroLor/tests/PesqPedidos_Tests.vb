@@ -14,7 +14,7 @@ Public Class PesqPedidos_Tests
     <Fact>
     Public Sub Escolha_depois_de_uma_na_grade_vazia_devolve_o_pedido()
         Dim Devolvido As Long = -1
-        Dim Mostradas = Tela_Teste.Na_Filial("i87a_pesq_pedidos_escolha", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mostradas = Tela_Teste.Na_Filial("pesq_pedidos_escolha", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Variaveis.frm_Chamou = "frm_Pedidos"
                 Variaveis.Codigo_Pesquisado = 0

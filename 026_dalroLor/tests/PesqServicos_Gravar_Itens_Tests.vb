@@ -17,7 +17,7 @@ Public Class PesqServicos_Gravar_Itens_Tests
     <Fact>
     Public Sub Desconto_acima_do_maximo_da_forma_de_pagamento_volta_a_zero()
         Dim Desconto As Object = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i87a_pesq_servicos_desconto",
+        Dim Mostradas = Tela_Teste.Na_Filial("pesq_servicos_desconto",
             "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, PR_MAXIMO_DESCONTO NUMERIC(5,2)); " &
             "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (0, 5)",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -16,7 +16,7 @@ Public Class Plano_Contas_Configuracao_Tests
     <Fact>
     Public Sub Excluir_apaga_a_configuracao_mostrada()
         Dim Restantes As String() = Nothing
-        Tela_Teste.Na_Filial("i87a_plano_config_excluir",
+        Tela_Teste.Na_Filial("plano_config_excluir",
             "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
             "CREATE TABLE TBL_CONTABIL_PLANO_CONTAS_CONFIGURACAO (CD_ID INT, CD_EMPRESA INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
             "INSERT INTO TBL_CONTABIL_PLANO_CONTAS_CONFIGURACAO VALUES (1, 2, 1, NULL), (2, 1, 1, NULL)",

@@ -15,7 +15,7 @@ Public Class Praticagem_Tests
     <Fact>
     Public Sub Manutencao_ordem_servico_sem_direitos_abre_somente_leitura()
         Dim Salvar As Boolean = True, Editar As Boolean = True, Cancelar As Boolean = True, Quantidade As Boolean = True
-        Tela_Teste.Na_Filial("i97g4_manutencao_ordem", "CREATE TABLE SEM_TABELA (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("manutencao_ordem", "CREATE TABLE SEM_TABELA (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frmPraticagemManutencaoOrdemServico)()
                     Definir(Tela, "_tbPermissoes", ConexaoBd.CnBanco.Execute("SELECT FALSE AS X_INCLUIR, FALSE AS X_EXCLUIR, FALSE AS X_ALTERAR"))
@@ -40,7 +40,7 @@ Public Class Praticagem_Tests
     <Fact>
     Public Sub Manobra_sem_pratico_impede_fechar_ordem_com_outra_manobra_com_pratico()
         Dim Valida As Boolean = True
-        Dim Mensagens = Tela_Teste.Na_Filial("i97g4_manobras_pratico",
+        Dim Mensagens = Tela_Teste.Na_Filial("manobras_pratico",
             "CREATE TABLE TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS (CD_ORDEM INT, CD_ITEM INT); " &
             "INSERT INTO TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS VALUES (10, 1), (10, 2); " &
             "CREATE TABLE TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO (CD_ORDEM INT, CD_ITEM_ORDEM INT, CD_ITEM INT, CD_PRATICAGEM_PRATICO INT); " &

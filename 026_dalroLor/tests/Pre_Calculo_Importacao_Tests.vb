@@ -18,7 +18,7 @@ Public Class Pre_Calculo_Importacao_Tests
     <Fact>
     Public Sub Base_do_ICMS_leva_o_frete_uma_vez_e_o_PIS_COFINS_do_calculo()
         Dim Base As String = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i87a_pre_calculo_icms", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+        Dim Mostradas = Tela_Teste.Na_Filial("pre_calculo_icms", "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
                 Using Tela = Tela_Teste.Desenhada(Of frm_Pre_Calculo_Importacao)()

@@ -30,7 +30,7 @@ Public Class Pre_Venda_Itens_Tests
     <Fact>
     Public Sub Totais_dos_itens_deixam_de_fora_os_cancelados()
         Dim Totais As Double() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i87b_pre_venda_itens_totais",
+        Dim Mensagens = Tela_Teste.Na_Filial("pre_venda_itens_totais",
             "CREATE TABLE TBL_PDV_PRE_VENDA_ITENS (CD_ID INT, CD_PRE_VENDA INT, CD_ITEM INT, CD_PRODUTO INT, NR_QUANTIDADE NUMERIC(12,2), " &
             "VL_UNITARIO NUMERIC(12,2), VL_TOTAL NUMERIC(12,2), VL_DESCONTO NUMERIC(12,2), X_CANCELADO INT); " &
             "INSERT INTO TBL_PDV_PRE_VENDA_ITENS VALUES (1, 9, 1, 7, 1, 100, 100, 0, 0), (2, 9, 2, 8, 1, 50, 50, 5, 1); " &

@@ -35,7 +35,7 @@ Public Class Pre_Venda_Simplificado_Tests
     <Fact>
     Public Sub Desconto_do_item_acima_do_total_e_recusado_sem_forma_de_pagamento()
         Dim Desconto As String = Nothing
-        Dim Mensagens = Na_Pre_Venda("i87c_simpl_desconto", "SELECT 1",
+        Dim Mensagens = Na_Pre_Venda("simpl_desconto", "SELECT 1",
             Sub(Tela)
                 Achar(Of TextBox)(Tela, "txt_FrPagto").Text = ""
                 Achar(Of TextBox)(Tela, "txt_NrQuantidade").Text = "1"
@@ -56,7 +56,7 @@ Public Class Pre_Venda_Simplificado_Tests
     <Fact>
     Public Sub Enter_de_novo_na_quantidade_nao_multiplica_outra_vez_pelo_peso()
         Dim Quantidade As String = Nothing
-        Na_Pre_Venda("i87c_simpl_peso", "SELECT 1",
+        Na_Pre_Venda("simpl_peso", "SELECT 1",
             Sub(Tela)
                 Definir(Tela, "Numero_Casas_Decimais_Quantidade", 2)
                 Variaveis.Nr_Indice_Calculo_Peso_Produto = 2
@@ -81,7 +81,7 @@ Public Class Pre_Venda_Simplificado_Tests
     <Fact>
     Public Sub Preco_da_forma_de_pagamento_vale_sem_carteira()
         Dim Tabela As String = Nothing, Preco As String = Nothing
-        Na_Pre_Venda("i87c_simpl_tabela",
+        Na_Pre_Venda("simpl_tabela",
             "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, CD_TABELA_PRECO INT); " &
             "INSERT INTO TBL_ENTIDADES VALUES (5, 4); " &
             "CREATE TABLE SEL_TABELA_PRECOS_ITENS (CD_TABELA_PRECO INT, CD_MATERIAL INT, CD_FORMA_PAGAMENTO INT, CD_CARTEIRA INT, CD_MOEDA INT, " &

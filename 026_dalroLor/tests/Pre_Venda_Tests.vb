@@ -16,7 +16,7 @@ Public Class Pre_Venda_Tests
     <Fact>
     Public Sub Vendedor_sem_acesso_a_filial_e_recusado()
         Dim Erro As String = Nothing, Nome As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i87b_pre_venda_vendedor",
+        Dim Mensagens = Tela_Teste.Na_Filial("pre_venda_vendedor",
             "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, CD_ALMOXARIFADO INT, X_VENDEDOR INT, DS_FILIAIS_ACESSO VARCHAR(40)); " &
             "INSERT INTO TBL_ENTIDADES VALUES (7, NULL, 1, '2;3')",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -45,7 +45,7 @@ Public Class Principal_Tests
     Public Sub Cupom_fiscal_menor_e_maior_preco_abrem_cada_um_o_seu_relatorio()
         Assert.Equal({"1 frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco Relatório de Cupom Fiscal Menor Preço",
                       "1 frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco Relatório de Cupom Fiscal Maior Preço"},
-                     Registradas("i87d_principal_cupom", "mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco", "mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco"))
+                     Registradas("principal_cupom", "mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco", "mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco"))
     End Sub
 
     ''' <summary>
@@ -55,7 +55,7 @@ Public Class Principal_Tests
     <Fact>
     Public Sub Fluxo_de_caixa_previsto_por_carteira_modelo_2_fica_no_modulo_financeiro()
         Assert.Equal({"2 frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2 Relatório de Fluxo de Caixa Previsto por Carteira"},
-                     Registradas("i87d_principal_fluxo", "mnu_Financeiro_Relatorios_FluxoDeCaixaPrevisto_Carteira_Modelo2"))
+                     Registradas("principal_fluxo", "mnu_Financeiro_Relatorios_FluxoDeCaixaPrevisto_Carteira_Modelo2"))
     End Sub
 
 End Class

@@ -19,7 +19,7 @@ Public Class Produto_Produzido_Custos_Agregados_Tests
     <Fact>
     Public Sub Exclusao_apaga_o_custo_carregado_e_nao_a_linha_corrente_da_grade()
         Dim Gravados As String() = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i87h_custos_excluir",
+        Dim Mensagens = Tela_Teste.Na_Filial("custos_excluir",
             "CREATE TABLE SEL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO (CD_ENTRADA INT, CD_ITEM INT, CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), NR_QUANTIDADE_PRODUZIDA NUMERIC(12,2), VL_TOTAL_CUSTO_CONSUMO NUMERIC(15,2)); " &
             "INSERT INTO SEL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO VALUES (3, 1, 7, 'MESA', 20, 1000); " &
             "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(40)); INSERT INTO TBL_MATERIAIS VALUES (7, 'MESA'), (50, 'ENERGIA'), (51, 'ALUGUEL'); " &

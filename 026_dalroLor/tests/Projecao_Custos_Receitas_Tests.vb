@@ -14,7 +14,7 @@ Public Class Projecao_Custos_Receitas_Tests
     Public Sub Conta_gerencial_inexistente_marca_o_campo()
         Dim Segurou As Boolean
         Dim Erro As String = Nothing
-        Tela_Teste.Na_Filial("i97_projecao_conta_gerencial",
+        Tela_Teste.Na_Filial("projecao_conta_gerencial",
             "CREATE TABLE SEL_CONTABIL_PLANO_CONTAS_GERENCIAL (CD_CONTA_GERENCIAL INT, DS_CONTA_GERENCIAL VARCHAR(60), CD_CENTRO_CUSTO INT, " &
             "DS_CENTRO_CUSTO VARCHAR(60), CD_CONTA_CTB INT, CD_EMPRESA INT, X_ATIVO INT); " &
             "INSERT INTO SEL_CONTABIL_PLANO_CONTAS_GERENCIAL VALUES (7, 'MANUTENCAO', 3, 'OFICINA', 11, 1, 1)",

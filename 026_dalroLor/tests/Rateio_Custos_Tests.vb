@@ -17,7 +17,7 @@ Public Class Rateio_Custos_Tests
     <Fact>
     Public Sub Notas_geradas_sao_so_da_empresa_informada()
         Dim Geradas As String() = Nothing
-        Tela_Teste.Na_Filial("i87h_rateio_empresa",
+        Tela_Teste.Na_Filial("rateio_empresa",
             "CREATE TABLE SEL_GERA_RATEIO_FRETE_COMPRAS_NOTAFISCAL_ENTRADA (" & Colunas & "); " &
             "INSERT INTO SEL_GERA_RATEIO_FRETE_COMPRAS_NOTAFISCAL_ENTRADA VALUES " &
             "(100, 1, 1, 40, NULL, 'FORNECEDOR', NULL, '2026-11-10', 501, 2, 1000, 'COMPRAS'), " &

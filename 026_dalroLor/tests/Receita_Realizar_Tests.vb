@@ -18,7 +18,7 @@ Public Class Receita_Realizar_Tests
     <Fact>
     Public Sub Periodo_que_contem_um_lancamento_existente_e_sobreposto()
         Dim Sobreposto As Boolean
-        Dim Mostradas = Tela_Teste.Na_Filial("i87e_receita_periodo",
+        Dim Mostradas = Tela_Teste.Na_Filial("receita_periodo",
             "CREATE TABLE SEL_RECEITA_REALIZAR (CD_ID INT, CD_EMPRESA INT, CD_FILIAL INT, CD_CONTA_GERENCIAL INT, CD_CENTRO_CUSTO INT, " &
             "CD_ENTIDADE INT, DT_INICIO TIMESTAMP, DT_FIM TIMESTAMP); " &
             "INSERT INTO SEL_RECEITA_REALIZAR VALUES (4, 1, 1, 7, 3, NULL, '2026-03-01', '2026-03-31')",

@@ -93,7 +93,7 @@ Public Class Rel_Compras_Tests
     <Fact>
     Public Sub Numeros_de_serie_com_lista_de_empresas_terminada_no_separador_gera_o_relatorio()
         Dim Mostradas As List(Of String) = Nothing
-        Dim Lidas = Entradas("i87f_rel_compras_series", "SRE_REL_COMPRAS_NUMEROS_SERIES",
+        Dim Lidas = Entradas("rel_compras_series", "SRE_REL_COMPRAS_NUMEROS_SERIES",
                              "(10, 1, '2026-03-10', NULL), (20, 2, '2026-03-10', NULL), (30, 1, '2026-04-10', NULL)",
                              "Compras_Numero_Series", "01/03/2026", "31/03/2026",
                              Sub(Tela) Achar(Of Control)(Tela, "ed_Empresa").Text = "1;", Mostradas)
@@ -108,7 +108,7 @@ Public Class Rel_Compras_Tests
     <Fact>
     Public Sub Compras_por_data_de_cadastro_na_virada_do_ano_traz_os_dois_anos()
         Dim Mostradas As List(Of String) = Nothing
-        Dim Lidas = Entradas("i87f_rel_compras_cadastro", "SRE_REL_COMPRAS",
+        Dim Lidas = Entradas("rel_compras_cadastro", "SRE_REL_COMPRAS",
                              "(10, 1, '2025-12-20', '2025-12-20 09:30'), (20, 1, '2026-01-05', '2026-01-05 17:00'), (30, 1, '2025-06-01', '2025-06-01 08:00')",
                              "Compras", "15/12/2025", "10/01/2026",
                              Sub(Tela) CType(Achar(Of Control)(Tela, "cmb_Data_Filtrar"), ComboBox).SelectedIndex = 2, Mostradas)

@@ -23,7 +23,7 @@ Public Class Rel_Entregas_Tests
     <Fact>
     Public Sub Segunda_empresa_da_lista_segue_o_filtro_de_data()
         Dim Entregas As String() = Nothing
-        Tela_Teste.Na_Filial("i87g_rel_entregas",
+        Tela_Teste.Na_Filial("rel_entregas",
             "CREATE TABLE SEL_RELATORIO_ENTREGA (CD_MOTORISTA INT, MOTORISTA VARCHAR(40), CD_VEICULO INT, VEICULO VARCHAR(40), DT_PREVISAO_ENTREGA TIMESTAMP, " &
             "NR_DOCUMENTO INT, DS_ENDERECO VARCHAR(60), NR_TELEFONE VARCHAR(20), CD_CIDADE INT, DS_CIDADE VARCHAR(40), DS_OBS_ITEM VARCHAR(60), DS_OBS VARCHAR(60), " &
             "CD_CLIENTE INT, CLIENTE VARCHAR(40), DS_OBS_ITEM_ENTREGA VARCHAR(60), CD_LANCAMENTO INT, CD_ITEM INT, CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), " &

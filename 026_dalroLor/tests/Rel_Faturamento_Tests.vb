@@ -46,7 +46,7 @@ Public Class Rel_Faturamento_Tests
             "AL_COFINS, VL_BASE_ICMS, VL_BASE_ICMS_SUBST, VL_ICMS, VL_ICMS_SUBST, VL_BASE_IPI, VL_IPI, VL_PIS, VL_COFINS, VL_COMISSAO, PR_DESCONTO, " &
             "VL_DESCONTO, VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO, VL_FRETE_ITEM, VL_SEGURO, VL_OUTRAS, VL_UNITARIO_MOEDA, VL_TOTAL_MOEDA, " &
             "NR_PESO_LIQUIDO, VL_DESCONTO_AUTOMATICO, PR_DESCONTO_AUTOMATICO, VL_UNITARIO_VENDA, DS_OBS_INTERNA, DS_OBS, DS_OBS_ITENS, CD_CME, DS_CME"
-        No_Relatorio("i87g_rel_fat_carteira_servico",
+        No_Relatorio("rel_fat_carteira_servico",
             Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS_SERVICOS", Colunas) &
             Tela_Teste.Tabela_Relatorio("TBL_PEDIDOS_FORMAS_PAGAMENTO", "CD_PAGAMENTO, CD_LANCAMENTO, CD_FORMA_PAGAMENTO, NR_TIPO_PAGAMENTO, VL_VALOR") &
             Tela_Teste.Tabela_Relatorio("TBL_PEDIDOS_PARCELAS", "CD_PAGAMENTO, CD_CARTEIRA, VL_PARCELA") &
@@ -69,7 +69,7 @@ Public Class Rel_Faturamento_Tests
     <Fact>
     Public Sub Carteira_agrupada_soma_as_parcelas_da_nota_uma_vez()
         Dim Carteiras As String() = Nothing
-        No_Relatorio("i87g_rel_fat_carteira_agrupada",
+        No_Relatorio("rel_fat_carteira_agrupada",
             Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_STATUS, DT_EMISSAO, " &
                    "NR_DOCUMENTO, VL_DESCONTO, VL_DESCONTO_ITENS, CD_FRETE, VL_PRODUTOS, VL_SERVICOS, VL_FRETE, VL_OUTRAS, CD_OBRA, CD_SERIE_NF, VL_TOTAL, " &
                    "VL_IMPOSTO_RETIDO_SERVICOS, CD_TRANSPORTADOR, DT_COMPETENCIA") &
@@ -105,7 +105,7 @@ Public Class Rel_Faturamento_Tests
     <Fact>
     Public Sub Montagem_de_carga_acha_o_funcionario_em_qualquer_funcao()
         Dim Cargas As String() = Nothing
-        No_Relatorio("i87g_rel_fat_montagem_carga",
+        No_Relatorio("rel_fat_montagem_carga",
             Tela_Teste.Tabela_Relatorio("SRE_REL_MONTAGEM_CARGAS_NF_FATURAMENTO", "CD_LANCAMENTO, CD_CARGA, CD_ROTA, CD_ORIGEM, CD_VEICULO, CD_ENTIDADE, CD_RESPONSAVEL, " &
                    "CD_AJUDANTE_UM, CD_AJUDANTE_DOIS, CD_AJUDANTE_TRES, CD_CONFERENTE, CD_CARTEIRA, CD_STATUS, CD_FORMA_PAGAMENTO, CD_VENDEDOR, " &
                    "DT_EMISSAO_CARGA, DT_EMISSAO, NR_DOCUMENTO, NR_PESO_BRUTO, NR_PESO_LIQUIDO, NR_DDD_CLIENTE, VL_FRETE, VL_SEGURO, VL_OUTRAS, VL_DESCONTO, " &
@@ -144,7 +144,7 @@ Public Class Rel_Faturamento_Tests
             "VL_DESCONTO_AUTOMATICO, PR_DESCONTO_AUTOMATICO, VL_UNITARIO_VENDA, DS_OBS_INTERNA, DS_OBS, DS_OBS_ITENS, CD_CME, DS_CME"
         Dim Do_Produto = "DT_ENTREGA_ITEM, VL_M2, NR_ALTURA_ITEM, NR_LARGURA_ITEM, VL_M2_CALCULADO, VL_UNITARIO_FRETE, DS_COMANDO, DS_MODELO, " &
             "VL_MARGEM_CALCULADA, PR_MARGEM_CALCULADA, PR_LUCRO_CALCULADO, VL_UNITARIO_LIQUIDO, VL_TOTAL_LIQUIDO"
-        No_Relatorio("i89a_rel_fat_pedidos_layout_padrao",
+        No_Relatorio("rel_fat_pedidos_layout_padrao",
             Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS", Comuns & ", CD_MATERIAL, DS_MATERIAL, " & Do_Produto) &
             Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS_SERVICOS", Comuns & ", CD_SERVICO, DS_SERVICO, VL_TOTAL") &
             Tela_Teste.Tabela_Relatorio("TMP_PEDIDOS", "CD_USUARIO, " & Comuns & ", CD_MATERIAL, DS_MATERIAL, VL_TOTAL, " & Do_Produto) &
@@ -206,14 +206,14 @@ Public Class Rel_Faturamento_Tests
     ''' <summary>Equipment brands 3 and 7 chosen together ("3;7", as the brand search fills the box): orders 1 and 2.</summary>
     <Fact>
     Public Sub Ordem_de_servico_filtra_varias_marcas_de_equipamento()
-        Assert.Equal({"1", "2"}, Ordens_de_Servico("i89a_rel_fat_os_marcas",
+        Assert.Equal({"1", "2"}, Ordens_de_Servico("rel_fat_os_marcas",
             Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_Marca_Equipamento").Text = "3;7"))
     End Sub
 
     ''' <summary>Only the final warranty date, 31/03/2026, with the initial one empty: orders 1 and 2.</summary>
     <Fact>
     Public Sub Ordem_de_servico_filtra_garantia_so_pela_data_final()
-        Assert.Equal({"1", "2"}, Ordens_de_Servico("i89a_rel_fat_os_garantia",
+        Assert.Equal({"1", "2"}, Ordens_de_Servico("rel_fat_os_garantia",
             Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_DataGarantia_Final").Text = "31/03/2026"))
     End Sub
 

@@ -18,7 +18,7 @@ Public Class Rel_Financeiro_Fluxo_Caixa_Posicoes_Tests
     <Fact>
     Public Sub Data_de_posicao_que_nao_e_data_para_antes_de_limpar_os_saldos()
         Dim Saldos As String() = Nothing
-        Dim Mostradas = Tela_Teste.Na_Filial("i89c_rel_fin_posicoes_data",
+        Dim Mostradas = Tela_Teste.Na_Filial("rel_fin_posicoes_data",
             "CREATE TABLE TMP_FINANCEIRO_FLUXO_CAIXA_PREVISTO (CD_USUARIO INT, CD_LANCAMENTO INT); " &
             "CREATE TABLE TMP_SALDO_CONTA_CORRENTE (CD_USUARIO INT, CD_CONTA_CORRENTE INT, VL_ENTRADA NUMERIC(14,2), VL_SAIDA NUMERIC(14,2)); " &
             "INSERT INTO TMP_SALDO_CONTA_CORRENTE VALUES (1, 4, 100, 0)",

@@ -67,7 +67,7 @@ Public Class Rel_Financeiro_Tests
     <Fact>
     Public Sub Saldo_inicial_dos_adiantamentos_e_so_da_empresa_filtrada()
         Dim Linhas As String() = Nothing
-        No_Relatorio("i89b_rel_fin_adto_empresa",
+        No_Relatorio("rel_fin_adto_empresa",
             Tabela("SRE_REL_ENTIDADES_ADIANTAMENTOS", "CD_ID, " & Adiantamentos) &
             Tabela("TMP_ENTIDADES_ADIANTAMENTOS", "CD_USUARIO, " & Adiantamentos & ", VL_SALDO_INICIAL") &
             "INSERT INTO SRE_REL_ENTIDADES_ADIANTAMENTOS (CD_ID, CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, VL_ENTRADA, VL_SAIDA, DT_LANCAMENTO) VALUES " &
@@ -87,7 +87,7 @@ Public Class Rel_Financeiro_Tests
     <Fact>
     Public Sub Adiantamento_com_saldo_anterior_nao_sai_com_os_zerados()
         Dim Entidades As String() = Nothing
-        No_Relatorio("i89b_rel_fin_adto_zerados",
+        No_Relatorio("rel_fin_adto_zerados",
             Tabela("SRE_REL_ENTIDADES_ADIANTAMENTOS", "CD_ID, " & Adiantamentos) &
             Tabela("TMP_ENTIDADES_ADIANTAMENTOS", "CD_USUARIO, " & Adiantamentos & ", VL_SALDO_INICIAL") &
             "INSERT INTO SRE_REL_ENTIDADES_ADIANTAMENTOS (CD_ID, CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, VL_ENTRADA, VL_SAIDA, DT_LANCAMENTO) VALUES " &
@@ -109,7 +109,7 @@ Public Class Rel_Financeiro_Tests
         Dim Titulos As String() = Nothing
         Dim Colunas = "CD_LANCAMENTO, CD_CARTEIRA, CD_FORMA_PAGAMENTO, NR_PARCELA, CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_REGIAO, DT_EMISSAO, " &
             "DT_VENCIMENTO, DT_LANCAMENTO, DS_REFERENTE, NR_DOCUMENTO, NR_PARCELAS, VL_PARCELA, VL_PAGAMENTO, VL_SALDO, CD_MOEDA, DS_MOEDA"
-        No_Relatorio("i89b_rel_fin_apagar_cotacao",
+        No_Relatorio("rel_fin_apagar_cotacao",
             Tabela("SRE_FINANCEIRO_TITULOS_APAGAR", Colunas) &
             Tabela("TMP_FINANCEIRO_CONTAS_APAGAR", "CD_USUARIO, " & Colunas & ", DS_ORIGEM, VL_COTACAO") &
             "INSERT INTO SRE_FINANCEIRO_TITULOS_APAGAR (CD_LANCAMENTO, NR_PARCELA, CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, DT_EMISSAO, DT_VENCIMENTO, " &

@@ -29,7 +29,7 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
     Public Sub Servico_apagado_depois_de_um_codigo_inexistente_sai_sem_erro()
         Dim Antes As String = Nothing
         Dim Depois As String = Nothing
-        No_Relatorio("i89c_rel_fin_servico_apagado",
+        No_Relatorio("rel_fin_servico_apagado",
             "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(60), VL_VENDA NUMERIC(14,2), X_SERVICO INT); " &
             "INSERT INTO TBL_MATERIAIS VALUES (7, 'INSTALACAO', 50, 1)",
             Sub(Tela, Erros)
@@ -51,7 +51,7 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
     Public Sub Juros_apagado_vira_zero()
         Dim Juros As String = Nothing
         Dim Zero As String = Nothing
-        No_Relatorio("i89c_rel_fin_juros_apagado", "SELECT 1",
+        No_Relatorio("rel_fin_juros_apagado", "SELECT 1",
             Sub(Tela, Erros)
                 Dim Campo = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Pr_Juros")
                 Campo.Text = "2,00"

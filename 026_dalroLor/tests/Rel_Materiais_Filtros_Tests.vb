@@ -17,7 +17,7 @@ Public Class Rel_Materiais_Filtros_Tests
         Dim Segurou As Boolean
         Dim Erro_Errado As String = Nothing
         Dim Erro_Vazio As String = Nothing
-        Tela_Teste.Na_Filial("i89e_rel_mat_cme",
+        Tela_Teste.Na_Filial("rel_mat_cme",
             "CREATE TABLE TBL_CME (CD_CME INT, DS_CME VARCHAR(60))",
             AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
@@ -42,7 +42,7 @@ Public Class Rel_Materiais_Filtros_Tests
     <Fact>
     Public Sub Origem_contagem_de_entrada_com_saida_de_venda_traz_as_vendas()
         Dim Movimentos As String() = Nothing
-        Tela_Teste.Na_Filial("i89e_rel_mat_origens",
+        Tela_Teste.Na_Filial("rel_mat_origens",
             "CREATE TABLE MOVIMENTOS (CD_MOVIMENTO INT, CD_ORIGEM INT, NR_ENTRADA NUMERIC(14,2), NR_SAIDA NUMERIC(14,2)); " &
             "INSERT INTO MOVIMENTOS VALUES (1, 100, 5, 0), (2, 100, 0, 3), (3, 41, 0, 2)",
             AddressOf Tela_Teste.Sem_Dialeto,

@@ -37,7 +37,7 @@ Public Class Rel_Materiais_Temporarias_Tests
         Dim Outro As String() = Nothing
         Dim Colunas = "CD_MATERIAL, DT_ATUALIZACAO, NR_DOCUMENTO, DS_ENTIDADE, VL_ANTERIOR, VL_ATUALIZADO, VL_ULTIMA_COMPRA, VL_ICMS, VL_PIS, " &
             "VL_COFINS, VL_FRETE, VL_OUTRAS, NR_PR_LUCRO, NR_PR_DESPESAS_FIXAS"
-        No_Relatorio("i89e_rel_mat_markup",
+        No_Relatorio("rel_mat_markup",
             Tela_Teste.Tabela_Relatorio("SRE_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_ORIGEM, CD_FILIAL_MATERIAL VARCHAR(20), " & Colunas) &
             Tela_Teste.Tabela_Relatorio("TMP_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_USUARIO_ATUALIZOU, " & Colunas) &
             Tela_Teste.Tabela_Relatorio("TBL_MATERIAIS_ESTOQUE", "CD_MATERIAL, CD_FILIAL, CD_EMPRESA, NR_ESTOQUE_DISPONIVEL") &
@@ -62,7 +62,7 @@ Public Class Rel_Materiais_Temporarias_Tests
         Dim Ordens As String() = Nothing
         Dim Colunas = "CD_ENTRADA, CD_PEDIDO, CD_ITEM, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, DT_ENTRADA, DT_ENTREGA, " &
             "NR_QUANTIDADE, VL_CUSTO, DS_OBS, DS_OBS_ITEM, DS_COMENTARIOS, CD_STATUS, CD_SUBGRUPO, CD_GRUPO, CD_OBRA"
-        No_Relatorio("i89e_rel_mat_ordem_producao",
+        No_Relatorio("rel_mat_ordem_producao",
             Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO", Colunas) &
             Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_PRODUCAO_CONSUMO", Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO") &
             Tela_Teste.Tabela_Relatorio("TMP_ORDEM_PRODUCAO", "CD_USUARIO, " & Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO, " &
@@ -88,7 +88,7 @@ Public Class Rel_Materiais_Temporarias_Tests
     Public Sub Estoque_de_series_tira_as_requisitadas_e_deixa_as_de_outro_usuario()
         Dim Estoque As String() = Nothing
         Dim Outro As String() = Nothing
-        No_Relatorio("i89e_rel_mat_series",
+        No_Relatorio("rel_mat_series",
             Tela_Teste.Tabela_Relatorio("SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA", "CD_ENTRADA, CD_NOTA, CD_LANCAMENTO, CD_REQUISICAO, CD_EMPRESA, CD_FILIAL, " &
                    "CD_MATERIAL, DS_NR_SERIE, CD_STATUS, DT_HORA_LCTO, X_ENTRADA") &
             String.Concat({"NOTAS_EMITIDAS", "NOTAS_EMITIDAS_SAIDAS", "NOTAS_FATURAMENTO", "REQUISICAO", "ORDEM_PRODUCAO", "ORDEM_PRODUCAO_PRODUTO_PRODUZIDO"}.

@@ -76,7 +76,7 @@ Public Class Rel_Materiais_Tests
     ''' </summary>
     <Fact>
     Public Sub Sem_movimento_lista_a_filial_da_propria_empresa()
-        Dim Lidas = Kardex("i89d_rel_mat_sem_mov_filial",
+        Dim Lidas = Kardex("rel_mat_sem_mov_filial",
                            Sem_Movimento("INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 'MATRIZ UM'), (2, 1, 'MATRIZ DOIS'), (2, 2, 'FILIAL DOIS')"),
                            "Estoque_Movimentacao_Kardex_Sem_Movimento",
                            Sub(Tela)
@@ -92,7 +92,7 @@ Public Class Rel_Materiais_Tests
     ''' </summary>
     <Fact>
     Public Sub Sem_movimento_com_lista_de_empresas_terminada_no_separador_gera_o_relatorio()
-        Dim Lidas = Kardex("i89d_rel_mat_sem_mov_lista",
+        Dim Lidas = Kardex("rel_mat_sem_mov_lista",
                            Sem_Movimento("INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 'MATRIZ UM'), (2, 2, 'FILIAL DOIS')"),
                            "Estoque_Movimentacao_Kardex_Sem_Movimento",
                            Sub(Tela)
@@ -114,7 +114,7 @@ Public Class Rel_Materiais_Tests
             "DS_DOSAGEM, DS_INGREDIENTE_ATIVO_LIVROS, DS_FORMULACAO_LIVROS, DS_CLASSE_LIVROS, DS_CONCENTRACAO_LIVROS, DS_MATERIAL, DS_UNIDADE, " &
             "DT_LANCAMENTO, DT_CADASTRO, NR_DOCUMENTO, NR_SERIE, NR_SEAPA, NR_ANTERIOR, NR_ENTRADA, NR_SAIDA, VL_UNITARIO, VL_CUSTO_OPERACAO, " &
             "VL_CUSTO_MEDIO, NR_RECEITA, CD_LOTE, DS_LOTE, X_MOSTRAR_LMP, X_VENDA_FORA"
-        Dim Lidas = Kardex("i89d_rel_mat_lmp_empresas",
+        Dim Lidas = Kardex("rel_mat_lmp_empresas",
                            Tabela("SRE_KARDEX_COMPRAS_NOTAFISCAL_ENTRADA", Visao) &
                            "CREATE TABLE SRE_KARDEX_NOTAS_EMITIDAS_ENTRADAS (LIKE SRE_KARDEX_COMPRAS_NOTAFISCAL_ENTRADA); " &
                            "CREATE TABLE SRE_KARDEX_NOTAS_FATURAMENTO (LIKE SRE_KARDEX_COMPRAS_NOTAFISCAL_ENTRADA); " &

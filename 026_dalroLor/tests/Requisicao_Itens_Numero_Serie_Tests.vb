@@ -9,7 +9,7 @@ Public Class Requisicao_Itens_Numero_Serie_Tests
 
     ''' <summary>The messages shown when a user who may change serials closes the screen, with Editar as given.</summary>
     Private Shared Function Fechar(Editar As Boolean) As List(Of String)
-        Return Tela_Teste.Na_Filial("i89g_serie_fechar", "CREATE TABLE SEM_USO (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
+        Return Tela_Teste.Na_Filial("serie_fechar", "CREATE TABLE SEM_USO (CD INT)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Requisicao_Itens_Numero_Serie)()
                     Dim Permissoes As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT TRUE AS X_INCLUIR, TRUE AS X_EXCLUIR, TRUE AS X_ALTERAR")

@@ -7,7 +7,7 @@ Imports dalroLor
 ''' </summary>
 Public Class Requisicao_Simplificada_Tests
 
-    Private Const Esquema As String = "i89j_requisicao_simplificada"
+    Private Const Esquema As String = "requisicao_simplificada"
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)

@@ -16,7 +16,7 @@ Public Class Requisicao_Tests
     <Fact>
     Public Sub Ordem_de_trabalho_obrigatoria_em_branco_impede_gravar_sem_servidor_SKC()
         Dim Marca As String = Nothing
-        Dim Mensagens = Tela_Teste.Na_Filial("i89f_requisicao",
+        Dim Mensagens = Tela_Teste.Na_Filial("requisicao",
             "CREATE FUNCTION ISNULL(VARCHAR, VARCHAR) RETURNS VARCHAR LANGUAGE SQL AS 'SELECT COALESCE($1, $2)'; " &
             "CREATE TABLE TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS (CD_EMPRESA INT, CD_FILIAL INT, DS_ENDERECO_SERVIDOR_SKC VARCHAR(60), DS_BANCO_DADOS_SKC VARCHAR(60)); " &
             "INSERT INTO TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS VALUES (1, 1, '127.0.0.1', 'SKC'); " &

@@ -15,7 +15,7 @@ Public Class ScriptSQL_Tests
     <Fact>
     Public Sub Script_do_comparador_perde_so_as_linhas_GO()
         Dim Gravados As String() = Nothing
-        Tela_Teste.Na_Filial("i89h_script_go",
+        Tela_Teste.Na_Filial("script_go",
             "CREATE TABLE SCRIPT_ALVO (CD_GOVERNO INT)",
             AddressOf Tela_Teste.Sem_Dialeto,
             Sub()

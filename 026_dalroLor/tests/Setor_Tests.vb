@@ -15,7 +15,7 @@ Public Class Setor_Tests
     Public Sub Gravacao_que_nao_abre_a_tabela_fica_na_tela()
         Dim Falha = Record.Exception(
             Sub()
-                Tela_Teste.Na_Filial("i89h_setor_gravar", "CREATE TABLE SEM_SETOR (CD_SETOR INT)", AddressOf Tela_Teste.Sem_Dialeto,
+                Tela_Teste.Na_Filial("setor_gravar", "CREATE TABLE SEM_SETOR (CD_SETOR INT)", AddressOf Tela_Teste.Sem_Dialeto,
                     Sub()
                         Using Tela = Tela_Teste.Desenhada(Of frm_Setor)()
                             GetType(frm_Setor).GetField("TbSetor", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco})

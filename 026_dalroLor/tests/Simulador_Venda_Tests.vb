@@ -19,7 +19,7 @@ Public Class Simulador_Venda_Tests
     <Fact>
     Public Sub Custo_digitado_fica_como_foi_digitado()
         Dim Custo As Double = -1
-        Tela_Teste.Na_Filial("i89h_simulador_custo", Regras, AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("simulador_custo", Regras, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Simulador_Venda)()
                     Achar(Of ComboBox)(Tela, "cmb_Preco_Sugerido").SelectedIndex = 0
@@ -42,7 +42,7 @@ Public Class Simulador_Venda_Tests
     Public Sub Credito_de_ICMS_volta_a_zero_ao_trocar_a_base_de_custo()
         Dim Credito As Double = -1
         Dim Valor_Credito As Double = -1
-        Tela_Teste.Na_Filial("i89h_simulador_credito", Regras, AddressOf Tela_Teste.Sem_Dialeto,
+        Tela_Teste.Na_Filial("simulador_credito", Regras, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Simulador_Venda)()
                     Dim Base = Achar(Of ComboBox)(Tela, "cmb_Preco_Sugerido")

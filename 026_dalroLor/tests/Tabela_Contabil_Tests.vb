@@ -40,7 +40,7 @@ Public Class Tabela_Contabil_Tests
     <Fact>
     Public Sub Renumerar_itens_numera_todos_os_itens_da_tabela()
         Dim Itens As String() = Nothing
-        Na_Tela("i89i_contabil_renumerar",
+        Na_Tela("contabil_renumerar",
             "INSERT INTO TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO (CD_TABELA_CONTABIL, CD_ITEM, CD_EMPRESA, DS_REGRA) VALUES " &
             "(5, 2, NULL, NULL), (5, 5, NULL, NULL), (6, 4, 1, 'A'), (6, 7, 1, 'B')",
             Sub(Tela)
@@ -64,7 +64,7 @@ Public Class Tabela_Contabil_Tests
     <Fact>
     Public Sub Item_sem_conta_configurada_e_gravado()
         Dim Itens As String() = Nothing
-        Na_Tela("i89i_contabil_origem_zero", "",
+        Na_Tela("contabil_origem_zero", "",
             Sub(Tela)
                 Tela_Teste.Achar(Of Label)(Tela, "lbl_Cod").Text = "5"
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Multipla_Contabilizacao").SelectedIndex = 0
@@ -86,7 +86,7 @@ Public Class Tabela_Contabil_Tests
     <Fact>
     Public Sub Item_gravado_continua_na_tela()
         Dim Mostrados As New List(Of String)
-        Na_Tela("i89i_contabil_recarga",
+        Na_Tela("contabil_recarga",
             "INSERT INTO TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO (CD_TABELA_CONTABIL, CD_ITEM, CD_CONTA_DEBITO, CD_ORIGEM_DEBITO, " &
             "CD_CONTA_CREDITO, CD_ORIGEM_CREDITO, CD_HISTORICO_PADRAO) VALUES (5, 1, 200, 1, 100, 1, 10), (5, 2, 200, 1, 100, 1, 20)",
             Sub(Tela)

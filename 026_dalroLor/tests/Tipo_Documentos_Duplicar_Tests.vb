@@ -18,7 +18,7 @@ Public Class Tipo_Documentos_Duplicar_Tests
     <Fact>
     Public Sub Duplicar_copia_os_tipos_que_faltam_na_empresa_destino()
         Dim Copiados As String() = Nothing
-        Tela_Teste.Na_Filial("g1_tipo_doc_duplicar",
+        Tela_Teste.Na_Filial("tipo_doc_duplicar",
             "CREATE TABLE Faturamento_Documentacao_Tipos (Empresa INT, Codigo INT, Incluido_Por VARCHAR(20), Alterado_Por VARCHAR(20), " &
             "Incluido_Data TIMESTAMP, Alterado_Data TIMESTAMP, Excluido_Por VARCHAR(20), Excluido_Data TIMESTAMP); " &
             "INSERT INTO Faturamento_Documentacao_Tipos (Empresa, Codigo) VALUES (1, 7), (1, 8), (2, 8)",

@@ -12,7 +12,7 @@ Public Class Usuarios_Departamentos_Permitidos_Tests
     ''' </summary>
     <Fact>
     Public Sub Item_editado_para_departamento_ja_vinculado_e_recusado()
-        Dim Mensagens = Tela_Teste.Na_Filial("g5_departamentos_permitidos", "CREATE TABLE TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES (CD_ID INT, CD_CODUSUARIO INT, CD_ITEM INT, CD_DEPARTAMENTO INT); " &
+        Dim Mensagens = Tela_Teste.Na_Filial("departamentos_permitidos", "CREATE TABLE TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES (CD_ID INT, CD_CODUSUARIO INT, CD_ITEM INT, CD_DEPARTAMENTO INT); " &
                                                                         "INSERT INTO TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES VALUES (1, 5, 1, 10), (2, 5, 2, 20)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela As New frm_Usuarios_Departamentos_Permitidos

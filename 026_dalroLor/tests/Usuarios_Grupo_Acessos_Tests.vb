@@ -36,7 +36,7 @@ Public Class Usuarios_Grupo_Acessos_Tests
     ''' </summary>
     <Fact>
     Public Sub Limite_financeiro_salvo_de_outra_aba_e_gravado()
-        No_Grupo("i93g4_grupo_limites",
+        No_Grupo("grupo_limites",
                  "CREATE TABLE TBL_USUARIOS_GRUPO (CD_GRUPO INT, X_PESQUISA_TITULOS_CP INT, X_PESQUISA_TITULOS_CR INT, VL_MAXIMO_BAIXA_TITULOS_CP NUMERIC(14,2), " &
                  "VL_MAXIMO_BAIXA_TITULOS_CR NUMERIC(14,2), PR_MAXIMO_DESCONTO_FINANCEIRO NUMERIC(14,2), VL_MAXIMO_DESCONTO_FINANCEIRO NUMERIC(14,2)); " &
                  "INSERT INTO TBL_USUARIOS_GRUPO VALUES (7, 0, 0, 0, 0, 0, 0)",

@@ -13,7 +13,7 @@ Public Class Usuarios_Visualiza_Permissoes_Tests
     <Fact>
     Public Sub Usuario_sem_valor_no_direito_de_editar_nao_ve_os_botoes_de_gravar()
         Dim Salvar As Boolean = True, Todos As Boolean = True
-        Tela_Teste.Na_Filial("g5_visualiza_permissoes", "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, X_PERMITE_EDITAR_PERMISSOES_JANELAS BOOLEAN); " &
+        Tela_Teste.Na_Filial("visualiza_permissoes", "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, X_PERMITE_EDITAR_PERMISSOES_JANELAS BOOLEAN); " &
                                                         "INSERT INTO TBL_USUARIOS VALUES (1, NULL)", AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Using Tela As New frm_Usuarios_Visualiza_Permissoes
