@@ -22,7 +22,7 @@ Public Class Materiais_SubGrupo_Tests
                 End Using
             End Sub)
         Assert.NotNull(Subgrupo)
-        Assert.Equal(ADODB.CursorLocationEnum.adUseClient, CType(Subgrupo.CursorLocation, ADODB.CursorLocationEnum))
+        Assert.Equal(ADODB.CursorLocationEnum.adUseClient, Subgrupo.CursorLocation)
     End Sub
 
 End Class

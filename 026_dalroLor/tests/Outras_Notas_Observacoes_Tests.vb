@@ -138,7 +138,7 @@ Public Class Outras_Notas_Observacoes_Tests
                 End Using
                 Ajustes = Tela_Teste.Linhas("SELECT VL_AJUSTE_BASE_ICMS FROM TBL_NOTAS_EMITIDAS_ITENS")
             End Sub)
-        Assert.DoesNotContain(Mensagens, Function(Texto) CStr(Texto).Contains("abaixo do Permitido"))
+        Assert.DoesNotContain(Mensagens, Function(Texto) Texto.Contains("abaixo do Permitido"))
         Assert.Equal({"-100,00"}, Ajustes)
     End Sub
 
@@ -165,7 +165,7 @@ Public Class Outras_Notas_Observacoes_Tests
                 Frete = Tela_Teste.Linhas("SELECT VL_FRETE FROM TBL_NOTAS_EMITIDAS")
                 Frete_Tela = Achar(Of TextBox)(Nota, "txt_VlFrete_NF").Text
             End Sub)
-        Assert.Contains(Mensagens, Function(Texto) CStr(Texto).StartsWith("Os Valores de Frete"))
+        Assert.Contains(Mensagens, Function(Texto) Texto.StartsWith("Os Valores de Frete"))
         Assert.Equal({"0,00"}, Frete)
         Assert.Equal("0,00", Frete_Tela)
     End Sub
