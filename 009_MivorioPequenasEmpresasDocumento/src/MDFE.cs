@@ -86,7 +86,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos
             // 0.
             if (consultaNaoEncerrado.infMDFe != null)
                 for (var i = 0; i < consultaNaoEncerrado.infMDFe.Length; i++)
-                    mdfeRetorno.Xmls.Add(i, (XmlNode)XmlUtils.SerializarToXmlDocument(consultaNaoEncerrado.infMDFe[i], true));
+                    mdfeRetorno.Xmls.Add(i, XmlUtils.SerializarToXmlDocument(consultaNaoEncerrado.infMDFe[i], true));
             return mdfeRetorno;
         }
         #endregion

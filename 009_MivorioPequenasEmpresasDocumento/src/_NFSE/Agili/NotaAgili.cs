@@ -81,7 +81,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili
 			try
 			{
 				if (webMethodReturn != null)
-					NFSETransmitir.Protocolo = XDocumentUtils.GetNodeValue(XDocumentUtils.ToXDocument(webMethodReturn), XDocumentUtils.ToXPathElement("Protocolo", false), (Func<string, string>)null, false);
+					NFSETransmitir.Protocolo = XDocumentUtils.GetNodeValue(XDocumentUtils.ToXDocument(webMethodReturn), XDocumentUtils.ToXPathElement("Protocolo", false), null, false);
 				return NFSETransmitir.Protocolo;
 			}
 			catch

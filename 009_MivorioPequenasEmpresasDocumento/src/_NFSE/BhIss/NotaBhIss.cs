@@ -31,7 +31,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
             do
             {
                 contador++;
-                retorno = ThreadUtils.WaitAndExecute(() => XmlUtils.Deserializar<ConsultarSituacaoLoteRpsResposta>((string)GetWebService().ExecuteMethod<string>("ConsultarSituacaoLoteRps", new object[] {
+                retorno = ThreadUtils.WaitAndExecute(() => XmlUtils.Deserializar<ConsultarSituacaoLoteRpsResposta>(GetWebService().ExecuteMethod<string>("ConsultarSituacaoLoteRps", new object[] {
                                                      GetnfseCabecMsg(),
                                                      GetXmlConsultarSituacaoLoteRpsEnvio(protocolo)
                                                  })), contador == 0 ? 0 : 5000);

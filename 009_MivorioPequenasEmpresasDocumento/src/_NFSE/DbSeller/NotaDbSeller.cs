@@ -124,7 +124,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
                         InfPedidoCancelamento = new tcInfPedidoCancelamento
                         {
                             id = "cancel",
-                            CodigoCancelamento = ((int)2).ToString(),
+                            CodigoCancelamento = 2.ToString(),
                             IdentificacaoNfse = new tcIdentificacaoNfse
                             {
                                 Cnpj = dados.Prestador.CPFCNPJ,

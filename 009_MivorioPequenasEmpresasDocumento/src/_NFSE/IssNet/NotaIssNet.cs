@@ -353,7 +353,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet
         /// </summary>
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
         {
-            var mensagens = XDocumentUtils.ToXDocument(webMethodReturn).XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true)).ToDictionary(k => ((System.Xml.Linq.XElement)k).GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"), null, false), v => ((System.Xml.Linq.XElement)v).GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem"), null, false) + ((System.Xml.Linq.XElement)v).GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"), value => ("\r\nCorreção: " + value), false));
+            var mensagens = XDocumentUtils.ToXDocument(webMethodReturn).XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true)).ToDictionary(k => k.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"), null, false), v => v.GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem"), null, false) + v.GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"), value => ("\r\nCorreção: " + value), false));
             // With no messages, the raw response replaces the sent XML in Xml. GetNFSERetorno
             // depends on this side effect.
             if (!mensagens.Any())

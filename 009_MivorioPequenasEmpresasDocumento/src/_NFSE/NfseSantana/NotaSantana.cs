@@ -283,11 +283,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSantana
             // that names neither consult nor send is deserialized as a cancel reply, and an
             // unexpected document fails here.
             if(xmlWebMethodReturn.Contains("ConsultarLoteRpsResposta"))
-                return XmlUtils.Deserializar<ConsultarLoteRpsResposta>(xmlWebMethodReturn).Item as object;
+                return XmlUtils.Deserializar<ConsultarLoteRpsResposta>(xmlWebMethodReturn).Item;
             else if(xmlWebMethodReturn.Contains("EnviarLoteRpsSincronoResposta"))
-                return XmlUtils.Deserializar<EnviarLoteRpsSincronoResposta>(xmlWebMethodReturn).Item as object;
+                return XmlUtils.Deserializar<EnviarLoteRpsSincronoResposta>(xmlWebMethodReturn).Item;
             else
-                return XmlUtils.Deserializar<CancelarNfseResposta>(xmlWebMethodReturn).Item as object;
+                return XmlUtils.Deserializar<CancelarNfseResposta>(xmlWebMethodReturn).Item;
         }
 
         /// <summary>

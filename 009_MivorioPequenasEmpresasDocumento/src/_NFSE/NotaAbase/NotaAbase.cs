@@ -300,7 +300,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaAbase
             {
                 // Any failure to parse the reply is rethrown as a plain Exception whose message is
                 // the raw reply text.
-                IEnumerable<XElement> elementos = ((XDocument)XDocumentUtils.ToXDocument(webMethodReturn)).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
+                IEnumerable<XElement> elementos = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
                 // A protocol is read only when the reply has no MensagemRetorno. Otherwise an
                 // empty string is returned and NFSETransmitir.Protocolo is left unchanged.
@@ -501,12 +501,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaAbase
                 {
                     // Messages with blank text are skipped. A repeated Codigo keeps only the first
                     // message, since dictionary keys must be unique.
-                    if (XDocumentUtils.GetNodeValue((XElement)item, XDocumentUtils.ToXPathElement("Mensagem", false)).Trim() != ("") && !MensagensRetornos.Keys.Contains(XDocumentUtils.GetNodeValue((XElement)item, XDocumentUtils.ToXPathElement("Codigo", false))))
+                    if (XDocumentUtils.GetNodeValue(item, XDocumentUtils.ToXPathElement("Mensagem", false)).Trim() != ("") && !MensagensRetornos.Keys.Contains(XDocumentUtils.GetNodeValue(item, XDocumentUtils.ToXPathElement("Codigo", false))))
                     {
                         // The text is Mensagem followed by "\r\nCorreção: " plus Correcao, and the
                         // suffix is added only when a Correcao value is returned.
-                        MensagensRetornos.Add(XDocumentUtils.GetNodeValue((XElement)item, XDocumentUtils.ToXPathElement("Codigo", false)),
-                            XDocumentUtils.GetNodeValue((XElement)item, XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue((XElement)item, XDocumentUtils.ToXPathElement("Correcao", false), new Func<string, string>(value => "\r\nCorreção: " + value), false));
+                        MensagensRetornos.Add(XDocumentUtils.GetNodeValue(item, XDocumentUtils.ToXPathElement("Codigo", false)),
+                            XDocumentUtils.GetNodeValue(item, XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(item, XDocumentUtils.ToXPathElement("Correcao", false), new Func<string, string>(value => "\r\nCorreção: " + value), false));
                     }
                 }
 

@@ -344,12 +344,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
                 return (Dictionary<string, string>)webMethodReturn;
 
             var mensagens = new Dictionary<string, string>();
-            var elements = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements((string)XDocumentUtils.ToXPathElement("MensagemRetorno", true));
+            var elements = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
             foreach (XElement element in elements)
             {
-                var codigo = XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Codigo", false));
-                var mensagem = XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Correcao", false), (v) => "\r\nCorreção: " + v);
+                var codigo = XDocumentUtils.GetNodeValue(element, XDocumentUtils.ToXPathElement("Codigo", false));
+                var mensagem = XDocumentUtils.GetNodeValue(element, XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(element, XDocumentUtils.ToXPathElement("Correcao", false), (v) => "\r\nCorreção: " + v);
                 mensagens[codigo] = mensagens.ContainsKey(codigo) ? mensagens[codigo] + "\r\n" + mensagem : mensagem;
             }
 
@@ -398,7 +398,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
             {
                 // This selection is not used afterwards. What it does is make an unparseable reply
                 // throw at this point, which sends it to the catch below.
-                var elements = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements((string)XDocumentUtils.ToXPathElement("MensagemRetorno", true));
+                var elements = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
                 NFSERetorno saida = new NFSERetorno
                 {

@@ -408,7 +408,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
             this.CurrentOperation = Operation.Consultar;
 
             resposta = Mivorio.PequenasEmpresas.Utils.ThreadUtils.WaitAndExecute(() =>
-                GetWebService().ExecuteMethod<string>(ConsultarWebServiceMethodName, this.GetConsultarLoteRpsEnvio(protocolo)), minutos == 0 ? (int)(12000) : (int)(12000));
+                GetWebService().ExecuteMethod<string>(ConsultarWebServiceMethodName, this.GetConsultarLoteRpsEnvio(protocolo)), minutos == 0 ? 12000 : 12000);
             minutos++;
             return resposta;
         }

@@ -61,7 +61,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             // The time is written without a time zone offset, using the event's local value.
             evento.infEvento.dhEvento = cteEvento.DataHoraEvento.ToString("yyyy-MM-ddTHH:mm:ss");
             // Production maps to TAmb.Item1; every other environment maps to Item2.
-            evento.infEvento.tpAmb = (TAmb)((Ambiente == Ambiente.Producao) ? TAmb.Item1 : TAmb.Item2);
+            evento.infEvento.tpAmb = (Ambiente == Ambiente.Producao) ? TAmb.Item1 : TAmb.Item2;
             evento.infEvento.tpEvento = cteEvento.TipoEvento.ToString();
             evento.infEvento.nSeqEvento = cteEvento.Sequencial.ToString();
             // The detail is built before the signature so that it is included in the signed

@@ -1150,7 +1150,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             ide.cCT = i.Numero.ToString("00000000");
             ide.CFOP = i.CFOP;
             ide.natOp = i.NaturezaOperacao;
-            ide.forPag = ReflectionUtils.GetEnumMemberWithMember<TCTeInfCteIdeForPag>((int)i.FormaPagamento);
+            ide.forPag = ReflectionUtils.GetEnumMemberWithMember<TCTeInfCteIdeForPag>(i.FormaPagamento);
             ide.mod = TModCT.Item57;
             ide.serie = i.Serie.ToString();
             ide.nCT = i.Numero.ToString();
