@@ -230,16 +230,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
             // The item code is looked up as an enum member named "Item" plus the code. An unknown
             // code makes Enum.Parse throw ArgumentException, which stops the whole request from
             // being built.
-            var result = (tsItemListaServico)Enum.Parse(typeof(tsItemListaServico), "Item" + ItemListaServico);
-            return result;
+            return (tsItemListaServico)Enum.Parse(typeof(tsItemListaServico), "Item" + ItemListaServico);
         }
 
         private tsUf GetTsUf(string uf)
         {
             // The state abbreviation must match a tsUf member exactly, otherwise Enum.Parse
             // throws.
-            var result = (tsUf)Enum.Parse(typeof(tsUf), uf);
-            return result;
+            return (tsUf)Enum.Parse(typeof(tsUf), uf);
         }
 
         private tcInfRps GetInfRps()
@@ -371,22 +369,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
         {
             try
             {
-                var xx = new NFSERetorno
+                return new NFSERetorno
                 {
                     Mensagens = GetMensagensRetorno(webMethodReturn),
                     Xml = webMethodReturn.ToString()
                 };
-                return xx;
             }
             catch
             {
-                var x = new NFSERetorno
+                return new NFSERetorno
                 {
                     Xml = webMethodReturn.ToString()
 
                 };
-
-                return x;
             }
         }
         private NFSEConsultar GetNfseConsultar(string cpfCnpj, string im)

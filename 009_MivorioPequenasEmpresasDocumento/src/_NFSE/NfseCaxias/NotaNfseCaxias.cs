@@ -375,9 +375,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCaxias
             // embedded in the SOAP body.
             xmlDocumentNfse = xmlDocumentNfse.Replace("<?xml version=\"1.0\" encoding=\"utf-16\"?>", "");
 
-            var result = "<tns:obterCriticaLote xmlns:tns=\"http://ws.pc.gif.com.br/\"><xml>" + xmlDocumentNfse + "</xml></tns:obterCriticaLote>";
-
-            return result;
+            return "<tns:obterCriticaLote xmlns:tns=\"http://ws.pc.gif.com.br/\"><xml>" + xmlDocumentNfse + "</xml></tns:obterCriticaLote>";
         }
 
 

@@ -112,9 +112,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
             NFSESoapEnv.Append("<xmlEnvio><![CDATA[");
 
             // Only this exact declaration (double quotes, lowercase utf-8) is removed.
-            var x = xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("xmlns=\"http://nfse.abase.com.br/nfse.xsd\"", "");
-
-            NFSESoapEnv.Append(x);
+            NFSESoapEnv.Append(xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("xmlns=\"http://nfse.abase.com.br/nfse.xsd\"", ""));
             NFSESoapEnv.Append("]]></xmlEnvio>");
             NFSESoapEnv.Append("</" + method + ">");
             return NFSESoapEnv.ToString();

@@ -32,7 +32,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
 
             // The returned object is not used; any errors are expected to land in
             // nfeRetorno.Mensagens.
-            object obj = this.GetReturnTransmission();
+            this.GetReturnTransmission();
 
             if (this.nfeRetorno.Mensagens.Count > 0)
                 return this.nfeRetorno;
