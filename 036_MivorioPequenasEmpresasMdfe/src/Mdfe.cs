@@ -219,8 +219,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
         /// </summary>
         private XmlDocument GetXmlValidado(object obj, params string[] resourceSchemas)
         {
-            var xml = XmlUtils.SerializarToXmlDocument(obj);
-            return xml;
+            return XmlUtils.SerializarToXmlDocument(obj);
         }
 
         private XmlDocument GetXmlTransmitir()
