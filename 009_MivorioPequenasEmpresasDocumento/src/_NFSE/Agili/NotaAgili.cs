@@ -237,13 +237,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili
 		private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
 		{
 			var mensagensRetorno = new Dictionary<string, string>();
-			object obj = GetItens(webMethodReturn.ToString());
-			if (obj is AgiliXml.ListaMensagemRetorno)
+			object item = GetItens(webMethodReturn.ToString());
+			if (item is AgiliXml.ListaMensagemRetorno)
 			{
-				foreach (var mensagem in ((AgiliXml.ListaMensagemRetorno)obj).MensagemRetorno.ToList())
+				foreach (var mensagem in ((AgiliXml.ListaMensagemRetorno)item).MensagemRetorno.ToList())
 					mensagensRetorno.Add(mensagem.Codigo, string.Format("{0}{2}Correção: {1}", mensagem.Mensagem, mensagem.Correcao, Environment.NewLine));
 			}
-			else if (obj is AgiliXml.ConsultarLoteRpsRespostaListaNfse || obj is AgiliXml.tcCancelamentoNfse)
+			else if (item is AgiliXml.ConsultarLoteRpsRespostaListaNfse || item is AgiliXml.tcCancelamentoNfse)
 				this.Xml = webMethodReturn.ToString();
 			return mensagensRetorno;
 		}

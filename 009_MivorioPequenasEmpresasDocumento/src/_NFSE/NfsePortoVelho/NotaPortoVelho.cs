@@ -367,13 +367,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho
                 };
             }
 
-            var obj = new ConsultarLoteRpsEnvio
+            var consultarLoteRpsEnvio = new ConsultarLoteRpsEnvio
             {
                 Protocolo = nfseConsultar.Protocolo,
                 Prestador = prestador
             };
 
-            return GetXml(obj);
+            return GetXml(consultarLoteRpsEnvio);
         }
 
         private string GetConsultaSituacaoLoteRPS(string protocolo)

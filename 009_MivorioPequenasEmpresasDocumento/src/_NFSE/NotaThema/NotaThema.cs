@@ -42,7 +42,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
 
             // The XML declaration is stripped because this document is embedded inside another
             // element, where a declaration may not appear.
-            var unaxml = GetXml(
+            var xml = GetXml(
                new ConsultarLoteRpsEnvio()
                {
                    Prestador = this.GetIdentificacaoPrestador(),
@@ -54,10 +54,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
             // The request is sent as text inside the <xml> element, so its angle brackets are
             // escaped to &lt; and &gt;. Only these two characters are replaced; any other
             // character in the payload goes through exactly as GetXml produced it.
-            sb.Append(unaxml.Replace("<", "&lt;").Replace(">", "&gt;"));
+            sb.Append(xml.Replace("<", "&lt;").Replace(">", "&gt;"));
             sb.Append("</xml></consultarLoteRps>");
-            unaxml = sb.ToString();
-            return unaxml;
+            xml = sb.ToString();
+            return xml;
         }
 
         private tcIdentificacaoRps GetIdentificacaoRps()
@@ -105,7 +105,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
 
         private string GetXmlCancelarNfseEnvio(NFSECancelar dados)
         {
-            var obj = new CancelarNfseEnvio()
+            var cancelarNfseEnvio = new CancelarNfseEnvio()
             {
                 Pedido = new tcPedidoCancelamento()
                 {
@@ -123,16 +123,16 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
                     },
                 },
             };
-            this.SetSpecifiedProperty(obj);
+            this.SetSpecifiedProperty(cancelarNfseEnvio);
             // Signing comes after SetSpecifiedProperty so the signed content matches what is
             // serialized. Any change to the request after this point would not be covered by the
             // signature, which refers to the element by its id.
-            obj.Pedido.Signature = XmlUtils.GetSignature<SignatureType>(obj.Pedido, obj.Pedido.InfPedidoCancelamento.id, Certificado);
+            cancelarNfseEnvio.Pedido.Signature = XmlUtils.GetSignature<SignatureType>(cancelarNfseEnvio.Pedido, cancelarNfseEnvio.Pedido.InfPedidoCancelamento.id, Certificado);
 
             StringBuilder sb = new System.Text.StringBuilder();
 
             sb.Append("<cancelarNfse xmlns=\"http://server.nfse.thema.inf.br\"><xml>");
-            sb.Append(GetXml(obj).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<", "&lt;").Replace(">", "&gt;"));
+            sb.Append(GetXml(cancelarNfseEnvio).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<", "&lt;").Replace(">", "&gt;"));
 
             sb.Append("</xml></cancelarNfse>");
 
@@ -153,18 +153,18 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
 
         private string GetXmlEnviarLoteRpsEnvio()
         {
-            var obj = GetEnviarLoteRpsEnvio();
-            this.SetSpecifiedProperty(obj);
+            var enviarLoteRpsEnvio = GetEnviarLoteRpsEnvio();
+            this.SetSpecifiedProperty(enviarLoteRpsEnvio);
             // The batch is signed over LoteRps by its id. Each RPS inside was already signed in
             // GetRps, so the RPS signatures lie within the signed batch.
-            obj.Signature = XmlUtils.GetSignature<SignatureType>(obj, obj.LoteRps.id, Certificado);
+            enviarLoteRpsEnvio.Signature = XmlUtils.GetSignature<SignatureType>(enviarLoteRpsEnvio, enviarLoteRpsEnvio.LoteRps.id, Certificado);
             // The batch is checked against the Thema schemas here. The result is kept in Xml so
             // GetNFSERetorno can return the sent document.
-            Xml = GetXml(obj, Properties.Resources.Thema_nfse, Properties.Resources.Thema_xmldsig_core_schema20020212);
+            Xml = GetXml(enviarLoteRpsEnvio, Properties.Resources.Thema_nfse, Properties.Resources.Thema_xmldsig_core_schema20020212);
             var sb = new System.Text.StringBuilder();
-            var unaxml = Xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;");
+            var xmlEscapado = Xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;");
             sb.Append("<recepcionarLoteRpsLimitado xmlns=\"http://server.nfse.thema.inf.br\"><xml>");
-            sb.Append(unaxml);
+            sb.Append(xmlEscapado);
             sb.Append("</xml></recepcionarLoteRpsLimitado>");
             return sb.ToString();
         }

@@ -292,7 +292,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
 
         private tcDadosServico GetServico()
         {
-            var tt = new tcDadosServico
+            var servico = new tcDadosServico
             {
                 Valores = GetTcValoresDeclaracaoServico(),
                 IssRetido = (sbyte)NFSETransmitir.Servico.IssRetido,
@@ -309,10 +309,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
             // numeric value as IssRetido.
             if ((int)NFSETransmitir.Servico.IssRetido != (int)IssRetido.IssNaoRetido)
             {
-                tt.ResponsavelRetencao = (sbyte)NFSETransmitir.Servico.IssRetido;
+                servico.ResponsavelRetencao = (sbyte)NFSETransmitir.Servico.IssRetido;
             }
 
-            return tt;
+            return servico;
         }
 
         private tcValoresDeclaracaoServico GetTcValoresDeclaracaoServico()
