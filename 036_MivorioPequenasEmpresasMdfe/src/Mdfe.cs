@@ -95,9 +95,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
 
         private string PrepareTMDFeInfMDFeSupl(TAmb tAmb)
         {
-            var infMdfeSupl = $@"<infMDFeSupl><qrCodMDFe><![CDATA[{GetUrlQrCode(GetChave(), tAmb)}]]></qrCodMDFe></infMDFeSupl>";
-
-            return infMdfeSupl;
+            return $@"<infMDFeSupl><qrCodMDFe><![CDATA[{GetUrlQrCode(GetChave(), tAmb)}]]></qrCodMDFe></infMDFeSupl>";
         }
 
         public string GetUrlQrCode(string chave, TAmb tAmb)
@@ -122,11 +120,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
         {
             SetPropertyClientCertificates(ref mDFeRecepcao);
             GetAutorization(mDFeRecepcao);
-            var tRetMDFe = GetTRetMDFe(mDFeRecepcao);
-
-
-
-            return tRetMDFe;
+            return GetTRetMDFe(mDFeRecepcao);
         }
 
         private SoapHttpClientProtocol GetAutorization(SoapHttpClientProtocol mDFeWs)
@@ -380,7 +374,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
 
         private TRetMDFe GetTRetMDFe(SoapHttpClientProtocol mDFeRecepcaoSinc)
         {
-            var mdfeRecepcaoResult = mDFeRecepcaoSinc.GetType().GetMethod("mdfeRecepcao");
+            var metodoMdfeRecepcao = mDFeRecepcaoSinc.GetType().GetMethod("mdfeRecepcao");
             var mdfeTransmitir = GetXmlTransmitir();
             var xmlEnvio = mdfeTransmitir.OuterXml;
             ValidateXml(xmlEnvio);
@@ -388,7 +382,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
             // Validation happens first, so a document that fails the schemas is never compressed
             // or sent.
             var mdfeTransmitirCompactado = CompressToBase64(mdfeTransmitir.OuterXml);
-            var result = GetXml(mdfeRecepcaoResult.Invoke(mDFeRecepcaoSinc, new object[] { mdfeTransmitirCompactado }));
+            var result = GetXml(metodoMdfeRecepcao.Invoke(mDFeRecepcaoSinc, new object[] { mdfeTransmitirCompactado }));
             return (TRetMDFe)XmlUtils.Deserializar(result, typeof(TRetMDFe));
         }
 
@@ -673,8 +667,7 @@ namespace Mivorio.PequenasEmpresas.Mdfe
                 writer.Options = options;
                 writer.Format = BarcodeFormat.QR_CODE;
                 // Copies the writer's output into a new Bitmap.
-                var result = new Bitmap(writer.Write(Dados));
-                img = result;
+                img = new Bitmap(writer.Write(Dados));
             }
             catch (Exception ex)
             {
