@@ -42,8 +42,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class {
 
             Stream streamAnswer = responseServices.GetResponseStream();
 
-            string retorno = new StreamReader(streamAnswer).ReadToEnd().ToXDocument().Root.XPathSelectElement("Body".ToXPathElement()).FirstNode.ToString();
-            return retorno;
+            return new StreamReader(streamAnswer).ReadToEnd().ToXDocument().Root.XPathSelectElement("Body".ToXPathElement()).FirstNode.ToString();
         }
 
         public T ExecuteMethod<T>(string methodName, params object[] parameters) {

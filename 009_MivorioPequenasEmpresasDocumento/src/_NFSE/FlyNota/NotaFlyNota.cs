@@ -70,9 +70,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
         {
             // Query requests are not signed. Only the declaration is removed and Prestador and
             // Protocolo get an empty default namespace.
-            var retorno = GetXml(consultarSituacaoLoteRpsEnvio).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<Prestador", "<Prestador xmlns=\"\"").Replace("<Protocolo", "<Protocolo xmlns=\"\"");
-
-            return retorno;
+            return GetXml(consultarSituacaoLoteRpsEnvio).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<Prestador", "<Prestador xmlns=\"\"").Replace("<Protocolo", "<Protocolo xmlns=\"\"");
         }
 
         /// <summary>
@@ -96,9 +94,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
 
         private string PrepareConsultaLoteRps(ConsultarLoteRpsEnvio consultarLoteRpsEnvio)
         {
-            var retorno = GetXml(consultarLoteRpsEnvio).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<Prestador", "<Prestador xmlns=\"\"").Replace("<Protocolo", "<Protocolo xmlns=\"\"");
-
-            return retorno;
+            return GetXml(consultarLoteRpsEnvio).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<Prestador", "<Prestador xmlns=\"\"").Replace("<Protocolo", "<Protocolo xmlns=\"\"");
         }
 
         #endregion envio

@@ -138,8 +138,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar
             enviarLoteRpsEnvio.LoteRps.ListaRps[0].Signature = XmlUtils.GetSignature<SignatureType>(enviarLoteRpsEnvio.LoteRps.ListaRps[0], enviarLoteRpsEnvio.LoteRps.ListaRps[0].InfRps.id, Certificado);
             // Sending validates against the Gaspar-specific schemas, while the query messages use
             // the Publica schemas.
-            var xml = GetXml(enviarLoteRpsEnvio, Properties.Resources.Gaspar_nfse, Properties.Resources.gaspar_xmldsig_core_schema20020212);
-            return xml;
+            return GetXml(enviarLoteRpsEnvio, Properties.Resources.Gaspar_nfse, Properties.Resources.gaspar_xmldsig_core_schema20020212);
         }
         /// <summary>
         /// Blocks the calling thread while polling, and returns without reporting whether

@@ -57,9 +57,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoJosePinhai
 
             // The XML declaration is stripped because the batch is sent as a string parameter next
             // to the header, not as a standalone document.
-            var xml = GetXml(enviarLoteRpsEnvio, GetSchemas()).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
-
-            return xml;
+            return GetXml(enviarLoteRpsEnvio, GetSchemas()).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
         }
 
         private String[] GetSchemas()
@@ -220,9 +218,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoJosePinhai
             };
 
             // The cancel request reuses the send schemas and is not signed.
-            var xml = GetXml(cancelarEnvio, GetSchemas()).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
-
-            return xml;
+            return GetXml(cancelarEnvio, GetSchemas()).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
         }
 
         private Dictionary<String, String> GetMensagensRetorno(object webMethodReturn)

@@ -117,8 +117,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria
             };
 
             // No schemas are passed for the query request, unlike the send request.
-            var xml = GetXml(result, new string[0]);
-            return xml;
+            return GetXml(result, new string[0]);
         }
 
         tcDadosServico GetServico()
