@@ -13,6 +13,9 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
         [JsonProperty("cpfCnpj")]
         public string CpfCnpj { get; set; }
 
+        /// <summary>
+        /// Sent as a string, unlike the long in ConsultaEmpresaRetornoDTo.
+        /// </summary>
         [JsonProperty("inscricaoMunicipal")]
         public string InscricaoMunicipal { get; set; }
 

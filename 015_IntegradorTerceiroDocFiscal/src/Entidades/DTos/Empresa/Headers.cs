@@ -1,5 +1,8 @@
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// Headers the webhook call will carry.
+    /// </summary>
     public class Headers
     {
         /// <summary>

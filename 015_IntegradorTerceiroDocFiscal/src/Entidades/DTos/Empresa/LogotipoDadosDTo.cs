@@ -1,5 +1,8 @@
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// CNPJ plus logo file bytes.
+    /// </summary>
     public class LogotipoDadosDTo
     {
         public string cnpj { get; set; }

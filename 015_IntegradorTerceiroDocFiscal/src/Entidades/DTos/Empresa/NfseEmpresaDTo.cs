@@ -5,7 +5,7 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
     /// <summary>
     /// Service-invoice settings of a company. The same type is sent inside EmpresaDTo and read back
-    /// in ConsultaEmpresaRetornoDTo.
+    /// in ConsultaEmpresaRetornoDTo. Ativo turns issuing on for the company.
     /// </summary>
     public class NfseEmpresaDTo
     {

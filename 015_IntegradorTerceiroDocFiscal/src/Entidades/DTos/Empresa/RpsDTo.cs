@@ -2,6 +2,9 @@ using Newtonsoft.Json;
 
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// RPS settings: batch, per-series numbering, and whether the service numbers them itself.
+    /// </summary>
     public class RpsDTo
     {
         [JsonProperty("lote")]

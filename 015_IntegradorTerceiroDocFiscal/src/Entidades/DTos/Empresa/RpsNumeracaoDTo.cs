@@ -2,6 +2,9 @@ using Newtonsoft.Json;
 
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// One series and its current number.
+    /// </summary>
     public class RpsNumeracaoDTo
     {
         [JsonProperty("numero")]

@@ -1,5 +1,8 @@
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// Query string entry of a webhook.
+    /// </summary>
     public class TextoConsulta
     {
         /// <summary>

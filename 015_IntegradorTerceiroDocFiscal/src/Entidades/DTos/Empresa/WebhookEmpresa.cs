@@ -2,6 +2,9 @@ using System;
 
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
 {
+    /// <summary>
+    /// Webhook target: URL, verb, query string and headers.
+    /// </summary>
     public class WebhookEmpresa
     {
         /// <summary>

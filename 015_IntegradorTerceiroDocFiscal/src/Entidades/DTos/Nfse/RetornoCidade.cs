@@ -5,7 +5,7 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 {
     /// <summary>
     /// Per-city capabilities as returned by the service. Every property is bound to an explicit
-    /// lowercase camelCase key.
+    /// lowercase camelCase key. Each bool says whether that city needs or supports the feature.
     /// </summary>
     public class RetornoCidade
     {
@@ -51,7 +51,8 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
         public bool Substituicao { get; set; }
 
         /// <summary>
-        /// Numeric here, while RetornoConsultaNfseDTo reads the same key as a string.
+        /// Numeric here, while RetornoConsultaNfseDTo reads the same key as a string. Descricao
+        /// below is numeric too, though both names suggest text.
         /// </summary>
         [JsonProperty("informacoesComplementares")]
         public long InformacoesComplementares { get; set; }

@@ -2,7 +2,7 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 {
     /// <summary>
     /// No attributes, so Newtonsoft binds "message" and "data" to these properties by name,
-    /// ignoring case.
+    /// ignoring case. This is the reply to a correction query.
     /// </summary>
     public class RetornoConsultaCorrecaoNotaDTo
     {

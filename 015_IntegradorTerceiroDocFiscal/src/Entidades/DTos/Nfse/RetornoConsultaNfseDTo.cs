@@ -13,7 +13,7 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
         public string IdIntegracao { get; set; }
 
         /// <summary>
-        /// The key is "error", not "erro".
+        /// The key is "error", not "erro". Filled only when the service reports a problem.
         /// </summary>
         [JsonProperty("error")]
         public RetornoErroConsultaNfse Erro { get; set; }
@@ -102,6 +102,9 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
         [JsonProperty("xml")]
         public PdfDTo Xml { get; set; }
 
+        /// <summary>
+        /// Holds the municipal outcome: authorization, verification code and number.
+        /// </summary>
         [JsonProperty("retorno")]
         public RetornoDadosNfseDTo RetornoNfse { get; set; }
     }

@@ -3,6 +3,9 @@ using System;
 
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 {
+    /// <summary>
+    /// What the municipality returned for the invoice.
+    /// </summary>
     public class RetornoDadosNfseDTo
     {
         [JsonProperty("protocoloPrefeitura")]

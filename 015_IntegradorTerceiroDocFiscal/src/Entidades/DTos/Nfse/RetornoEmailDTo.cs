@@ -1,7 +1,8 @@
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 {
     /// <summary>
-    /// No attributes, so "message" and "data" bind by property name, ignoring case.
+    /// No attributes, so "message" and "data" bind by property name, ignoring case. This is the
+    /// reply to an e-mail request.
     /// </summary>
     public class RetornoEmailDTo
     {

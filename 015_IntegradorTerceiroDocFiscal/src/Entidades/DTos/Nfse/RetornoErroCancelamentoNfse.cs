@@ -9,7 +9,7 @@ namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 
         /// <summary>
         /// Typed as object, so Newtonsoft leaves it as a JObject, JArray or primitive, and callers
-        /// must inspect it.
+        /// must inspect it. It is left as object because its shape varies.
         /// </summary>
         [JsonProperty("data")]
         public object Data { get; set; }

@@ -3,6 +3,9 @@ using System;
 
 namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
 {
+    /// <summary>
+    /// One webhook delivery record for an invoice.
+    /// </summary>
     public class WebHookNfseDTo
     {
         /// <summary>
