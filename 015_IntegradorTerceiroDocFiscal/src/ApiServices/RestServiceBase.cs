@@ -28,28 +28,22 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
                     case StatusRetornoEnum.Criado:
                         // A 201 body must parse as RetornoDadosDTo to supply the message, while
                         // the raw body text still becomes Dados.
-                        var retornoDados = JsonConvert.DeserializeObject<RetornoDadosDTo>(restResponse.Content);
-                        return TratarRetornoCriado(restResponse, retornoDados);
+                        return TratarRetornoCriado(restResponse, JsonConvert.DeserializeObject<RetornoDadosDTo>(restResponse.Content));
 
                     case StatusRetornoEnum.Processamento:
-                        var retornoProcessamento = JsonConvert.DeserializeObject<RetornoDadosDTo>(restResponse.Content);
-                        return TratarRetornoProcessamento(retornoProcessamento);
+                        return TratarRetornoProcessamento(JsonConvert.DeserializeObject<RetornoDadosDTo>(restResponse.Content));
 
                     case StatusRetornoEnum.BadRequest:
-                        var badRequest = JsonConvert.DeserializeObject<BadRequestRetornoDTo>(restResponse.Content);
-                        return TratarRetornoBadRequest(badRequest);
+                        return TratarRetornoBadRequest(JsonConvert.DeserializeObject<BadRequestRetornoDTo>(restResponse.Content));
 
                     case StatusRetornoEnum.SemAutorizacao:
-                        var innaotoken = JsonConvert.DeserializeObject<BadRequestRetornoDTo>(restResponse.Content);
-                        return TratarRetornoSemAutorizacao(innaotoken);
+                        return TratarRetornoSemAutorizacao(JsonConvert.DeserializeObject<BadRequestRetornoDTo>(restResponse.Content));
 
                     case StatusRetornoEnum.NaoEncontrado:
-                        var retornoNaoEncontrado = JsonConvert.DeserializeObject<RetornoNaoEncontradoDTo>(restResponse.Content);
-                        return TratarRetornoNaoEncontrado(retornoNaoEncontrado);
+                        return TratarRetornoNaoEncontrado(JsonConvert.DeserializeObject<RetornoNaoEncontradoDTo>(restResponse.Content));
 
                     case StatusRetornoEnum.Conflito:
-                        var retornoConflito = JsonConvert.DeserializeObject<RetornoConflitoDTo>(restResponse.Content);
-                        return TratarRetornoConflito(retornoConflito);
+                        return TratarRetornoConflito(JsonConvert.DeserializeObject<RetornoConflitoDTo>(restResponse.Content));
 
                     default:
                         break;
