@@ -64,24 +64,24 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
             return new RetornoDTo();
         }
 
-        private RetornoDTo TratarRetornoOk(IRestResponse IRestResponse, bool retornarBytes = false)
+        private RetornoDTo TratarRetornoOk(IRestResponse restResponse, bool retornarBytes = false)
         {
             // Dados is the raw body text, or its bytes when retornarBytes is true. A 200 body is
             // never deserialized.
             return new RetornoDTo
             {
-                Dados = retornarBytes ? IRestResponse.RawBytes : (object)IRestResponse.Content,
+                Dados = retornarBytes ? restResponse.RawBytes : (object)restResponse.Content,
                 Mensagem = "Operação Realizada Com Sucesso!",
                 Sucesso = true,
                 StatusRetorno = StatusRetornoEnum.Ok
             };
         }
 
-        private RetornoDTo TratarRetornoCriado(IRestResponse IRestResponse, RetornoDadosDTo retornoDados)
+        private RetornoDTo TratarRetornoCriado(IRestResponse restResponse, RetornoDadosDTo retornoDados)
         {
             return new RetornoDTo
             {
-                Dados = IRestResponse.Content,
+                Dados = restResponse.Content,
                 Mensagem = retornoDados.Message,
                 Sucesso = true,
                 StatusRetorno = StatusRetornoEnum.Criado
