@@ -27,23 +27,23 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
             _client = new RestClient(UrlBase);
         }
 
-        public RetornoDTo Post(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        public RetornoDTo Post(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.POST, rota, obj, tipoConteudo, arquivo);
+            var request = ConfigurarRequisicao(Method.POST, rota, dados, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response);
         }
 
-        public RetornoDTo Patch(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        public RetornoDTo Patch(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.PATCH, rota, obj, tipoConteudo, arquivo);
+            var request = ConfigurarRequisicao(Method.PATCH, rota, dados, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response);
         }
 
-        public RetornoDTo Put(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        public RetornoDTo Put(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.PUT, rota, obj, tipoConteudo, arquivo);
+            var request = ConfigurarRequisicao(Method.PUT, rota, dados, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response);
         }
@@ -52,16 +52,16 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
         /// With retornarBytes true, a 200 answer carries RawBytes in Dados for binary content.
         /// Other statuses ignore the flag.
         /// </summary>
-        public RetornoDTo Get(string rota, object obj = null, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
+        public RetornoDTo Get(string rota, object dados = null, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
         {
-            var request = ConfigurarRequisicao(Method.GET, rota, obj, tipoConteudo, arquivo);
+            var request = ConfigurarRequisicao(Method.GET, rota, dados, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response, retornarBytes);
         }
 
-        public RetornoDTo Delete(string rota, object obj = null, string tipoConteudo = "application/json", byte[] arquivo = null)
+        public RetornoDTo Delete(string rota, object dados = null, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.DELETE, rota, obj, tipoConteudo, arquivo);
+            var request = ConfigurarRequisicao(Method.DELETE, rota, dados, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response);
         }
