@@ -29,23 +29,17 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
 
         public RetornoDTo Post(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.POST, rota, dados, tipoConteudo, arquivo);
-            var response = _client.Execute(request);
-            return TratarRetornoApi(response);
+            return TratarRetornoApi(_client.Execute(ConfigurarRequisicao(Method.POST, rota, dados, tipoConteudo, arquivo)));
         }
 
         public RetornoDTo Patch(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.PATCH, rota, dados, tipoConteudo, arquivo);
-            var response = _client.Execute(request);
-            return TratarRetornoApi(response);
+            return TratarRetornoApi(_client.Execute(ConfigurarRequisicao(Method.PATCH, rota, dados, tipoConteudo, arquivo)));
         }
 
         public RetornoDTo Put(string rota, object dados, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.PUT, rota, dados, tipoConteudo, arquivo);
-            var response = _client.Execute(request);
-            return TratarRetornoApi(response);
+            return TratarRetornoApi(_client.Execute(ConfigurarRequisicao(Method.PUT, rota, dados, tipoConteudo, arquivo)));
         }
 
         /// <summary>
@@ -54,16 +48,12 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
         /// </summary>
         public RetornoDTo Get(string rota, object dados = null, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
         {
-            var request = ConfigurarRequisicao(Method.GET, rota, dados, tipoConteudo, arquivo);
-            var response = _client.Execute(request);
-            return TratarRetornoApi(response, retornarBytes);
+            return TratarRetornoApi(_client.Execute(ConfigurarRequisicao(Method.GET, rota, dados, tipoConteudo, arquivo)), retornarBytes);
         }
 
         public RetornoDTo Delete(string rota, object dados = null, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
-            var request = ConfigurarRequisicao(Method.DELETE, rota, dados, tipoConteudo, arquivo);
-            var response = _client.Execute(request);
-            return TratarRetornoApi(response);
+            return TratarRetornoApi(_client.Execute(ConfigurarRequisicao(Method.DELETE, rota, dados, tipoConteudo, arquivo)));
         }
 
         private RestRequest ConfigurarRequisicao(Method metodo, string urlMetodo, object dados, string tipoConteudo, byte[] arquivo)
