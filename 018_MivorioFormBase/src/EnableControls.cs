@@ -9,17 +9,17 @@ namespace Mivorio.FormBase
         /// <summary>
         /// Controls left untouched by Apply. An empty list enables every field.
         /// </summary>
-        IEnumerable<Control> ControlsReadyOnly;
+        IEnumerable<Control> ControlsReadOnly;
 
-        public EnableControls(Form form , IEnumerable<Control> controlsReadyOnly)
+        public EnableControls(Form form , IEnumerable<Control> controlsReadOnly)
         {
-            this.ControlsReadyOnly = controlsReadyOnly;
+            this.ControlsReadOnly = controlsReadOnly;
             this.Apply(form);
         }
 
         public EnableControls(Form form)
         {
-            this.ControlsReadyOnly = new List<Control>();
+            this.ControlsReadOnly = new List<Control>();
             this.Apply(form);
         }
 
@@ -38,7 +38,7 @@ namespace Mivorio.FormBase
                     {
                         // Matched by Name, not by reference, so any control anywhere on the form
                         // with a listed name stays as it was.
-                        if (!this.ControlsReadyOnly.ToList().Exists(y => y.Name == x.Name))
+                        if (!this.ControlsReadOnly.ToList().Exists(y => y.Name == x.Name))
                             x.Enabled = true;
                     }
                 }
