@@ -26,51 +26,51 @@ namespace Mivorio.Empresarial.IntegracaoNfseNotaFacil.Api
         {
             // Runs before _token is set, so the base class authenticates this call with the
             // secret-key header.
-            var requisicao = ExecutarRequisicao(Method.POST, "/auth/login", new LoginEnvio(), codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, "/auth/login", new LoginEnvio(), codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<RetornoToken>(requisicao);
+            return JsonConvert.DeserializeObject<RetornoToken>(retorno);
         }
 
         public EmpresaRetorno CadastrarEmpresa(EmpresaEnvio empresa)
         {
             // No consumer-id header is sent here, because a company being registered has no code
             // yet.
-            var requisicao = ExecutarRequisicao(Method.POST, "/empresa/salvar", empresa, null);
+            var retorno = ExecutarRequisicao(Method.POST, "/empresa/salvar", empresa, null);
 
-            return JsonConvert.DeserializeObject<EmpresaRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<EmpresaRetorno>(retorno);
         }
 
         public EmpresaRetorno BuscarEmpresa(string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.GET, "/empresa/logada", null, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.GET, "/empresa/logada", null, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<EmpresaRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<EmpresaRetorno>(retorno);
         }
 
         public EmpresaRetorno AtualizarEmpresa(EmpresaEnvio empresa, int? codigoEmpresa, string codigoEmpresaNotaFacil)
         {
             // With codigoEmpresa null the path is "/empresa/atualizar"; with 42 it becomes
             // "/empresa/atualizar/42".
-            var requisicao = ExecutarRequisicao(Method.PUT, string.Concat("/empresa/atualizar", codigoEmpresa == null ? "" : string.Format("/{0}", codigoEmpresa)),
+            var retorno = ExecutarRequisicao(Method.PUT, string.Concat("/empresa/atualizar", codigoEmpresa == null ? "" : string.Format("/{0}", codigoEmpresa)),
                 empresa, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<EmpresaRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<EmpresaRetorno>(retorno);
         }
 
         public CidadeRetorno ObterDadosCidade(string codigoIbje, string codigoEmpresaNotaFacil)
         {
             // The code is appended without URL encoding, so callers must pass a plain numeric
             // code.
-            var requisicao = ExecutarRequisicao(Method.GET, "/cidade?codigo_ibge="+ codigoIbje, null, codigoEmpresaNotaFacil );
+            var retorno = ExecutarRequisicao(Method.GET, "/cidade?codigo_ibge="+ codigoIbje, null, codigoEmpresaNotaFacil );
 
-            return JsonConvert.DeserializeObject<CidadeRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<CidadeRetorno>(retorno);
         }
 
         public CertificadoRetorno CadastrarCertificado(CertificadoEnvio certificado, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.POST, string.Format("/certificado/salvar"), certificado, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, string.Format("/certificado/salvar"), certificado, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<CertificadoRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<CertificadoRetorno>(retorno);
         }
 
         /// <summary>
@@ -79,40 +79,40 @@ namespace Mivorio.Empresarial.IntegracaoNfseNotaFacil.Api
         /// </summary>
         public Mivorio.Empresarial.IntegracaoNfseNotaFacil.Entidades.Certificado.DeletarCertificadoRetorno DeletarCertificado(int codigoCertificado, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.DELETE, string.Format("/certificado/deletar/{0}", codigoCertificado), null, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.DELETE, string.Format("/certificado/deletar/{0}", codigoCertificado), null, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<Mivorio.Empresarial.IntegracaoNfseNotaFacil.Entidades.Certificado.DeletarCertificadoRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<Mivorio.Empresarial.IntegracaoNfseNotaFacil.Entidades.Certificado.DeletarCertificadoRetorno>(retorno);
         }
 
         public ParametrosRetorno CadastrarParametros(ParametrosEnvio parametros, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.POST, string.Format("/nfse/params/salvar"), parametros, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, string.Format("/nfse/params/salvar"), parametros, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<ParametrosRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<ParametrosRetorno>(retorno);
         }
 
         public NotaFiscalRetorno CadastrarNota(NotaFiscalEnvio notaFiscal, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.POST, string.Format("/nfse/salvar"), notaFiscal, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, string.Format("/nfse/salvar"), notaFiscal, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<NotaFiscalRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<NotaFiscalRetorno>(retorno);
         }
 
         public NotaFiscalRetorno AtualizarNotaFiscal(NotaFiscalEnvio notaFiscalEmissao, int codigoLancamento, string codigoEmpresaNotaFacil)
         {
             // codigoLancamento is the service's invoice id, the same one used by delete and
             // BuscarNotaPorId.
-            var requisicao = ExecutarRequisicao(Method.PUT, string.Format("/nfse/atualizar/{0}", codigoLancamento), 
+            var retorno = ExecutarRequisicao(Method.PUT, string.Format("/nfse/atualizar/{0}", codigoLancamento), 
                 notaFiscalEmissao, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<NotaFiscalRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<NotaFiscalRetorno>(retorno);
         }
 
         public DeletarNotaFiscalRetorno DeletarNotaFiscal(int codigoLancamento, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.DELETE, string.Format("/nfse/deletar/{0}", codigoLancamento), null, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.DELETE, string.Format("/nfse/deletar/{0}", codigoLancamento), null, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<DeletarNotaFiscalRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<DeletarNotaFiscalRetorno>(retorno);
         }
 
         /// <summary>
@@ -121,16 +121,16 @@ namespace Mivorio.Empresarial.IntegracaoNfseNotaFacil.Api
         /// </summary>
         public NotaFiscalEmissaoRetorno EmitirNota(NotaFiscalEmissao notaFiscalEmissao, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.POST, "/nfse/emitir", notaFiscalEmissao, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, "/nfse/emitir", notaFiscalEmissao, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<NotaFiscalEmissaoRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<NotaFiscalEmissaoRetorno>(retorno);
         }
 
         public NotaFiscalEmissaoRetorno BuscarNotaPorId(int codigoLancamento, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.GET, string.Format("/nfse/id/{0}", codigoLancamento), null, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.GET, string.Format("/nfse/id/{0}", codigoLancamento), null, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<NotaFiscalEmissaoRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<NotaFiscalEmissaoRetorno>(retorno);
         }
 
         /// <summary>
@@ -139,9 +139,9 @@ namespace Mivorio.Empresarial.IntegracaoNfseNotaFacil.Api
         /// </summary>
         public NotaFiscalCancelamentoRetorno CancelarNota(NotaFiscalCancelamento notaFiscalCancelamento, string codigoEmpresaNotaFacil)
         {
-            var requisicao = ExecutarRequisicao(Method.POST, string.Format("/nfse/cancelar"), notaFiscalCancelamento, codigoEmpresaNotaFacil);
+            var retorno = ExecutarRequisicao(Method.POST, string.Format("/nfse/cancelar"), notaFiscalCancelamento, codigoEmpresaNotaFacil);
 
-            return JsonConvert.DeserializeObject<NotaFiscalCancelamentoRetorno>(requisicao);
+            return JsonConvert.DeserializeObject<NotaFiscalCancelamentoRetorno>(retorno);
         }
     }
 }
