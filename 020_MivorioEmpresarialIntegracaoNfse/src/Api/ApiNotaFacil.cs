@@ -57,11 +57,11 @@ namespace Mivorio.Empresarial.IntegracaoNfseNotaFacil.Api
             return JsonConvert.DeserializeObject<EmpresaRetorno>(retorno);
         }
 
-        public CidadeRetorno ObterDadosCidade(string codigoIbje, string codigoEmpresaNotaFacil)
+        public CidadeRetorno ObterDadosCidade(string codigoIbge, string codigoEmpresaNotaFacil)
         {
             // The code is appended without URL encoding, so callers must pass a plain numeric
             // code.
-            var retorno = ExecutarRequisicao(Method.GET, "/cidade?codigo_ibge="+ codigoIbje, null, codigoEmpresaNotaFacil );
+            var retorno = ExecutarRequisicao(Method.GET, "/cidade?codigo_ibge="+ codigoIbge, null, codigoEmpresaNotaFacil );
 
             return JsonConvert.DeserializeObject<CidadeRetorno>(retorno);
         }
