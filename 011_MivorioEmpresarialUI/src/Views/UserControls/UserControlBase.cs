@@ -250,8 +250,8 @@ namespace Mivorio.Empresarial.UI.Views.UserControls
         {
             if (e.DataObject.GetDataPresent(typeof(String)))
             {
-                bool isText = Teclado.ValidarNumeros((string)e.DataObject.GetData(typeof(string)));
-                if (!isText)
+                bool textoValido = Teclado.ValidarNumeros((string)e.DataObject.GetData(typeof(string)));
+                if (!textoValido)
                 {
                     e.CancelCommand();
                 }
@@ -275,8 +275,8 @@ namespace Mivorio.Empresarial.UI.Views.UserControls
         {
             if (e.DataObject.GetDataPresent(typeof(String)))
             {
-                bool isText = Teclado.ValidarDecimal((string)e.DataObject.GetData(typeof(string)));
-                if (!isText)
+                bool textoValido = Teclado.ValidarDecimal((string)e.DataObject.GetData(typeof(string)));
+                if (!textoValido)
                 {
                     e.CancelCommand();
                 }
