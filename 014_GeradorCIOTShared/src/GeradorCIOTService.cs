@@ -46,7 +46,7 @@ namespace GeradorCIOTShared
             return new string(decriptada);
         }
 
-        private string AutenticarEObterTokenAsync()
+        private string AutenticarEObterToken()
         {
             try
             {
@@ -85,7 +85,7 @@ namespace GeradorCIOTShared
                 // Garante que temos um token válido
                 if (string.IsNullOrEmpty(_tokenAtual) || DateTime.UtcNow >= _tokenExpiracao)
                 {
-                    _tokenAtual = AutenticarEObterTokenAsync();
+                    _tokenAtual = AutenticarEObterToken();
                     _tokenExpiracao = DateTime.UtcNow.AddMinutes(59);
                 }
 
@@ -163,7 +163,7 @@ namespace GeradorCIOTShared
                 // Garante que temos um token válido
                 if (string.IsNullOrEmpty(_tokenAtual) || DateTime.UtcNow >= _tokenExpiracao)
                 {
-                    _tokenAtual = AutenticarEObterTokenAsync();
+                    _tokenAtual = AutenticarEObterToken();
                 }
 
                 // Limpa os headers padrão e adiciona apenas os necessários
