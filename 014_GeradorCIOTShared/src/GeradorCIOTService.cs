@@ -21,9 +21,7 @@ namespace GeradorCIOTShared
 
         public GeradorCIOTService_v3()
         {
-            var handler = new HttpClientHandler();
-            
-            _httpClient = new HttpClient(handler);
+            _httpClient = new HttpClient(new HttpClientHandler());
 
             _apiBaseUrl = UrlBaseApi;
             _apiKey = ObterApiKey();
