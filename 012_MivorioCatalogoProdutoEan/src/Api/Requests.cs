@@ -16,9 +16,9 @@ namespace Mivorio.CatalogoProdutoEan.Api
         /// Path comes from the enum's Description, e.g. "Produto?codigoBarra=789".
         /// </summary>
         public string RequestGet(EUrlIntegracao url, string codigoBarra, string descricao) => 
-            ExecutarRequisicao(Method.GET, $"{url.GetDescription<EUrlIntegracao>()}?{ValidarRequest(codigoBarra, descricao)}");
+            ExecutarRequisicao(Method.GET, $"{url.GetDescription<EUrlIntegracao>()}?{MontarConsulta(codigoBarra, descricao)}");
 
-        private string ValidarRequest(string codigoBarra, string descricao) 
+        private string MontarConsulta(string codigoBarra, string descricao) 
         {
             // Barcode takes priority; description is sent only when the barcode is null or empty.
             if (string.IsNullOrEmpty(codigoBarra))
