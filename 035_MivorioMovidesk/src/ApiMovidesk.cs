@@ -80,9 +80,7 @@ namespace Mivorio.Movidesk
             if (resultado.StatusCode != HttpStatusCode.OK)
                 throw new ResponseErroException(new ResponseErro(resultado.Content).Mensagem);
 
-            var responseErro = JsonConvert.DeserializeObject<ResponsePessoaCadastrada>(resultado.Content);
-
-            return responseErro.Id;
+            return JsonConvert.DeserializeObject<ResponsePessoaCadastrada>(resultado.Content).Id;
         }
 
         /// <summary>
