@@ -98,9 +98,9 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
         {
             // Credit is checked first and wins, so 210 is sent even when TransacaoPix is also set;
             // otherwise Pix uses 123 and debit 211.
-            var retorno = _dadosTransacao.TransacaoPix ? 123 : 211;
+            var funcaoDebitoOuPix = _dadosTransacao.TransacaoPix ? 123 : 211;
 
-            _comandosSitef.IniciaFuncaoSiTef((_dadosTransacao.TransacaoCredito) ? 210 : retorno,
+            _comandosSitef.IniciaFuncaoSiTef((_dadosTransacao.TransacaoCredito) ? 210 : funcaoDebitoOuPix,
                 TratarValorTransacao(_dadosTransacao.Valor), _dadosTransacao.CodigoLancamento.ToString(),
                 TratarDataTransacao(_dadosTransacao.Data),
                 TratarHoraTransacao(_dadosTransacao.Data),
