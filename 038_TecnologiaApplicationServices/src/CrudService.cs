@@ -245,8 +245,7 @@ namespace Tecnologia.Application.Services
 
         public virtual IQueryable<TEntity> GetAll()
         {
-            var result = _repository.GetAll();
-            return result;
+            return _repository.GetAll();
         }
 
         public virtual IEnumerable<TEntity> Listar()
