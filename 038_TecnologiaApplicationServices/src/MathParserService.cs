@@ -8,8 +8,7 @@ namespace Tecnologia.Application.Services
     {
         public double Resolve(string expression)
         {
-            var e = new Expression(expression);
-            return e.calculate();
+            return new Expression(expression).calculate();
         }
     }
 }
