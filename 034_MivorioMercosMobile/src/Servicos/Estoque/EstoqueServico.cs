@@ -100,7 +100,7 @@ namespace Mivorio.MercosMobile.Servicos.Estoque
                                 {
                                     // Removing at least one item per pass guarantees the loop
                                     // ends, e.g. 10 items with 3 rejected resend 7.
-                                    itensLote = itensLote.Where(x => !codigosErro.Contains((long)x.CodigoProduto)).ToList();
+                                    itensLote = itensLote.Where(x => !codigosErro.Contains(x.CodigoProduto)).ToList();
                                     repetirComReduzido = codigosErro.Count > 0;
                                 }
                             }
