@@ -101,8 +101,8 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
                 var listaConfirmados = listaPedidosMercos.Where(x => x.Status == "2").OrderBy(x => x.Codigo).ToList();
                 indexFor = listaConfirmados.Count();
                 // FiltrarPedidosIntegrados does a binary search on CodigoPedidoMercos, so
-                // listaPedidosBaixadosMercos must stay sorted by that code (see the OrderBy on
-                // line 85). The list is read once and is not refreshed inside the loop.
+                // listaPedidosBaixadosMercos must stay sorted by that code (see the OrderBy where
+                // it is loaded). The list is read once and is not refreshed inside the loop.
                 listaConfirmados = FiltrarPedidosIntegrados(listaConfirmados, listaPedidosBaixadosMercos);
 
                 BaixarPedido(listaConfirmados);
@@ -178,7 +178,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
                     _codigoPedidoMercos = pedidoMercos.Codigo;
                     _codigoPedidoMercosSequencial = pedidoMercos.Numero;
                     // An order already in the ERP (same Numero, DataEmissao and filial) is not
-                    // created again. Only its missing integration link is written, on line 167.
+                    // created again. Only its missing integration link is written, further down.
                     var pedidoIntegrado = _pedidoRepositorio.BuscarPedidoIntegracaoMercos(pedidoMercos.Numero, pedidoMercos.DataEmissao, _configuracao.CodigoFilial);
                     var codigoPedido = pedidoIntegrado?.CodigoPedidoEmpresarial ?? 0;
 
