@@ -470,8 +470,7 @@ namespace Mivorio.MercosMobile.Servicos.Cliente
         private Empresarial.BD.Tabelas.Cidade BuscarCidadeEntidadeFilial()
         {
             var entidadeFilial = _buscaEntidadeServico.BuscarEntidadeFilial(_configuracao.CodigoFilial, _configuracao.CodigoEmpresa);
-            var cidadeFilial = _buscaEntidadeServico.BuscarCidadeEntidade(entidadeFilial.CodigoCidade);
-            return cidadeFilial;
+            return _buscaEntidadeServico.BuscarCidadeEntidade(entidadeFilial.CodigoCidade);
         }
 
         private int ValidarCidade(string nomeCidade)
