@@ -104,11 +104,11 @@ namespace Mivorio.MercosMobile.Api
         private void TratamentoErro(HttpStatusCode status, string mensagem, string mensagemReferencia)
         {
             // Only 200 and 201 count as success; any other status raises an exception.
-            var erroAPI = new List<HttpStatusCode> { HttpStatusCode.OK, HttpStatusCode.Created };
-            if (!erroAPI.Contains(status) && string.IsNullOrEmpty(mensagem))
+            var statusSucesso = new List<HttpStatusCode> { HttpStatusCode.OK, HttpStatusCode.Created };
+            if (!statusSucesso.Contains(status) && string.IsNullOrEmpty(mensagem))
                 throw new ApiRequisicaoExcecao("Erro não identificado.");
 
-            if (erroAPI.Contains(status)) return;
+            if (statusSucesso.Contains(status)) return;
             try
             {
                 // JSON bodies without "campo" are read as the warnings shape, and the rest as the
