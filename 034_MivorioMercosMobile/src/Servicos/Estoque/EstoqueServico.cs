@@ -38,11 +38,11 @@ namespace Mivorio.MercosMobile.Servicos.Estoque
         /// <summary>
         /// Single-item variant; the batch path in IntegrarEstoque does not call it.
         /// </summary>
-        private void Integrar(DadosConsultaEstoqueKardex estoqueKardex, bool utilizarPedidosPentesEstoque)
+        private void Integrar(DadosConsultaEstoqueKardex estoqueKardex, bool utilizarPedidosPendentesEstoque)
         {
             try
             {
-                _requisicaoApi.Alterar(PopularEstoqueIntegracao(estoqueKardex, utilizarPedidosPentesEstoque), EnumIntegracoesUrls.AjustarEstoque);
+                _requisicaoApi.Alterar(PopularEstoqueIntegracao(estoqueKardex, utilizarPedidosPendentesEstoque), EnumIntegracoesUrls.AjustarEstoque);
             }
             catch (Exception ex)
             {
@@ -158,13 +158,13 @@ namespace Mivorio.MercosMobile.Servicos.Estoque
             var configuracao = new PedidoRepositorio(_contexto).BuscarConfiguracoesPedidos(_configuracao.CodigoEmpresa, _configuracao.CodigoFilial);
 
             // With no order configuration the pending-order deduction is off.
-            var utilizarPedidosPentesEstoque = configuracao?.ValidaEstoqueQuantidadePedidoAnterior ?? false;
+            var utilizarPedidosPendentesEstoque = configuracao?.ValidaEstoqueQuantidadePedidoAnterior ?? false;
 
             var listaEstoqueIntegracao = new List<EstoqueIntegracao>();
 
             estoqueKardex.ForEach(x =>
             {
-                listaEstoqueIntegracao.Add(PopularEstoqueIntegracao(x, utilizarPedidosPentesEstoque));
+                listaEstoqueIntegracao.Add(PopularEstoqueIntegracao(x, utilizarPedidosPendentesEstoque));
             });
 
             IntegrarEmLote(listaEstoqueIntegracao);
@@ -174,12 +174,12 @@ namespace Mivorio.MercosMobile.Servicos.Estoque
         /// When enabled, pending order quantity is subtracted, e.g. stock 50 with 12 on orders
         /// sends 38; the result can be negative.
         /// </summary>
-        private EstoqueIntegracao PopularEstoqueIntegracao(DadosConsultaEstoqueKardex estoqueKardex, bool utilizarPedidosPentesEstoque)
+        private EstoqueIntegracao PopularEstoqueIntegracao(DadosConsultaEstoqueKardex estoqueKardex, bool utilizarPedidosPendentesEstoque)
         {
             var listaEstoqueKardex = new EstoqueIntegracao
             {
                 CodigoProduto = estoqueKardex.CodigoMaterial,
-                Estoque = utilizarPedidosPentesEstoque ? estoqueKardex.NumeroEstoque - estoqueKardex.NumeroQuantidadePedidos : estoqueKardex.NumeroEstoque
+                Estoque = utilizarPedidosPendentesEstoque ? estoqueKardex.NumeroEstoque - estoqueKardex.NumeroQuantidadePedidos : estoqueKardex.NumeroEstoque
             };
 
             return listaEstoqueKardex;
