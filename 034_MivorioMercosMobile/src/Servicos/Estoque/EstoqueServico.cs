@@ -176,13 +176,11 @@ namespace Mivorio.MercosMobile.Servicos.Estoque
         /// </summary>
         private EstoqueIntegracao PopularEstoqueIntegracao(DadosConsultaEstoqueKardex estoqueKardex, bool utilizarPedidosPendentesEstoque)
         {
-            var listaEstoqueKardex = new EstoqueIntegracao
+            return new EstoqueIntegracao
             {
                 CodigoProduto = estoqueKardex.CodigoMaterial,
                 Estoque = utilizarPedidosPendentesEstoque ? estoqueKardex.NumeroEstoque - estoqueKardex.NumeroQuantidadePedidos : estoqueKardex.NumeroEstoque
             };
-
-            return listaEstoqueKardex;
         }
     }
 }
