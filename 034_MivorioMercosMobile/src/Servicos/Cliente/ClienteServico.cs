@@ -373,10 +373,10 @@ namespace Mivorio.MercosMobile.Servicos.Cliente
                 .Where(x => x.Excluido == false && !string.IsNullOrEmpty(x.Cnpj));
             // Known remote ids are kept as strings in a set so each remote customer is matched in
             // constant time.
-            var listaString = new HashSet<string>(listaIds.Select(x => x.CodigoEntidadeApi.ToString()));
+            var codigosApiIntegrados = new HashSet<string>(listaIds.Select(x => x.CodigoEntidadeApi.ToString()));
             foreach (var cliente in clientes)
             {
-                if (listaString.Contains(cliente.Id.ToString()))
+                if (codigosApiIntegrados.Contains(cliente.Id.ToString()))
                 {
                     var entidadeAtual = _buscaEntidadeServico.BuscarEntidadeEntidadeIntegracaoApi(cliente.Id, _configuracao.CodigoEmpresa, _configuracao.CodigoFilial);
                     // Only remote changes newer than the local entity's last update are applied;
