@@ -160,7 +160,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         private DateTime ValidarDataIntegracao(DateTime data)
         {
             if (data != new DateTime(9999, 12, 01))
-                return Convert.ToDateTime(Convert.ToDateTime(data).ToString("yyyy-MM-dd"));
+                return Convert.ToDateTime(data.ToString("yyyy-MM-dd"));
 
             return Convert.ToDateTime(_configuracao.DataInicialSistema.ToString("yyyy-MM-dd"));
         }
