@@ -161,10 +161,10 @@ namespace Mivorio.MercosMobile
                         break;
                 }
             }
-            catch (Exception x)
+            catch (Exception ex)
             {
                 // Only the first inner exception message is kept; deeper causes are lost.
-                _logException.InserirLogErro($"Erro geral ao executar integração: {x.Message} | {(x.InnerException != null ? x.InnerException.Message : "")}", _configuracao, 0, TipoServicoIntegracao.IntegracaoGeral);
+                _logException.InserirLogErro($"Erro geral ao executar integração: {ex.Message} | {(ex.InnerException != null ? ex.InnerException.Message : "")}", _configuracao, 0, TipoServicoIntegracao.IntegracaoGeral);
             }
         }
 

@@ -111,10 +111,10 @@ namespace Mivorio.MercosMobile.Servicos.Produto
                     }
                 }
             }
-            catch (Exception x)
+            catch (Exception ex)
             {
                 // A failure is logged per category and the loop continues with the next one.
-                _exceptionServico.InserirLogErro(x.Message, _configuracao, Convert.ToInt64(categoria.CodigoCategoria), TipoServicoIntegracao.IntegracaoCategoria);
+                _exceptionServico.InserirLogErro(ex.Message, _configuracao, Convert.ToInt64(categoria.CodigoCategoria), TipoServicoIntegracao.IntegracaoCategoria);
             }
         }
 
