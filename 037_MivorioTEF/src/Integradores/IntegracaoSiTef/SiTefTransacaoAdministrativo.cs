@@ -66,8 +66,8 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
             switch (InformacoesSitef.ComandosSitefAdministrativo[proximoComando])
             {
                 case ComandosSiTef.LerInformacoes:
-                    // Text with field type 121 is printed, and the option ends.
-                    if (tipoCampo == 121)
+                    // The transaction receipt (ReciboTransacao) is printed, and the option ends.
+                    if (tipoCampo == (int)TipoCampoSiTef.ReciboTransacao)
                     {
                         Imprimir(descricaoRetorno.ToString());
                         aguardar = true;
@@ -88,9 +88,9 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
                     return;
                 case ComandosSiTef.InformarDado:
                 case ComandosSiTef.InformarValorTransacao:
-                    // Field type 500 falls through without asking the user, so the buffer goes
+                    // The supervisor code (CodigoSupervisor) falls through without asking the user, so the buffer goes
                     // back as it was returned.
-                    if (tipoCampo != 500)
+                    if (tipoCampo != (int)TipoCampoSiTef.CodigoSupervisor)
                     {
                         // Prompts the user with the returned text. The buffer is then replaced
                         // with the formatted entry, which the next ContinuaFuncaoSiTef call sends
@@ -155,17 +155,17 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
                 return;
             }
 
-            if (tipoCampo == 516)
+            if (tipoCampo == (int)TipoCampoSiTef.DocumentoTransacao)
             {
-                // Answers for field 516 always start with "999": "12345" becomes "99912345", and
+                // Document answers always start with "999": "12345" becomes "99912345", and
                 // "99912345" is sent unchanged.
                 descricaoRetorno.Append(dadosDigitados.StartsWith("999") ? dadosDigitados : "999" + dadosDigitados);
                 return;
             }
 
-            if (tipoCampo == 515)
+            if (tipoCampo == (int)TipoCampoSiTef.DataTransacao)
             {
-                // Slashes are removed for field 515, so "12/25" becomes "1225".
+                // Slashes are removed from the date, so "12/25" becomes "1225".
                 descricaoRetorno.Append(dadosDigitados.Replace("/", ""));
                 return;
             }
