@@ -58,7 +58,7 @@ namespace VelmeZa.Services.Edoc
                 // so the checks below only see failures from registering the document.
                 _notification.ClearNotification();
 
-                var documentoCadastrado = ExecuteUserQuery(token, cadastrarDocumento);
+                var documentoCadastrado = ExecuteDocumentRegistration(token, cadastrarDocumento);
                 if (_notification.ExistingFailure)
                     return _notification;
 
@@ -79,10 +79,9 @@ namespace VelmeZa.Services.Edoc
             return _notification;
         }
         /// <summary>
-        /// Both Edoc register paths call this method ExecuteUserQuery, but here it posts a
-        /// document, not a user lookup.
+        /// Posts the document and returns the data of the registered document.
         /// </summary>
-        private DadosCadastrarDocumento ExecuteUserQuery(string token, CadastrarDocumentoDto cadastrarDocumento)
+        private DadosCadastrarDocumento ExecuteDocumentRegistration(string token, CadastrarDocumentoDto cadastrarDocumento)
         {
             var requestConfig = GenerateConfigureRest(token, cadastrarDocumento);
             var response = _apiRest.ExecuteRequest(requestConfig);

@@ -47,7 +47,7 @@ namespace VelmeZa.Services.Edoc
                 if (_notification.ExistingFailure && ValidatingValues.ExistingValue(token) is false)
                     return _notification;
 
-                var documentoCadastrado = ExecuteUserQuery(token, cadastrarDocumento);
+                var documentoCadastrado = ExecuteDocumentRegistration(token, cadastrarDocumento);
                 if (_notification.ExistingFailure)
                     return _notification;
 
@@ -67,7 +67,7 @@ namespace VelmeZa.Services.Edoc
             }
             return _notification;
         }
-        private DadosCadastrarDocumento ExecuteUserQuery(string token, CadastrarDocumentoDto cadastrarDocumento)
+        private DadosCadastrarDocumento ExecuteDocumentRegistration(string token, CadastrarDocumentoDto cadastrarDocumento)
         {
             var requestConfig = GenerateConfigureRest(token, cadastrarDocumento);
             var response = _apiRest.ExecuteRequest(requestConfig);

@@ -45,7 +45,7 @@ namespace VelmeZa.Services.Edoc
                 if (_notification.ExistingFailure && ValidatingValues.ExistingValue(token) is false)
                     return _notification;
 
-                var pastaList = ExecuteUserQuery(token);
+                var pastaList = ExecuteFolderQuery(token);
                 if (_notification.ExistingFailure)
                     return _notification;
 
@@ -65,7 +65,7 @@ namespace VelmeZa.Services.Edoc
             }
             return _notification;
         }
-        private IEnumerable<Dados> ExecuteUserQuery(string token)
+        private IEnumerable<Dados> ExecuteFolderQuery(string token)
         {
             var requestConfig = GenerateConfigureRest(token);
             var response = _apiRest.ExecuteRequest(requestConfig);
