@@ -49,11 +49,11 @@ namespace VelmeZa.Services.Arquivos
         {
             try
             {
-                var anexoId = ExecuteFileUpload(token, files);
+                var anexo = ExecuteFileUpload(token, files);
                 if (_notification.ExistingFailure)
                     return _notification;
 
-                _notification.AddNotificationValue(anexoId);
+                _notification.AddNotificationValue(anexo);
             }
             catch (ExceptionApiRest apiError)
             {

@@ -113,13 +113,13 @@ namespace VelmeZa.Services.Q_Drive
                 // Sets the page number on the same configuration before each request.
                 configuration.ConfigureParameterCustom(new RestSharpMultipleParameter("Pagina", paginaAtual.ToString(), ParameterType.GetOrPost));
 
-                Dados res = ProcessApiResponse(_apiRest.ExecuteRequest(configuration).Content);
-                registrosAcumulados.AddRange(res.Registros);
+                Dados dadosPagina = ProcessApiResponse(_apiRest.ExecuteRequest(configuration).Content);
+                registrosAcumulados.AddRange(dadosPagina.Registros);
 
                 // The page total is taken from the first response only, and Math.Max keeps it at
                 // least 1 so the loop ends. For example, a first reply of 3 pages fetches pages 1,
                 // 2 and 3.
-                totalPaginas = totalPaginas == 1 ? Math.Max(1, res.TotalDePaginas) : totalPaginas;
+                totalPaginas = totalPaginas == 1 ? Math.Max(1, dadosPagina.TotalDePaginas) : totalPaginas;
                 paginaAtual++;
 
             } while (paginaAtual <= totalPaginas);
