@@ -27,8 +27,7 @@ namespace IntegradorPluggTo
 
         public INotificationHandle ProductIntegrator(object data, string skuCode)
         {
-            var resolve = _container.Resolve<IProductService>();
-            return resolve.ProductIntegrator(data, skuCode);
+            return _container.Resolve<IProductService>().ProductIntegrator(data, skuCode);
         }
 
         /// <summary>
@@ -36,20 +35,17 @@ namespace IntegradorPluggTo
         /// </summary>
         public INotificationHandle GetAllOrders(string lastIdFound = null)
         {
-            var resolve = _container.Resolve<IOrderService>();
-            return resolve.GetAllOrders(lastIdFound);
+            return _container.Resolve<IOrderService>().GetAllOrders(lastIdFound);
         }
 
         public INotificationHandle UpdateOrderInvoice(object data, string orderId)
         {
-            var resolve = _container.Resolve<IOrderService>();
-            return resolve.UpdateOrderInvoice(data, orderId);
+            return _container.Resolve<IOrderService>().UpdateOrderInvoice(data, orderId);
         }
 
         public INotificationHandle UpdateOrderStatus(EStatusOrder newStatusOrder, string orderId)
         {
-            var resolve = _container.Resolve<IOrderService>();
-            return resolve.UpdateOrderStatus(newStatusOrder, orderId);
+            return _container.Resolve<IOrderService>().UpdateOrderStatus(newStatusOrder, orderId);
         }
 
         /// <summary>
@@ -57,20 +53,17 @@ namespace IntegradorPluggTo
         /// </summary>
         public INotificationHandle UpdateOrderReceiptConfirmation(string orderId, string orderIdMivorio) 
         {
-            var resolve = _container.Resolve<IOrderService>();
-            return resolve.UpdateOrderReceiptConfirmation(orderId, orderIdMivorio);
+            return _container.Resolve<IOrderService>().UpdateOrderReceiptConfirmation(orderId, orderIdMivorio);
         }
 
         public INotificationHandle StockIntegrator(object data, string skuCode, string branchCode)
         {
-            var resolve = _container.Resolve<IPlaceService>();
-            return resolve.StockIntegrator(data, skuCode, branchCode);
+            return _container.Resolve<IPlaceService>().StockIntegrator(data, skuCode, branchCode);
         }
 
         public INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string skuCodeOrder, string skuCodeShipment)
         {
-            var resolve = _container.Resolve<IInvoiceXmlService>();
-            return resolve.XmlIntegrator(xml, namedXml, skuCodeOrder, skuCodeShipment);
+            return _container.Resolve<IInvoiceXmlService>().XmlIntegrator(xml, namedXml, skuCodeOrder, skuCodeShipment);
         }
     }
 }

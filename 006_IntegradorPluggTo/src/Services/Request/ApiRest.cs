@@ -31,8 +31,7 @@ namespace IntegradorPluggTo.Services.Request
 
         public IRestResponse ExecuteRequest(ConfigureRest configureRest)
         {
-            var response = Execute(configureRest.RestRequestConfigured);     
-            return ValidatingResponse(response, configureRest.ExpectedStatus);
+            return ValidatingResponse(Execute(configureRest.RestRequestConfigured), configureRest.ExpectedStatus);
         }
     }
 }
