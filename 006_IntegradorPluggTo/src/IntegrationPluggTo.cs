@@ -61,9 +61,9 @@ namespace IntegradorPluggTo
             return _container.Resolve<IPlaceService>().StockIntegrator(data, skuCode, branchCode);
         }
 
-        public INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string skuCodeOrder, string skuCodeShipment)
+        public INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string orderId, string shipmentId)
         {
-            return _container.Resolve<IInvoiceXmlService>().XmlIntegrator(xml, namedXml, skuCodeOrder, skuCodeShipment);
+            return _container.Resolve<IInvoiceXmlService>().XmlIntegrator(xml, namedXml, orderId, shipmentId);
         }
     }
 }

@@ -7,6 +7,6 @@ namespace IntegradorPluggTo.Contracts.InvoiceXml
         /// <summary>
         /// Sends invoice XML bytes under the given name, tied to order and shipment codes.
         /// </summary>
-        INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string skuCodeOrder, string skuCodeShipment);
+        INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string orderId, string shipmentId);
     }
 }

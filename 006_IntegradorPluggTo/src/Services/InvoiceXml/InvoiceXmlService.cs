@@ -30,24 +30,24 @@ namespace IntegradorPluggTo.Services.InvoiceXml
             _tokenService = tokenAuthenticationService;
         }
 
-        public INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string skuCodeOrder, string skuCodeShipment)
+        public INotificationHandle XmlIntegrator(byte[] xml, string namedXml, string orderId, string shipmentId)
         {
             _notification.ClearNotification();
-            if (xml == null || !ValidatingValues.ExistingValue(namedXml) || !ValidatingValues.ExistingValue(skuCodeOrder) || !ValidatingValues.ExistingValue(skuCodeShipment))
+            if (xml == null || !ValidatingValues.ExistingValue(namedXml) || !ValidatingValues.ExistingValue(orderId) || !ValidatingValues.ExistingValue(shipmentId))
                 _notification.AddNotificationFailure("Erro", "Dados necessários não inforamdos.");
 
             if (!_notification.ExistingFailure)
             {
                 var token = _tokenService.Integration();
-                if (!_notification.ExistingFailure && ValidatingValues.ExistingValue(token)) Integration(GenerateConfigureRest(Method.POST, xml, namedXml, skuCodeOrder, skuCodeShipment, token));
+                if (!_notification.ExistingFailure && ValidatingValues.ExistingValue(token)) Integration(GenerateConfigureRest(Method.POST, xml, namedXml, orderId, shipmentId, token));
             }
 
             return _notification;
         }
 
-        internal ConfigureRest GenerateConfigureRest(Method method, byte[] xml, string namedXml, string skuCodeOrder, string skuCodeShipment, string token)
+        internal ConfigureRest GenerateConfigureRest(Method method, byte[] xml, string namedXml, string orderId, string shipmentId, string token)
         {
-            var configureRest = new ConfigureRest($"orders/{skuCodeOrder}/shipments/{skuCodeShipment}/invoice-xml", method);
+            var configureRest = new ConfigureRest($"orders/{orderId}/shipments/{shipmentId}/invoice-xml", method);
             configureRest.ConfigureExpectedStatusCustom(new List<HttpStatusCode>() { HttpStatusCode.OK, HttpStatusCode.Created });
             configureRest.ConfigureUsingBearerCustom(true);
             configureRest.ConfigureBearerTokenCustom(token);
