@@ -138,9 +138,9 @@ namespace IntegradorPluggTo.Services.Order
             try
             {
                 var response = _apiRest.ExecuteRequest(configuration);
-                var orders = JsonConvert.DeserializeObject<Result>(response.Content);
+                var order = JsonConvert.DeserializeObject<Result>(response.Content);
                 // A null body throws here and ends in the generic failure message.
-                if (orders.Order != null) _notification.AddNotificationValue(orders.Order);
+                if (order.Order != null) _notification.AddNotificationValue(order.Order);
                 else _notification.AddNotificationFailure("Erro", "Nenhum pedido encontrado.");
             }
             catch (ExceptionApiRest ex)
