@@ -32,14 +32,12 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos
             // The dictionary is sent through ConfiguraParametrosRequisicao, so the CNPJ goes out
             // as a request parameter, not in the path. The response is read only for its status;
             // errors surface as exceptions from ExecutarRequisicao.
-            var requisicao = ConfigurarRequisicao(Method.POST, "/duimp-api/api/ext/duimp/chaves-acesso/importadores", parametros, true);
-            var response = ExecutarRequisicao(requisicao);
+            ExecutarRequisicao(ConfigurarRequisicao(Method.POST, "/duimp-api/api/ext/duimp/chaves-acesso/importadores", parametros, true));
         }
 
         public DuimpRetorno BuscarDuimpUnica(string numeroDuimp)
         {
-            var requisicao = ConfigurarRequisicao(Method.GET, $"/duimp-api/api/ext/duimp/{numeroDuimp}/1", null, true);
-            var response = ExecutarRequisicao(requisicao);
+            var response = ExecutarRequisicao(ConfigurarRequisicao(Method.GET, $"/duimp-api/api/ext/duimp/{numeroDuimp}/1", null, true));
 
             // A non-OK status has already thrown, so only a success body reaches deserialization.
             // An empty body gives null.
@@ -50,8 +48,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos
         {
             // The link is appended after "/duimp-api/api/" as is, so it must be relative to that
             // prefix and carry no leading slash.
-            var requisicao = ConfigurarRequisicao(Method.GET, $"/duimp-api/api/{link}", null, true);
-            var response = ExecutarRequisicao(requisicao);
+            var response = ExecutarRequisicao(ConfigurarRequisicao(Method.GET, $"/duimp-api/api/{link}", null, true));
 
             return Newtonsoft.Json.JsonConvert.DeserializeObject<ItemDuimpRetorno>(response.Content);
         }
@@ -64,8 +61,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos
             parametros.Add("data-inicio", dataInicial.ToString("yyyy-MM-dd"));
             parametros.Add("data-termino", dataFinal.ToString("yyyy-MM-dd"));
 
-            var requisicao = ConfigurarRequisicao(Method.GET, $"/duimp-api/api/ext/duimp/chaves-acesso/importadores/{cpfCnpjImportador}", parametros, true);
-            var response = ExecutarRequisicao(requisicao);
+            ExecutarRequisicao(ConfigurarRequisicao(Method.GET, $"/duimp-api/api/ext/duimp/chaves-acesso/importadores/{cpfCnpjImportador}", parametros, true));
         }
 
         protected override void ConfiguraHeaders(RestRequest requisicao)
@@ -90,8 +86,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos
 
         public ProdutoDuimpRetorno BuscarProduto(string cpfCnpjRaiz, long codigo, long versao)
         {
-            var requisicao = ConfigurarRequisicao(Method.GET, $"catp/api/ext/produto/{cpfCnpjRaiz}/{codigo}/{versao}", null, true);
-            var response = ExecutarRequisicao(requisicao);
+            var response = ExecutarRequisicao(ConfigurarRequisicao(Method.GET, $"catp/api/ext/produto/{cpfCnpjRaiz}/{codigo}/{versao}", null, true));
 
             return Newtonsoft.Json.JsonConvert.DeserializeObject<ProdutoDuimpRetorno>(response.Content);
         }
@@ -123,8 +118,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos
                 parametros.Add("codigo", codigo);
             }
 
-            var requisicao = ConfigurarRequisicao(Method.GET, $"catp/api/ext/operador-estrangeiro", parametros, true);
-            var response = ExecutarRequisicao(requisicao);
+            var response = ExecutarRequisicao(ConfigurarRequisicao(Method.GET, $"catp/api/ext/operador-estrangeiro", parametros, true));
 
             // An empty body is treated as "no suppliers found" and returns an empty list, not
             // null.

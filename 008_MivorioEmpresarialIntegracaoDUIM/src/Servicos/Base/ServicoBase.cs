@@ -46,8 +46,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
 
             // autenticado is left false here because _tokensAcesso is still null during login; the
             // override would read it.
-            var requisicao = ConfigurarRequisicao(Method.POST, "portal/api/autenticar");
-            var resposta = ExecutarRequisicao(requisicao);
+            var resposta = ExecutarRequisicao(ConfigurarRequisicao(Method.POST, "portal/api/autenticar"));
 
             if (resposta.StatusCode != HttpStatusCode.OK)
             {
@@ -71,8 +70,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
             _api.AddDefaultHeader("Client-Secret", clientSecret);
             _api.AddDefaultHeader("Role-Type", "IMPEXP");
 
-            var requisicao = ConfigurarRequisicao(Method.POST, "portal/api/autenticar/chave-acesso");
-            var resposta = ExecutarRequisicao(requisicao);
+            var resposta = ExecutarRequisicao(ConfigurarRequisicao(Method.POST, "portal/api/autenticar/chave-acesso"));
 
             if (resposta.StatusCode != HttpStatusCode.OK)
             {
