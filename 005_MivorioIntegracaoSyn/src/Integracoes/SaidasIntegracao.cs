@@ -29,17 +29,17 @@ namespace Mivorio.IntegracaoSyn.Integracoes
             dados.Fornecedores.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
             dados.Produtos.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
 
-            foreach (var eb in dados.Segmentos)
+            foreach (var segmentos in dados.Segmentos)
             {
-                eb.DocumentosFiscais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.ImpostosCfop.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.DetalhamentosProdutos.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.ImpostosFederais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.DuplicatasAReceber.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.DuplicatasAReceberParcelas.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.ImpostosIbsCbs?.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.ImpostosEstaduais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
-                eb.ImpostosRetidos?.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.DocumentosFiscais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.ImpostosCfop.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.DetalhamentosProdutos.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.ImpostosFederais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.DuplicatasAReceber.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.DuplicatasAReceberParcelas.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.ImpostosIbsCbs?.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.ImpostosEstaduais.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
+                segmentos.ImpostosRetidos?.ForEach(x => dadosGerados.AppendLine(x.Gerar("", ";", null, null, true)));
             }
 
             return dadosGerados.ToString();
