@@ -27,12 +27,12 @@ namespace VelmeZa.Services.Access
         private readonly string _tokenAccess;
         private readonly string _mivorioId;
 
-        public TokenAuthenticationService(IApiRest apiRest, INotificationHandle notification, string idClient, string mivorioId)
+        public TokenAuthenticationService(IApiRest apiRest, INotificationHandle notification, string tokenAccess, string mivorioId)
         {
             _apiRest = apiRest ?? throw new ArgumentNullException(nameof(apiRest));
             _notification = notification ?? throw new ArgumentNullException(nameof(notification));
 
-            _tokenAccess = idClient ?? throw new ArgumentNullException(nameof(idClient));
+            _tokenAccess = tokenAccess ?? throw new ArgumentNullException(nameof(tokenAccess));
             _mivorioId = mivorioId ?? throw new ArgumentNullException(nameof(mivorioId));
         }
         public string Integration()
