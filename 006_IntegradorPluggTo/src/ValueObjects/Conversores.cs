@@ -71,12 +71,12 @@ namespace IntegradorPluggTo.ValueObjects
 
         public override void WriteJson(JsonWriter writer, object value, JsonSerializer serializer)
         {
-            if (value is EDeliveryTypes status)
+            if (value is EDeliveryTypes deliveryType)
             {
-                var description = status.GetType()
-                                   .GetField(status.ToString())
+                var description = deliveryType.GetType()
+                                   .GetField(deliveryType.ToString())
                                    .GetCustomAttribute<DescriptionAttribute>()
-                                   ?.Description ?? status.ToString().ToLower();
+                                   ?.Description ?? deliveryType.ToString().ToLower();
 
                 writer.WriteValue(description);
             }
@@ -114,12 +114,12 @@ namespace IntegradorPluggTo.ValueObjects
 
         public override void WriteJson(JsonWriter writer, object value, JsonSerializer serializer)
         {
-            if (value is EPaymentTypes status)
+            if (value is EPaymentTypes paymentType)
             {
-                var description = status.GetType()
-                                   .GetField(status.ToString())
+                var description = paymentType.GetType()
+                                   .GetField(paymentType.ToString())
                                    .GetCustomAttribute<DescriptionAttribute>()?
-                                   .Description ?? status.ToString().ToLower();
+                                   .Description ?? paymentType.ToString().ToLower();
 
                 writer.WriteValue(description);
             }
