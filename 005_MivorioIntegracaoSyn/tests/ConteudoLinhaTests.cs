@@ -51,22 +51,22 @@ namespace MivorioIntegracaoSyn.Tests
             var federal = new ImpostoFederal { Quantidade = 1.5m, ValorPis = 0.1234567m, AliquotaPis = 1.65m };
             var entrada = new Entrada.DocumentoFiscal { DataEmissao = new DateTime(2024, 3, 5), ValorContabil = 2.665m, Cancelado = false, CodigoSituacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.NfeDenegada };
 
-            var k = retido.Gerar().Split(';');
-            var f = federal.Gerar().Split(';');
-            var c = entrada.Gerar().Split(';');
+            var camposRetido = retido.Gerar().Split(';');
+            var camposFederal = federal.Gerar().Split(';');
+            var camposEntrada = entrada.Gerar().Split(';');
 
             // Scale kept without Precisao; an unset DateTime is DateTime.MinValue; null is empty.
-            Assert.Equal(new[] { "K", "3", "0,00", "0,00", "12,5", "0,00", "0,00", "0,0000", "01/01/0001" }, k.Take(9));
-            Assert.Equal(new[] { "0,00", "", "0,00" }, k.Skip(9).Take(3));
-            Assert.Equal("20/04/2024", k[19]);
+            Assert.Equal(new[] { "K", "3", "0,00", "0,00", "12,5", "0,00", "0,00", "0,0000", "01/01/0001" }, camposRetido.Take(9));
+            Assert.Equal(new[] { "0,00", "", "0,00" }, camposRetido.Skip(9).Take(3));
+            Assert.Equal("20/04/2024", camposRetido[19]);
             // Precisao pads and rounds half away from zero.
-            Assert.Equal("1,500000", f[6]);
-            Assert.Equal("1,65", f[8]);
-            Assert.Equal("0,12346", f[9]);
-            Assert.Equal(new[] { "", "", "05/03/2024", "2,67" }, c.Skip(7).Take(4));
+            Assert.Equal("1,500000", camposFederal[6]);
+            Assert.Equal("1,65", camposFederal[8]);
+            Assert.Equal("0,12346", camposFederal[9]);
+            Assert.Equal(new[] { "", "", "05/03/2024", "2,67" }, camposEntrada.Skip(7).Take(4));
             // Enums as their numbers, booleans as 1/0.
-            Assert.Equal("4", c[32]);
-            Assert.Equal("0", c[33]);
+            Assert.Equal("4", camposEntrada[32]);
+            Assert.Equal("0", camposEntrada[33]);
         }
 
         [Fact]
