@@ -68,8 +68,7 @@ namespace VelmeZa.Services.Access
         private TokenAuthenticationResponse ExecuteTokenAuthenticationQuery()
         {
             // The server expects the member names Token and MivorioId in the login body.
-            var requestConfig = GenerateConfigureRest(new { Token = _tokenAccess, MivorioId = _mivorioId});
-            var response = _apiRest.ExecuteRequest(requestConfig);
+            var response = _apiRest.ExecuteRequest(GenerateConfigureRest(new { Token = _tokenAccess, MivorioId = _mivorioId}));
             return ProcessApiResponse(response.Content);
         }
         private ConfigureRest GenerateConfigureRest(object data)

@@ -71,8 +71,7 @@ namespace VelmeZa.Services.Arquivos
         }
         private Dados ExecuteFileUpload(string token, IEnumerable<byte[]> files)
         {
-            var requestConfig = GenerateConfigureRest(token, files);
-            var response = _apiRest.ExecuteRequest(requestConfig);
+            var response = _apiRest.ExecuteRequest(GenerateConfigureRest(token, files));
             return ProcessApiResponse(response.Content);
         }
         private ConfigureRest GenerateConfigureRest(string token, IEnumerable<byte[]> files)

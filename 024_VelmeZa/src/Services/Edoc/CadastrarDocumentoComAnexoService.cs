@@ -83,8 +83,7 @@ namespace VelmeZa.Services.Edoc
         /// </summary>
         private DadosCadastrarDocumento ExecuteDocumentRegistration(string token, CadastrarDocumentoDto cadastrarDocumento)
         {
-            var requestConfig = GenerateConfigureRest(token, cadastrarDocumento);
-            var response = _apiRest.ExecuteRequest(requestConfig);
+            var response = _apiRest.ExecuteRequest(GenerateConfigureRest(token, cadastrarDocumento));
             return ProcessApiResponse(response.Content);
         }
         private ConfigureRest GenerateConfigureRest(string token, CadastrarDocumentoDto cadastrarDocumento)

@@ -67,8 +67,7 @@ namespace VelmeZa.Services.Edoc
         }
         private IEnumerable<Dados> ExecuteFolderQuery(string token)
         {
-            var requestConfig = GenerateConfigureRest(token);
-            var response = _apiRest.ExecuteRequest(requestConfig);
+            var response = _apiRest.ExecuteRequest(GenerateConfigureRest(token));
             return ProcessApiResponse(response.Content);
         }
         /// <summary>

@@ -63,8 +63,7 @@ namespace VelmeZa.Services.GerenciadorUsuarios
         }
         private IEnumerable<Dados> ExecuteUserQuery(string token, string email)
         {
-            var requestConfig = GenerateConfigureRest(token, email);
-            var response = _apiRest.ExecuteRequest(requestConfig);
+            var response = _apiRest.ExecuteRequest(GenerateConfigureRest(token, email));
             return ProcessApiResponse(response.Content);
         }
         private ConfigureRest GenerateConfigureRest(string token, string email)
