@@ -61,7 +61,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
         private string AssinarMensagem(string mensagem)
         {            
             //converte o certificado para o formato do BouncyCastle
-            var certificado = DotNetUtilities.FromX509Certificate((System.Security.Cryptography.X509Certificates.X509Certificate)_certificado);
+            var certificado = DotNetUtilities.FromX509Certificate(_certificado);
 
             //cria uma coleção para armazenar o certificado
             var certStore = X509StoreFactory.Create("CERTIFICATE/COLLECTION", new X509CollectionStoreParameters(new List<Org.BouncyCastle.X509.X509Certificate> { certificado }));
