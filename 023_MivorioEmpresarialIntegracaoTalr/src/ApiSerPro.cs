@@ -82,7 +82,6 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
 
             var policies = new List<SigPolicyQualifierInfo>();
             policies.Add(signerIcpBrasilSpec);
-            var policyQualifierIds = policies;
 
             //indica que o padrão de assinatura é na forma CADES implícito (que contém a mensagem)
             var cmsGenerator = new CmsSignedDataGenerator();
@@ -95,7 +94,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
                 new Org.BouncyCastle.Asn1.Cms.Attribute(CmsAttributes.MessageDigest, new DerSet(new DerOctetString(new SHA256Managed().ComputeHash(Encoding.UTF8.GetBytes(mensagem)))))
             };
 
-            SignaturePolicyId signaturePolicyId = new SignaturePolicyId(policyOid, parameters, policyQualifierIds);
+            SignaturePolicyId signaturePolicyId = new SignaturePolicyId(policyOid, parameters, policies);
             signedAttributes.Add(new Org.BouncyCastle.Asn1.Cms.Attribute(new DerObjectIdentifier("1.2.840.113549.1.9.16.2.15"), new DerSet(signaturePolicyId)));
             // The certificate hash here is the SHA-256 digest of the encoded certificate.
             signedAttributes.Add(new Org.BouncyCastle.Asn1.Cms.Attribute(new DerObjectIdentifier("1.2.840.113549.1.9.16.2.47"), new DerSet(new EssCertIDv2(new SHA256Managed().ComputeHash(certificado.GetEncoded())))));
@@ -103,9 +102,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
             // Passing true keeps the content inside the CMS structure, which is what makes it
             // implicit CAdES.
             var signedCms = cmsGenerator.Generate(new CmsProcessableByteArray(Encoding.UTF8.GetBytes(mensagem)), true);
-            var signedOutput = signedCms.GetEncoded();
-            var assinatura = System.Convert.ToBase64String(signedOutput);
-            return assinatura;
+            return System.Convert.ToBase64String(signedCms.GetEncoded());
         }
 
         /// <summary>
@@ -232,8 +229,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
         /// </summary>
         public decimal BuscarCotacaoDolar()
         {
-            var parametrosCotacaoDolar = new ParametrosRequisicaoCotacao();
-            return this.RealizarRequisicaoRest<ParametrosRequisicaoCotacao, DolarCotacao>(parametrosCotacaoDolar, ServicosApi.CotacaoDolar, 0).ValorOficial;
+            return this.RealizarRequisicaoRest<ParametrosRequisicaoCotacao, DolarCotacao>(new ParametrosRequisicaoCotacao(), ServicosApi.CotacaoDolar, 0).ValorOficial;
         }
 
         /// <summary>

@@ -62,30 +62,22 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
 
         public decimal BuscarCotacaoDolar(int codigoLancamento)
         {
-            var serviceCotacaoDolar = new Servicos.CotacaoDolar(_api, _codigoUsuario);
-
-            return serviceCotacaoDolar.Buscar(codigoLancamento);
+            return new Servicos.CotacaoDolar(_api, _codigoUsuario).Buscar(codigoLancamento);
         }
 
         public DateTime? CancelarVenda(int codigoLancamento)
         {
-            var serviceCancelaVenda = new Servicos.CancelaVenda(_api, _codigoUsuario);
-
-            return serviceCancelaVenda.Cancelar(codigoLancamento);
+            return new Servicos.CancelaVenda(_api, _codigoUsuario).Cancelar(codigoLancamento);
         }
 
         public DateTime? DevolucaoVenda(int codigoLancamento)
         {
-            var serviceDevolucaoVenda = new Servicos.DevolucaoVenda(_api, _codigoUsuario);
-
-            return serviceDevolucaoVenda.Devolver(codigoLancamento);
+            return new Servicos.DevolucaoVenda(_api, _codigoUsuario).Devolver(codigoLancamento);
         }
 
         public DateTime? EntregarVenda(int codigoLancamento)
         {
-            var serviceEntregaVenda = new Servicos.EntregaVenda(_api, _codigoUsuario);
-
-            return serviceEntregaVenda.Entregar(codigoLancamento);
+            return new Servicos.EntregaVenda(_api, _codigoUsuario).Entregar(codigoLancamento);
         }
 
         public bool ImprimirBoletoDarf(int codigoLancamento)
@@ -127,9 +119,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
 
         public CotaViajante ConsultarCotaViajante(int codigoLancamento)
         {
-            var consultaCota = new Servicos.ConsultaCota(_api, _codigoUsuario);
-
-            return consultaCota.Consultar(codigoLancamento);
+            return new Servicos.ConsultaCota(_api, _codigoUsuario).Consultar(codigoLancamento);
         }
 
         public bool Processar(int codigoLancamento)
@@ -143,16 +133,12 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
 
         public CotaViajante PequisarCotacaoViajanteSemCadastro(EntidadeLancamento entidade)
         {
-            var consultaCota = new Servicos.ConsultaCota(_api, _codigoUsuario);
-
-            return consultaCota.ConsultarSemCadastro(entidade);
+            return new Servicos.ConsultaCota(_api, _codigoUsuario).ConsultarSemCadastro(entidade);
         }
 
         public VendaProcessada ProcessarVenda(int codigoLancamento)
         {
-            var processaVenda = new Servicos.ProcessaVenda(_api, _codigoUsuario);
-
-            return processaVenda.Processar(codigoLancamento);
+            return new Servicos.ProcessaVenda(_api, _codigoUsuario).Processar(codigoLancamento);
         }
 
         private string RetornarSqlPesquisaPDFDarf(int codigoLancamento)

@@ -40,7 +40,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix.Servicos
                                 ValorTotal = y.Sum(z => z.ValorTotal)
                             }).ToList();
 
-            ParametrosVenda parametros = new ParametrosVenda
+            return new ParametrosVenda
             {
                 ValorDolarUtilizado = _repositorio.BuscarPorQuery<decimal>(RetornarSqlPesquisaCotacaoNota(codigoLancamento)),
                 ValorTotalItensNacionais = _repositorio.BuscarPorQuery<decimal>(RetornarSqlPesquisaTotalProdutos(codigoLancamento, false)),
@@ -48,8 +48,6 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix.Servicos
                 Produtos = produtos,
                 Cliente = RetornarCliente(codigoLancamento)
             };
-
-            return parametros;
         }
 
         /// <summary>
@@ -129,8 +127,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix.Servicos
         /// </summary>
         private string RetornarValorNumericoTexto(string dado)
         {
-            var r = new Regex("[^\\d]");
-            return r.Replace(dado.ToString(), "");
+            return new Regex("[^\\d]").Replace(dado.ToString(), "");
         }
 
         /// <summary>
