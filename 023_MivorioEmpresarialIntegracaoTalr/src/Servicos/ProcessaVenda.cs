@@ -213,11 +213,11 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix.Servicos
         /// The PDF is stored as Base64 text. A decimal comma in the value is swapped for a point so
         /// SQL reads a number, e.g. "12,34" becomes 12.34.
         /// </summary>
-        private string RetornarSqlInsercaoDarf(int codigoLancamento, Darf darf)
+        private string RetornarSqlInsercaoDarf(int codigoLancamentoTalroLix, Darf darf)
         {
             StringBuilder sql = new StringBuilder();
             sql.AppendLine("INSERT INTO TBL_NOTAS_FATURAMENTO_TALROLIX_DARF(CD_LANCAMENTO_TALROLIX,CD_RECEITA          ,DT_VENCIMENTO                        ,DS_NUMERO_DARF      ,DS_PDF                              ,VL_DARF                                 ,DT_CADASTRO                   ,DT_ATUALIZACAO                ,CD_USUARIO      ,CD_USUARIOAT    )");
-            sql.AppendLine($"                                           VALUES({codigoLancamento}       ,{darf.CodigoReceita},'{ darf.DataVencimento.ToString("s")}','{darf.Numero?.Replace("'", "''")}','{Convert.ToBase64String(darf.PDF)}',{darf.Valor.ToString().Replace(",", ".")},'{DateTime.Now.ToString("s")}','{DateTime.Now.ToString("s")}',{_codigoUsuario},{_codigoUsuario})");
+            sql.AppendLine($"                                           VALUES({codigoLancamentoTalroLix}       ,{darf.CodigoReceita},'{ darf.DataVencimento.ToString("s")}','{darf.Numero?.Replace("'", "''")}','{Convert.ToBase64String(darf.PDF)}',{darf.Valor.ToString().Replace(",", ".")},'{DateTime.Now.ToString("s")}','{DateTime.Now.ToString("s")}',{_codigoUsuario},{_codigoUsuario})");
 
             return sql.ToString();
         }
