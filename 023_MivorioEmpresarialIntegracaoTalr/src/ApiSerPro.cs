@@ -195,7 +195,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
             // Homologation and production differ only by path under the same base URL.
             return _empresa.AmbienteTrabalho == AmbienteTrabalho.Homologacao ? _urlBase + "/talrolix-hom/api" : _urlBase + "/api-talrolix/api";
         }
-        private string RetornarURCancelarVenda(string identificacaoVenda)
+        private string RetornarURLCancelarVenda(string identificacaoVenda)
         {
             return $"/venda/cancelamento?idVenda={identificacaoVenda}&amp";
         }
@@ -250,7 +250,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
         /// </summary>
         public VendaCancelada CancelarVenda(string identificacaoVenda)
         {
-            return identificacaoVenda is null ? null : this.RealizarRequisicaoRest<VendaCancelada, VendaCancelada>(null, ServicosApi.Cancelamento, 0, this.RetornarURCancelarVenda(identificacaoVenda));
+            return identificacaoVenda is null ? null : this.RealizarRequisicaoRest<VendaCancelada, VendaCancelada>(null, ServicosApi.Cancelamento, 0, this.RetornarURLCancelarVenda(identificacaoVenda));
         }
 
         /// <summary>
