@@ -14,19 +14,19 @@ namespace calviFen.DeclaracaoImportacao.Services
         /// </summary>
         public static Entities.DeclaracaoImportacao LerDeclaracaoImposto(string xml)
         {
-            var declaracaoImportacao = (ListaDeclaracoes)XmlUtils.Deserializar(xml, typeof(Entities.ListaDeclaracoes));
+            var listaDeclaracoes = (ListaDeclaracoes)XmlUtils.Deserializar(xml, typeof(Entities.ListaDeclaracoes));
 
             // Each item carries the number of the addition that holds it: the goods grid shows it and
             // the product import finds the item's addition by it.
-            foreach (var adicao in declaracaoImportacao.DeclaracaoImportacao.Adicoes)
+            foreach (var adicao in listaDeclaracoes.DeclaracaoImportacao.Adicoes)
                 foreach (var mercadoria in adicao.Mercadorias ?? new Mercadoria[0])
                     mercadoria.NumeroAdicao = adicao.NumeroAdicao.ToString();
 
             // Pegando o primeiro fornecedor da adição, segundo a norma da RFB somente a primeira adição pode ter mais de 1 fornecedores
-            if (declaracaoImportacao.DeclaracaoImportacao.Adicoes.Length > 0)
+            if (listaDeclaracoes.DeclaracaoImportacao.Adicoes.Length > 0)
             {
                 // Only the first addition supplies the supplier; later additions are ignored here.
-                var adicao = declaracaoImportacao.DeclaracaoImportacao.Adicoes[0];
+                var adicao = listaDeclaracoes.DeclaracaoImportacao.Adicoes[0];
 
                 Fornecedor fornecedor = new Fornecedor();
                 fornecedor.RazaoSocial = fornecedor.NomeFantasia = adicao.FornecedorNome;
@@ -48,10 +48,10 @@ namespace calviFen.DeclaracaoImportacao.Services
                 fornecedor.Cep = "00000-000"; // Campo não existe na declaração de importação.
                 fornecedor.InscEstadual = "ISENTO"; // Campo não existe na declaração de importação.
 
-                declaracaoImportacao.DeclaracaoImportacao.Fornecedor = fornecedor;
+                listaDeclaracoes.DeclaracaoImportacao.Fornecedor = fornecedor;
             }
 
-            return declaracaoImportacao.DeclaracaoImportacao;
+            return listaDeclaracoes.DeclaracaoImportacao;
         }
 
     }
