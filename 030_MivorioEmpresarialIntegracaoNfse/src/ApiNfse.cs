@@ -64,21 +64,21 @@ namespace Mivorio.Empresarial.IntegracaoNfse
         }
         private RestRequest ConfigurarRequisicao(Method metodo, string urlMetodo, object dados)
         {
-            var api = new RestRequest(Method.GET);
-            api.RequestFormat = DataFormat.Json;
-            api.Method = metodo;
+            var requisicao = new RestRequest(Method.GET);
+            requisicao.RequestFormat = DataFormat.Json;
+            requisicao.Method = metodo;
             // The token is fetched here, while the request is being built, so every request
             // carries a token obtained just before it.
-            api.AddHeader("Authorization", "Bearer " + BuscarAutorizacao());
-            api.Resource = urlMetodo;
+            requisicao.AddHeader("Authorization", "Bearer " + BuscarAutorizacao());
+            requisicao.Resource = urlMetodo;
             if (dados != null)
             {
                 // Indented formatting only adds whitespace; the server receives the same JSON
                 // values either way.
                 var json = JsonConvert.SerializeObject(dados, Formatting.Indented);
-                api.AddParameter("application/json", json, ParameterType.RequestBody);
+                requisicao.AddParameter("application/json", json, ParameterType.RequestBody);
             }
-            return api;
+            return requisicao;
         }
         /// <summary>
         /// Always throws. The first error string becomes the exception message and the last becomes
@@ -95,8 +95,8 @@ namespace Mivorio.Empresarial.IntegracaoNfse
         /// </summary>
         private string BuscarAutorizacao()
         {
-            RestRequest api = new RestRequest { Resource = "/conta/acesso" };
-            var retorno = ExecutarRequisicao<RetornoAutorizacao>(api);
+            RestRequest requisicao = new RestRequest { Resource = "/conta/acesso" };
+            var retorno = ExecutarRequisicao<RetornoAutorizacao>(requisicao);
             return retorno.Token;
         }
 
