@@ -38,8 +38,7 @@ namespace Mivorio.Empresarial.IntegracaoNfse
         /// </summary>
         private T ExecutarRequisicao<T>(Method metodo, string urlMetodo = "", object dados = null) where T : new()
         {
-            var requisicao = ConfigurarRequisicao(metodo, urlMetodo, dados);
-            return ExecutarRequisicao<T>(requisicao);
+            return ExecutarRequisicao<T>(ConfigurarRequisicao(metodo, urlMetodo, dados));
         }
         private T ExecutarRequisicao<T>(RestRequest requisicao) where T : new()
         {
@@ -96,8 +95,7 @@ namespace Mivorio.Empresarial.IntegracaoNfse
         private string BuscarAutorizacao()
         {
             RestRequest requisicao = new RestRequest { Resource = "/conta/acesso" };
-            var retorno = ExecutarRequisicao<RetornoAutorizacao>(requisicao);
-            return retorno.Token;
+            return ExecutarRequisicao<RetornoAutorizacao>(requisicao).Token;
         }
 
         #region Métodos da API
