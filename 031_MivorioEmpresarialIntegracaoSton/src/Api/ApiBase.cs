@@ -82,8 +82,7 @@ namespace Mivorio.Empresarial.IntegracaoStone.Api
         /// </summary>
         protected string ExecutarRequisicao(Method metodo, string urlMetodo, object dados = null, string token = "")
         {
-            var requisicao = ConfigurarRequisicao(metodo, urlMetodo, dados, token);
-            return ExecutarRequisicao(requisicao);
+            return ExecutarRequisicao(ConfigurarRequisicao(metodo, urlMetodo, dados, token));
         }
     }
 }
