@@ -24,15 +24,13 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
         {
             var retorno = _buscaEntidadeServico.BuscarEntidade(entidade);
 
-            var tr = new Entidade.clsEmpresa
+            return new Entidade.clsEmpresa
             {
                 Nome = retorno.Nome,
                 NrCpfCnpj = ObterSomenteNumeros(Regex.Replace(retorno.NumeroCPFCNPJ.Trim().ToUpper(), @"[^A-Z0-9]", "")),
                 TipoInscricao = Convert.ToInt32(ObterTipoIncricao(Regex.Replace(retorno.NumeroCPFCNPJ.Trim().ToUpper(), @"[^A-Z0-9]", "").ToString())),
                 NomeEntidadeEmpresa = retorno.Nome
             };
-
-            return tr;
         }
 
         /// <summary>
@@ -43,7 +41,7 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
         {
             var retorno = _buscaEntidadeServico.BuscarEntidade(entidade);
 
-            var tr = new Entidade.clsEndereco
+            return new Entidade.clsEndereco
             {
                 Bairro = retorno.Bairro,
                 CEP = retorno.CEP,
@@ -54,9 +52,6 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
                 Numero = retorno.NumeroEndereco.GetValueOrDefault(),
                 UF = _buscaEntidadeServico.BuscarCidadeEntidade(retorno.CodigoCidade).Uf
             };
-            
-
-            return tr;
         }
 
         private String ObterSomenteNumeros(String linha)
