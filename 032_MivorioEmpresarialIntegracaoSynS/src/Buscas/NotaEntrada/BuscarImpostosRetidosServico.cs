@@ -33,7 +33,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
         {
             // Both dates are set only when a matching withheld amount is non-zero, and fall back
             // to the current time when the invoice has no issue date.
-            var ret = new ImpostoRetidoEntrada
+            return new ImpostoRetidoEntrada
             {
                 CodigoImpostoCofins = retido.CodigoImpostoRetidoCofins,
                 VariacaoImpostoCofins = retido.ValorVariacaoCofins,
@@ -67,7 +67,6 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
                 ValorCsll = retido.ValorCsll,
                 DataPagamentoPisCofinsCsll = retido.ValorPis != 0 || retido.ValorCofins != 0 || retido.ValorCsll != 0 ? nota.DataEmissao ?? DateTime.Now : (DateTime?)null,
             };
-            return ret;
         }
 
         /// <summary>
