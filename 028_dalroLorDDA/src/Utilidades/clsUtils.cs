@@ -225,7 +225,7 @@ namespace dalroLor_DDA.Utilidades
                 //Formata Nr Banco
                 if (NrBanco.Length < 3)
                 {
-                    Retorno = NrBanco.PadLeft(3, '0').ToString();
+                    Retorno = NrBanco.PadLeft(3, '0');
                 }
                 else
                 {

@@ -28,7 +28,7 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
             {
                 Nome = retorno.Nome,
                 NrCpfCnpj = ObterSomenteNumeros(Regex.Replace(retorno.NumeroCPFCNPJ.Trim().ToUpper(), @"[^A-Z0-9]", "")),
-                TipoInscricao = Convert.ToInt32(ObterTipoIncricao(Regex.Replace(retorno.NumeroCPFCNPJ.Trim().ToUpper(), @"[^A-Z0-9]", "").ToString())),
+                TipoInscricao = Convert.ToInt32(ObterTipoIncricao(Regex.Replace(retorno.NumeroCPFCNPJ.Trim().ToUpper(), @"[^A-Z0-9]", ""))),
                 NomeEntidadeEmpresa = retorno.Nome
             };
         }
