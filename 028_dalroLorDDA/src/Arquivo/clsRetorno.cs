@@ -204,7 +204,7 @@ namespace dalroLor_DDA.Arquivo
         /// </summary>
         private List<clsSegmentoA> ObterDadosBanrisulSegmentoA(List<RegistroDetalheBanrisulCnab240A> registrosA)
         {
-            var List = new List<clsSegmentoA>();
+            var segmentosA = new List<clsSegmentoA>();
             foreach (var registroSegmentoA in registrosA)
             {
                 var objSegmentoA = new clsSegmentoA();
@@ -236,9 +236,9 @@ namespace dalroLor_DDA.Arquivo
                 objSegmentoA.Servico.NrRegistro = registroSegmentoA.TipoRegistro;
                 objSegmentoA.Servico.Segmento = registroSegmentoA.CodigoSegmento;
                 objSegmentoA.Servico.TipoMovimento = registroSegmentoA.TipoMovimento;
-                List.Add(objSegmentoA);
+                segmentosA.Add(objSegmentoA);
             }
-            return List;
+            return segmentosA;
         }
         #endregion
     }
