@@ -269,7 +269,7 @@ namespace dalroLor_DDA.Utilidades
             {
                 long Campo = Convert.ToInt64(Math.Round(Valor, 2) * 100);
 
-                return string.Format(Campo.ToString());
+                return Campo.ToString();
             }
             catch (Exception erro)
             {
