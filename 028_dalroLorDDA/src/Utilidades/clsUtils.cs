@@ -556,32 +556,32 @@ namespace dalroLor_DDA.Utilidades
             string posicao15a19 = "";
             string posicao25a33 = "";
 
-            string Convert = Regex.Replace(linha, "[^0-9]", "");
-            if (Convert.Length < 47)
+            string digitos = Regex.Replace(linha, "[^0-9]", "");
+            if (digitos.Length < 47)
             {
-                Convert = Convert.PadRight(47, '0');
+                digitos = digitos.PadRight(47, '0');
             }
 
-            posicao1a9 = Convert.Substring(0, 9);
+            posicao1a9 = digitos.Substring(0, 9);
 
-            posicao11a20 = Convert.Substring(10, 10);
+            posicao11a20 = digitos.Substring(10, 10);
 
-            posicao22a31 = Convert.Substring(21, 10);
+            posicao22a31 = digitos.Substring(21, 10);
 
-            posicao33 = Convert.Substring(32, 1);
-            posicao34a47 = Convert.Substring(33, 14);
+            posicao33 = digitos.Substring(32, 1);
+            posicao34a47 = digitos.Substring(33, 14);
 
             // The field check digits at line positions 10, 21 and 32 are dropped, leaving 44
             // digits in line order: bank, currency, 25 free-field digits, general digit, due
             // factor, amount.
-            Convert = posicao1a9 + posicao11a20 + posicao22a31 + posicao33 + posicao34a47;
+            digitos = posicao1a9 + posicao11a20 + posicao22a31 + posicao33 + posicao34a47;
 
-            posicao5a9 = Convert.Substring(0, 3); //Banco Favorecido
-            posicao21a31 = Convert.Substring(3, 1); //Moeda
-            posicao34a47 = Convert.Substring(4, 25); //Campo livre
-            posicao33 = Convert.Substring(29, 1); //Digito verificador
-            posicao15a19 = Convert.Substring(30, 4); //Fator vencimento
-            posicao25a33 = Convert.Substring(34, 10); //Valor
+            posicao5a9 = digitos.Substring(0, 3); //Banco Favorecido
+            posicao21a31 = digitos.Substring(3, 1); //Moeda
+            posicao34a47 = digitos.Substring(4, 25); //Campo livre
+            posicao33 = digitos.Substring(29, 1); //Digito verificador
+            posicao15a19 = digitos.Substring(30, 4); //Fator vencimento
+            posicao25a33 = digitos.Substring(34, 10); //Valor
 
             // Barcode order: bank(3), currency(1), check digit(1), due factor(4), amount(10), free
             // field(25).
