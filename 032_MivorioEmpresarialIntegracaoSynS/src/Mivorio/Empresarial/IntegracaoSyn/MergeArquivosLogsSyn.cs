@@ -30,7 +30,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn
             ValidarDiretorio(diretorioArquivo);
 
             // Deleted before reading so a previous output can never be merged into the new one.
-            LimparDiretorioAnterior(outputFile);
+            LimparArquivoAnterior(outputFile);
 
             ProcessarArquivos(diretorioArquivo);
 
@@ -55,7 +55,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn
                 Directory.CreateDirectory(diretorioArquivo);
         }
 
-        private static void LimparDiretorioAnterior(string outputFile)
+        private static void LimparArquivoAnterior(string outputFile)
         {
             if (File.Exists(outputFile))
                 File.Delete(outputFile);
