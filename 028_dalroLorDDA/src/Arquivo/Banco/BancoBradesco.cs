@@ -1183,8 +1183,7 @@ namespace dalroLor_DDA.Arquivo.Banco
         {
             // A new data-access object is created per lookup with the connection stored by the
             // two-argument LerRetorno.
-            FinanceiroTitulosAPagarParcelas retorno = new TitulosAPagarParcelas(conexao).BuscarRegistroParcelaTransacaoDDA(id);
-            return retorno;
+            return new TitulosAPagarParcelas(conexao).BuscarRegistroParcelaTransacaoDDA(id);
         }
 
         /// <summary>
@@ -1192,8 +1191,7 @@ namespace dalroLor_DDA.Arquivo.Banco
         /// </summary>
         private FinanceiroTitulosAPagar BuscarDocumentoTransacao(int lancamento)
         {
-            FinanceiroTitulosAPagar retorno = new TitulosAPagar(conexao).BuscarRegistroTituloAPagar(lancamento);
-            return retorno;
+            return new TitulosAPagar(conexao).BuscarRegistroTituloAPagar(lancamento);
         }
 
         /// <summary>
