@@ -346,16 +346,16 @@ namespace dalroLorDDA.Tests
             var retorno = new clsRetorno();
             retorno.loadRetorno(arquivo, null);
 
-            var a = Assert.Single(retorno.lstSegmentoA);
-            Assert.Equal("041", a.Controle.NrBanco);
-            Assert.Equal(1, a.Controle.Lote);
-            Assert.Equal("A", a.Servico.Segmento);
-            Assert.Equal("4321", a.Credito.SeuNumero);
-            Assert.Equal("05042024", a.Credito.DataPagamento);
-            Assert.Equal(100.50, a.Credito.ValorPagamento);
-            Assert.Equal(100.50, a.Credito.ValorRealPagamento);
-            Assert.Equal("NOSSONUMERO000000001", a.Credito.NossoNumero);
-            Assert.Equal("FORNECEDOR DE PORTO ALEGRE".PadRight(30), a.Favorecido.Nome);
+            var segmento = Assert.Single(retorno.lstSegmentoA);
+            Assert.Equal("041", segmento.Controle.NrBanco);
+            Assert.Equal(1, segmento.Controle.Lote);
+            Assert.Equal("A", segmento.Servico.Segmento);
+            Assert.Equal("4321", segmento.Credito.SeuNumero);
+            Assert.Equal("05042024", segmento.Credito.DataPagamento);
+            Assert.Equal(100.50, segmento.Credito.ValorPagamento);
+            Assert.Equal(100.50, segmento.Credito.ValorRealPagamento);
+            Assert.Equal("NOSSONUMERO000000001", segmento.Credito.NossoNumero);
+            Assert.Equal("FORNECEDOR DE PORTO ALEGRE".PadRight(30), segmento.Favorecido.Nome);
         }
 
         [Fact]
@@ -371,10 +371,10 @@ namespace dalroLorDDA.Tests
             var retorno = new clsRetorno();
             retorno.loadRetorno(arquivo, null);
 
-            var a = Assert.Single(retorno.lstSegmentoA);
-            Assert.Equal(100.50, a.Credito.ValorPagamento);
-            Assert.Equal(0, a.Credito.ValorRealPagamento);
-            Assert.Equal("", a.Credito.DataRealPagamento);
+            var segmento = Assert.Single(retorno.lstSegmentoA);
+            Assert.Equal(100.50, segmento.Credito.ValorPagamento);
+            Assert.Equal(0, segmento.Credito.ValorRealPagamento);
+            Assert.Equal("", segmento.Credito.DataRealPagamento);
         }
     }
 }
