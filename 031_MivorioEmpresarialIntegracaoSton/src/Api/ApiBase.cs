@@ -65,7 +65,7 @@ namespace Mivorio.Empresarial.IntegracaoStone.Api
                 case HttpStatusCode.PreconditionFailed:
                     // Uses the API message when present, else a generic text.
                     var mensagem = JsonConvert.DeserializeObject<Mensagem>(conteudoResposta);
-                    throw new ApiRequisicaoExcecao(mensagem?.MensagemRetorno ?? $"Conexão com a API falhou.");
+                    throw new ApiRequisicaoExcecao(mensagem?.MensagemRetorno ?? "Conexão com a API falhou.");
 
                 default:
                     // A non-200 reply whose body contains "This order is closed." is returned as
