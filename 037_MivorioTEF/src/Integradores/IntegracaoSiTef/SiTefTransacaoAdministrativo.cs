@@ -88,8 +88,8 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
                     return;
                 case ComandosSiTef.InformarDado:
                 case ComandosSiTef.InformarValorTransacao:
-                    // The supervisor code (CodigoSupervisor) falls through without asking the user, so the buffer goes
-                    // back as it was returned.
+                    // The supervisor code (CodigoSupervisor) falls through without asking the user,
+                    // so the buffer goes back as it was returned.
                     if (tipoCampo != (int)TipoCampoSiTef.CodigoSupervisor)
                     {
                         // Prompts the user with the returned text. The buffer is then replaced
