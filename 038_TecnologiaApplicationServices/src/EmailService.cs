@@ -2,6 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.Collections;
 using System.Linq;
+using System.Net.Security;
+using System.Security.Cryptography.X509Certificates;
 using System.Threading.Tasks;
 using MailKit.Net.Smtp;
 using MailKit.Security;
@@ -84,7 +86,7 @@ namespace Tecnologia.Application.Services
 
                 if (clientModel.CertificadoAutoAssinado)
                 {
-                    emailClient.ServerCertificateValidationCallback = (s, c, h, e) => true;
+                    emailClient.ServerCertificateValidationCallback = CertificadoAutoAssinadoValido;
                 }
 
                 var segurancaEmail = clientModel.SegurancaEmail == SegurancaEmailEnum.Nenhum
@@ -194,7 +196,7 @@ namespace Tecnologia.Application.Services
 
                 if (envioEmailModel.ClientModel.CertificadoAutoAssinado)
                 {
-                    emailClient.ServerCertificateValidationCallback = (s, c, h, e) => true;
+                    emailClient.ServerCertificateValidationCallback = CertificadoAutoAssinadoValido;
                 }
 
                 var secureSocketOption = ValidaSegurancaEmail(envioEmailModel.ClientModel.SegurancaEmail);
@@ -282,6 +284,10 @@ namespace Tecnologia.Application.Services
             
             return SecureSocketOptions.Auto;
         }
+
+        private static bool CertificadoAutoAssinadoValido(object sender, X509Certificate certificado, X509Chain cadeia, SslPolicyErrors erros) =>
+            erros == SslPolicyErrors.None || erros == SslPolicyErrors.RemoteCertificateChainErrors &&
+            cadeia.ChainStatus.All(status => status.Status == X509ChainStatusFlags.UntrustedRoot);
 
         protected static void RemoverOAuth2(SmtpClient emailClient) => emailClient.AuthenticationMechanisms.Remove("XOAUTH2");
 

@@ -1,9 +1,19 @@
 using System;
+using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Threading.Tasks;
+using Org.BouncyCastle.Asn1.X509;
+using Org.BouncyCastle.Crypto;
+using Org.BouncyCastle.Crypto.Generators;
+using Org.BouncyCastle.Crypto.Operators;
+using Org.BouncyCastle.Math;
+using Org.BouncyCastle.Pkcs;
+using Org.BouncyCastle.Security;
+using Org.BouncyCastle.X509;
 using Tecnologia.Application.Enums;
 using Tecnologia.Application.Exceptions;
 using Tecnologia.Application.Models;
@@ -92,6 +102,50 @@ namespace Tecnologia.Application.Services.Tests
             livre.Stop();
 
             await Assert.ThrowsAsync<EmailAuthFailedException>(() => _servico.EnviarEmailAsync(Envio(porta)));
+        }
+
+        [Fact]
+        public async Task CertificadoAutoAssinadoNaoAceitaOEmitidoPorOutro()
+        {
+            var envio = Envio(_smtp.Porta);
+            envio.ClientModel.Host = "localhost";
+            envio.ClientModel.SegurancaEmail = SegurancaEmailEnum.STARTTLS;
+            envio.ClientModel.CertificadoAutoAssinado = true;
+
+            _smtp.Certificado = Certificado("localhost", "localhost");
+            Assert.True(await _servico.EnviarEmailAsync(envio));
+
+            _smtp.Certificado = Certificado("localhost", "Outra CA");
+            await Assert.ThrowsAsync<EmailAuthFailedException>(() => _servico.EnviarEmailAsync(envio));
+#pragma warning disable CS0612
+            Assert.False(_servico.EnviarEmail(envio.Destinatario, envio.Assunto, envio.CorpoEmail, null, envio.ClientModel));
+#pragma warning restore CS0612
+            Assert.Single(_smtp.Mensagens);
+        }
+
+        private static X509Certificate2 Certificado(string servidor, string emissor)
+        {
+            var random = new SecureRandom();
+            var geradorChaves = new RsaKeyPairGenerator();
+            geradorChaves.Init(new KeyGenerationParameters(random, 2048));
+            var chaves = geradorChaves.GenerateKeyPair();
+
+            var gerador = new X509V3CertificateGenerator();
+            gerador.SetSerialNumber(BigInteger.ProbablePrime(64, random));
+            gerador.SetIssuerDN(new X509Name("CN=" + emissor));
+            gerador.SetSubjectDN(new X509Name("CN=" + servidor));
+            gerador.SetNotBefore(DateTime.UtcNow.AddDays(-1));
+            gerador.SetNotAfter(DateTime.UtcNow.AddYears(1));
+            gerador.SetPublicKey(chaves.Public);
+            var certificado = gerador.Generate(new Asn1SignatureFactory("SHA256WITHRSA", chaves.Private, random));
+
+            var store = new Pkcs12StoreBuilder().Build();
+            store.SetKeyEntry("smtp", new AsymmetricKeyEntry(chaves.Private), new[] { new X509CertificateEntry(certificado) });
+            using (var pfx = new MemoryStream())
+            {
+                store.Save(pfx, "1234".ToCharArray(), random);
+                return new X509Certificate2(pfx.ToArray(), "1234");
+            }
         }
 
         public void Dispose() => _smtp.Dispose();

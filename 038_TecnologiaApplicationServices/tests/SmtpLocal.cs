@@ -2,7 +2,9 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Net;
+using System.Net.Security;
 using System.Net.Sockets;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Threading;
 using System.Threading.Tasks;
@@ -11,8 +13,8 @@ namespace Tecnologia.Application.Services.Tests
 {
     /// <summary>
     /// Small SMTP server on 127.0.0.1 (free port) for the tests: EHLO, AUTH PLAIN/LOGIN against one
-    /// user, MAIL/RCPT/DATA/RSET/NOOP/QUIT. The first RecusasRestantes MAIL commands get a 451
-    /// answer; accepted messages are kept with their envelope.
+    /// user, MAIL/RCPT/DATA/RSET/NOOP/QUIT, and STARTTLS with Certificado when one is set. The first
+    /// RecusasRestantes MAIL commands get a 451 answer; accepted messages are kept with their envelope.
     /// </summary>
     public sealed class SmtpLocal : IDisposable
     {
@@ -38,6 +40,8 @@ namespace Tecnologia.Application.Services.Tests
         public int Porta => ((IPEndPoint)_listener.LocalEndpoint).Port;
 
         public int RecusasRestantes;
+
+        public X509Certificate2 Certificado;
 
         public int Tentativas;
 
@@ -83,6 +87,8 @@ namespace Tecnologia.Application.Services.Tests
                         case "EHLO":
                         case "HELO":
                             escritor.WriteLine("250-127.0.0.1");
+                            if (Certificado != null && !(leitor.BaseStream is SslStream))
+                                escritor.WriteLine("250-STARTTLS");
                             escritor.WriteLine("250 AUTH PLAIN LOGIN");
                             break;
                         case "AUTH":
@@ -124,6 +130,13 @@ namespace Tecnologia.Application.Services.Tests
                             lock (Mensagens) Mensagens.Add(atual);
                             atual = null;
                             escritor.WriteLine("250 2.0.0 aceita");
+                            break;
+                        case "STARTTLS":
+                            escritor.WriteLine("220 2.0.0 pronto para TLS");
+                            var tls = new SslStream(stream);
+                            tls.AuthenticateAsServer(Certificado);
+                            leitor = new StreamReader(tls, Encoding.ASCII);
+                            escritor = new StreamWriter(tls, Encoding.ASCII) { NewLine = "\r\n", AutoFlush = true };
                             break;
                         case "RSET":
                             atual = null;
