@@ -1,7 +1,9 @@
 using System;
 using System.Linq;
+using System.Net;
 using System.Security.Cryptography.X509Certificates;
 using DuimpApi;
+using LocalApi;
 using Mivorio.Empresarial.Entities.Integracoes.Duimp;
 using Mivorio.Empresarial.IntegracaoDUIMP.Servicos;
 using Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base;
@@ -119,6 +121,35 @@ namespace MivorioEmpresarialIntegracaoDUIM.Tests
 
             servico.ConsultarChavesDuimp("12345678000190");
             servico.BuscarDuimpPorPeriodo(new DateTime(2024, 3, 1, 18, 0, 0), new DateTime(2024, 3, 31), "12345678000190");
+        }
+
+        [Fact]
+        public void Login_ComCabecalhosEmOutraOrdem_DaAcessoAsConsultas()
+        {
+            using (var portal = new PortalComCabecalhosEmOutraOrdem())
+            {
+                ServicoBase.UrlBase = portal.BaseUrl;
+                portal.CadastrarChaveAcesso(ClientId, ClientSecret);
+                portal.CadastrarProduto("12345678", 102, 1, "85044010", "Carregador de notebook");
+
+                var produto = new ConsultaDuimpServico(ClientId, ClientSecret).BuscarProduto("12345678", 102, 1);
+
+                Assert.Equal("85044010", produto.Ncm);
+            }
+        }
+
+        /// <summary>The portal, with its response headers sent in the reverse order.</summary>
+        class PortalComCabecalhosEmOutraOrdem : DuimpApiServer
+        {
+            protected override LocalResponse Handle(LocalRequest request)
+            {
+                var resposta = base.Handle(request);
+                var cabecalhos = resposta.Headers;
+                resposta.Headers = new WebHeaderCollection();
+                foreach (var nome in cabecalhos.AllKeys.Reverse())
+                    resposta.Headers.Add(nome, cabecalhos[nome]);
+                return resposta;
+            }
         }
 
         static X509Certificate2 CertificadoAutoassinado()

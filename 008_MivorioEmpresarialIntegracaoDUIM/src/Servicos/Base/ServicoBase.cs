@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Net;
 using System.Security.Cryptography.X509Certificates;
 using Mivorio.Empresarial.IntegracaoDUIMP.Models;
@@ -53,12 +54,11 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
                 throw new Exception("Não foi possível realizar o login no portal DUIMP!");
             }
 
-            // Tokens are read by header position, not by name, so this depends on the portal
-            // returning them as the first two headers in this order.
+            // The portal sends the tokens in the Set-Token and X-CSRF-Token headers.
             return new Tokens
             {
-                AuthorizationToken = resposta.Headers[0].Value.ToString(),
-                XCSRFToken = resposta.Headers[1].Value.ToString()
+                AuthorizationToken = resposta.Headers.First(h => string.Equals(h.Name, "Set-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString(),
+                XCSRFToken = resposta.Headers.First(h => string.Equals(h.Name, "X-CSRF-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString()
             };
         }
         
@@ -77,11 +77,11 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
                 throw new Exception("Não foi possível realizar o login no portal DUIMP!");
             }
 
-            // For this login the tokens are expected at header positions 2 and 3.
+            // As with the certificate, the tokens come in the Set-Token and X-CSRF-Token headers.
             return new Tokens
             {
-                AuthorizationToken = resposta.Headers[2].Value.ToString(),
-                XCSRFToken = resposta.Headers[3].Value.ToString()
+                AuthorizationToken = resposta.Headers.First(h => string.Equals(h.Name, "Set-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString(),
+                XCSRFToken = resposta.Headers.First(h => string.Equals(h.Name, "X-CSRF-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString()
             };
         }
 
