@@ -5,6 +5,7 @@ using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using Xunit;
 using Contabil = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Contabil;
 using Entrada = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Entrada;
+using NfceCfe = Mivorio.IntegracaoSyn.Entidades.Lancamentos.NfceCfe;
 using Pdv = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Pdv;
 
 namespace MivorioIntegracaoSyn.Tests
@@ -67,6 +68,14 @@ namespace MivorioIntegracaoSyn.Tests
             // Enums as their numbers, booleans as 1/0.
             Assert.Equal("4", camposEntrada[32]);
             Assert.Equal("0", camposEntrada[33]);
+        }
+
+        [Fact]
+        public void Vencimento_da_parcela_a_receber_sai_so_com_a_data()
+        {
+            var parcela = new NfceCfe.ParcelasDuplicatasReceber { NumeroParcela = "1", DataVencimento = new DateTime(2024, 3, 15), ValorParcela = 59.9m };
+
+            Assert.Equal("15/03/2024", parcela.Gerar().Split(';')[4]);
         }
 
         [Fact]

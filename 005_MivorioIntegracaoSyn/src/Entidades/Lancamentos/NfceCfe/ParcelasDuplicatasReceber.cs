@@ -21,7 +21,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Lancamentos.NfceCfe
         [ValorTexto(Indice = 4)]
         public string NumeroParcela { get; set; }
 
-        [ValorTexto(Indice = 5)]
+        [ValorData(Indice = 5)]
         public DateTime DataVencimento { get; set; }
 
         [ValorTexto(Indice = 6)]
