@@ -49,7 +49,9 @@ Public Class frm_Usuarios_Configuracao_Grid
                 Case Is = ""
             End Select
 
-            Sql = "SELECT * FROM DBO.TBL_CONFIGURACOES_GRID WHERE DS_NOME_GRID = ? AND DS_FORM_PESQUISA = ? AND CD_CODUSUARIO = ?"
+            ' The caller names only the form, so the columns of all its grids are listed, as the layout
+            ' reads and the buttons below write them.
+            Sql = "SELECT * FROM DBO.TBL_CONFIGURACOES_GRID WHERE DS_FORM_PESQUISA = ? AND CD_CODUSUARIO = ?"
 
             Ds_Faturamento.Clear()
 
@@ -58,7 +60,6 @@ Public Class frm_Usuarios_Configuracao_Grid
             Dt_Adapter_Faturamento = New OleDbDataAdapter(Sql, CnBanco.ConnectionString)
             ' OLE DB parameters are positional, so they must be added in the same order as the ?
             ' placeholders.
-            Dt_Adapter_Faturamento.SelectCommand.Parameters.AddWithValue("?", Nome_Grid)
             ' A Nothing form name is sent as an empty string.
             Dt_Adapter_Faturamento.SelectCommand.Parameters.AddWithValue("?", If(frm_Nome, ""))
             Dt_Adapter_Faturamento.SelectCommand.Parameters.AddWithValue("?", Codigo_Usuario)
