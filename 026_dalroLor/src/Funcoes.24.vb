@@ -27,13 +27,14 @@ Partial Public Module Funcoes
             Dim maximoDsctoAVista As Decimal = CDec(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod.Name, "", "PR_MAXIMO_DESCONTO_AVISTA", "TBL_ENTIDADES", "CD_ENTIDADE = " & CLng(Val(codigoVendedor)), "", ""))
             Dim maximoDsctoAPrazo As Decimal = CDec(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod.Name, "", "PR_MAXIMO_DESCONTO_APRAZO", "TBL_ENTIDADES", "CD_ENTIDADE = " & CLng(Val(codigoVendedor)), "", ""))
 
-            ' A non-numeric seller or payment-method code allows the discount without checking.
+            ' A non-numeric seller or payment-method code leaves the limit unknown, so the discount
+            ' is refused.
             If Not IsNumeric(codigoVendedor) Then
-                Return Ok
+                Return False
             End If
 
             If Not IsNumeric(codigoFomaPagamento) Then
-                Return Ok
+                Return False
             End If
 
             If Not IsNumeric(maximoDsctoAVista) Then

@@ -1,8 +1,8 @@
 Imports dalroLor
 
 ''' <summary>
-''' The discount helpers the sale screens share (Funcoes.Zerar_Desconto_Cabecalho_Item), against a schema of this test in
-''' the PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK)).
+''' The discount helpers the sale screens share (Funcoes.Zerar_Desconto_Cabecalho_Item, the seller's discount permission
+''' check), against a schema of this test in the PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK)).
 ''' </summary>
 Public Class Funcoes_Desconto_Tests
 
@@ -28,6 +28,23 @@ Public Class Funcoes_Desconto_Tests
             End Sub)
         Assert.Contains(Mensagens, Function(m) m IsNot Nothing AndAlso m.Contains("O Desconto do Detalhamento de Itens será Estornado"))
         Assert.Empty(Restantes)
+    End Sub
+
+    ''' <summary>
+    ''' Seller 5 may give at most 5 % in cash and 3 % on credit, and order 7 carries 20 % that no one authorised; the
+    ''' order screen's payment-method box is empty: the seller's discount permission check does not authorise it.
+    ''' </summary>
+    <Fact>
+    Public Sub Sem_forma_de_pagamento_o_desconto_do_vendedor_nao_e_autorizado()
+        Dim Autorizado As Boolean = True
+        Tela_Teste.Na_Filial("desconto_vendedor",
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, PR_MAXIMO_DESCONTO_AVISTA NUMERIC(6,2), PR_MAXIMO_DESCONTO_APRAZO NUMERIC(6,2)); " &
+            "INSERT INTO TBL_ENTIDADES VALUES (5, 5, 3); " &
+            "CREATE TABLE TBL_PEDIDOS (CD_PEDIDO INT, PR_DESCONTO NUMERIC(6,2), CD_USUARIO_AUTORIZOU_DESCONTO INT); " &
+            "INSERT INTO TBL_PEDIDOS VALUES (7, 20, NULL)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub() Autorizado = Funcoes.Verifica_Permissao_Desconto_Vendedor("7", "", "5", "Pedido"))
+        Assert.False(Autorizado)
     End Sub
 
 End Class
