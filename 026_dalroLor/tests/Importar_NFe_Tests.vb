@@ -159,6 +159,39 @@ Public Class Importar_NFe_Tests
     End Sub
 
     ''' <summary>
+    ''' Note "CHAVE-A" of supplier 5 imported as a sale (Faturamento), the seller box holding "V5", no seller code: the
+    ''' sale's header is written, with no seller.
+    ''' </summary>
+    <Fact>
+    Public Sub Vendedor_que_nao_e_codigo_grava_a_nota_sem_vendedor()
+        Dim Notas As String() = Nothing
+        Tela_Teste.Na_Filial("importar_nfe_vendedor",
+            "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
+            "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_EMPRESA INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 99); " &
+            "CREATE VIEW SEL_EMPRESAS_FILIAIS AS SELECT * FROM TBL_EMPRESAS_FILIAIS; " &
+            Tela_Teste.Tabela_Relatorio("TMP_NFE_IMPORTAR", "CD_ID, CD_USUARIO, NR_CHAVE_NFE VARCHAR(44), CD_FORNECEDOR, CD_CLIENTE, CD_VEICULO, CD_TRANSPORTADOR, " &
+                                        "CD_FRETE, DT_EMISSAO, NR_DOCUMENTO INT, DS_OBS, VL_CBS, VL_BASE_IBS_CBS, VL_IBS_MUNICIPAL, VL_IBS_ESTADUAL, VL_BASE_IMPOSTO_SELETIVO, VL_IMPOSTO_SELETIVO") &
+            "INSERT INTO TMP_NFE_IMPORTAR (CD_ID, CD_USUARIO, NR_CHAVE_NFE, CD_FORNECEDOR, CD_CLIENTE, CD_FRETE, DT_EMISSAO, NR_DOCUMENTO, DS_OBS) VALUES (1, 1, 'CHAVE-A', 5, 8, 1, '2026-12-01', 321, ''); " &
+            Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO SERIAL, CD_FILIAL, CD_EMPRESA, CD_STATUS, CD_CLIENTE, CD_VEICULO, CD_TRANSPORTADOR, CD_CARTEIRA, " &
+                                        "CD_FORMA_PAGAMENTO, CD_FRETE, CD_ORIGEM_DADOS, CD_SINTEGRA, CD_USUARIO, CD_USUARIOAT, CD_MENSAGEM, DT_HORA_LCTO, DT_EMISSAO, CD_SERIE_NF, " &
+                                        "NR_DOCUMENTO INT, NR_CHAVE_NFE VARCHAR(44), DT_SAIDA, DT_CADASTRO, DT_ATUALIZACAO, DS_ESPECIE, DS_OBS VARCHAR(300), CD_TABELA_CONTABIL, VL_CBS, " &
+                                        "VL_BASE_CBS, VL_BASE_IBS_MUNICIPAL, VL_IBS_MUNICIPAL, VL_BASE_IBS_ESTADUAL, VL_IBS_ESTADUAL, VL_BASE_IMPOSTO_SELETIVO, VL_IMPOSTO_SELETIVO, CD_VENDEDOR"),
+            Function(Sql) Regex.Replace(Regex.Replace(Replace(Traducao(Sql), "@@IDENTITY", "lastval()"), "CONVERT\(VARCHAR, (\w+)\)", "CAST($1 AS VARCHAR)"), "'\s*\+\s*'|'\s*\+\s*|\s*\+\s*'", Function(m) m.Value.Replace("+", "||")),
+            Sub()
+                Using Tela As New frm_Importar_NFe
+                    Tela.CreateControl()
+                    Achar(Of TextBox)(Tela, "txt_SerieNF").Text = "1"
+                    Achar(Of TextBox)(Tela, "txt_Carteira").Text = "1"
+                    Achar(Of TextBox)(Tela, "txt_FrPagto").Text = "2"
+                    Achar(Of TextBox)(Tela, "txtVendedor").Text = "V5"
+                    GetType(frm_Importar_NFe).GetMethod("Importar_Nota_Faturamento", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {"CHAVE-A", 0})
+                End Using
+                Notas = Tela_Teste.Linhas("SELECT NR_DOCUMENTO || ':' || COALESCE(CAST(CD_VENDEDOR AS VARCHAR), '-') FROM TBL_NOTAS_FATURAMENTO")
+            End Sub)
+        Assert.Equal({"321:-"}, Notas)
+    End Sub
+
+    ''' <summary>
     ''' An interstate sale's XML with two items, whose destination-state ICMS is 4.00 on a base of 100.00 and 8.00 on
     ''' 200.00: once read, each item keeps its own values, not those of the last item.
     ''' </summary>
