@@ -18,6 +18,11 @@ Public Class frm_Chamada_Tecnica_Cadastro
     Dim TbPermissoes As ADODB.Recordset = New ADODB.RecordsetClass
     Dim Nr_CNPJ_Empresa As String, CnBanco_Remoto As ADODB.Connection = New ADODB.ConnectionClass
 
+    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
+    Private Shared Function Configuracao(ByVal Chave As String) As String
+        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
+    End Function
+
     Private Function Get_Email_Suporte() As String
         Try
             Dim Ds_Email_Envio As String = ""
@@ -67,7 +72,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
         Ds_Texto_Html = Ler_Texto.ReadToEnd
         Ler_Texto.Close()
 
-        Dim SMTP_Mail As New SmtpClient("smtp.empresa.example", "587")
+        Dim SMTP_Mail As New SmtpClient(Configuracao("EmailChamadaTecnica.Host"), "587")
         SMTP_Mail.EnableSsl = False
 
         Me.Cursor = Cursors.WaitCursor
@@ -119,7 +124,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
                 frm_Principal.st_Status.Text = "Aguarde... Carregando Credenciais de Envio."
                 Application.DoEvents()
 
-                Dim Nc_Credentials As Net.NetworkCredential = New Net.NetworkCredential("atendimento@empresa.example", "<SMTP_PASSWORD>", "")
+                Dim Nc_Credentials As Net.NetworkCredential = New Net.NetworkCredential(Configuracao("EmailChamadaTecnica.Username"), Configuracao("EmailChamadaTecnica.Password"), "")
                 SMTP_Mail.Credentials = Nc_Credentials
 
                 Mail.BodyEncoding = System.Text.Encoding.UTF8
@@ -157,8 +162,8 @@ Public Class frm_Chamada_Tecnica_Cadastro
         Try
 
             Dim Ds_Sql As String = ""
-            Ds_Sql = "Provider=SQLOLEDB.1;Password = <DB_PASSWORD>;Persist Security Info = True; User ID = CSQ" & _
-                     ";Initial Catalog = CSQ; Data Source = 203.0.113.10,391"
+            Ds_Sql = "Provider=SQLOLEDB.1;Password = " & Configuracao("ChamadaTecnica.Senha") & ";Persist Security Info = True; User ID = " & Configuracao("ChamadaTecnica.Usuario") & _
+                     ";Initial Catalog = CSQ; Data Source = " & Configuracao("ChamadaTecnica.Servidor")
             st_Pesquisa.Text = "Aguarde... Abrindo Conexão Servidor Remoto."
             Application.DoEvents()
 
@@ -265,10 +270,10 @@ Public Class frm_Chamada_Tecnica_Cadastro
             Dim DbConexao As New CrystalDecisions.Shared.ConnectionInfo
 
             DbConexao.IntegratedSecurity = False
-            DbConexao.ServerName = "licencas.empresa.example,391"
+            DbConexao.ServerName = Configuracao("ChamadaTecnicaRelatorio.Servidor")
             DbConexao.DatabaseName = "CSQ"
-            DbConexao.UserID = "sa"
-            DbConexao.Password = "<REPORT_DB_PASSWORD>"
+            DbConexao.UserID = Configuracao("ChamadaTecnicaRelatorio.Usuario")
+            DbConexao.Password = Configuracao("ChamadaTecnicaRelatorio.Senha")
 
             If Trim(Ds_Formula_Relatorio) <> "" Then
                 Rel_Configurar.DataDefinition.RecordSelectionFormula = Ds_Formula_Relatorio
