@@ -6,7 +6,9 @@ Partial Public Class frm_Servicos
         Dim Ds As New ADODB.Recordset
         Try
             If MsgBox("Confirma Unificar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
-            If InputBox("Digite a Senha : ", "Senha", "") = "#senh@" Then
+            ' A senha da unificação vem das appSettings do programa (chave "Servicos.SenhaUnificar"); sem ela nenhuma serve.
+            Dim Senha_Unificar As String = If(System.Configuration.ConfigurationManager.AppSettings("Servicos.SenhaUnificar"), "")
+            If InputBox("Digite a Senha : ", "Senha", "") = Senha_Unificar AndAlso Senha_Unificar <> "" Then
                 Dim Sql As String
                 Dim Itens As Long = 0
                 Dim Cd_Material As String = ""
