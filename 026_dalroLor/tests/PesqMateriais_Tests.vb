@@ -2,9 +2,9 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' The product search (frm_PesqMateriais): the codes a multiple selection hands to the materials report, and the stock
-''' totals beside the branch stock, against a schema of this test in the PostgreSQL test database (SQL Server's dialect
-''' translated: DBO., WITH (NOLOCK)). Each message box is answered by closing it.
+''' The product search (frm_PesqMateriais): the codes a multiple selection hands to the materials report, the stock
+''' totals beside the branch stock, and the search by description, against a schema of this test in the PostgreSQL test
+''' database (SQL Server's dialect translated: DBO., WITH (NOLOCK)). Each message box is answered by closing it.
 ''' </summary>
 Public Class PesqMateriais_Tests
 
@@ -93,6 +93,39 @@ Public Class PesqMateriais_Tests
             End Sub)
         Assert.Equal(1, Filiais)
         Assert.Equal(10.0, CDbl(Total))
+    End Sub
+
+    ''' <summary>The search's products (SEL_MATERIAIS_PESQUISA) and the user's column settings it reads.</summary>
+    Private Const Produtos As String =
+        "CREATE TABLE SEL_MATERIAIS_PESQUISA (CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), CD_CODBARRA VARCHAR(20), CD_FILIAL INT, " &
+        "CD_FILIAL_MATERIAL VARCHAR(20), X_ATIVO INT, X_SERVICO INT); " &
+        "INSERT INTO SEL_MATERIAIS_PESQUISA VALUES (7, 'CAIXA P', 'CX''12', 1, NULL, 1, 0), (8, 'CAIXA G', 'CX''12', 1, NULL, 1, 0), " &
+        "(9, 'PARAFUSO', '789', 1, NULL, 1, 0); " &
+        "CREATE TABLE TBL_CONFIGURACOES_PESQUISAS (DS_FORM_PESQUISA VARCHAR(60), CD_CODUSUARIO INT, CD_INDICE_COLUNA INT)"
+
+    ''' <summary>Runs the screen's search (Pesquisar); gives how many products it found.</summary>
+    Private Shared Function Pesquisar(Pesquisa As frm_PesqMateriais) As Integer
+        Pesquisa.CreateControl()
+        Tela_Teste.Chamar(Pesquisa, "Pesquisar", False)
+        Dim Dados = CType(GetType(frm_PesqMateriais).GetField("Ds_Pesquisa", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Pesquisa), DataSet)
+        Return Dados.Tables("SEL_MATERIAIS_PESQUISA").Rows.Count
+    End Function
+
+    ''' <summary>A search for the description CAIXA lists the two boxes, with no error.</summary>
+    <Fact>
+    Public Sub Pesquisa_pela_descricao_lista_os_produtos()
+        Dim Achados As Integer = -1
+        Dim Mensagens = Tela_Teste.Na_Filial("pesqmateriais_3", Produtos, AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Variaveis.frm_Chamou = "frm_Rel_Materiais"
+                Using Pesquisa As New frm_PesqMateriais
+                    Tela_Teste.Achar(Of ComboBox)(Pesquisa, "cmb_Campos").SelectedIndex = 1
+                    Tela_Teste.Achar(Of TextBox)(Pesquisa, "txt_Texto").Text = "CAIXA"
+                    Achados = Pesquisar(Pesquisa)
+                End Using
+            End Sub)
+        Assert.Equal(2, Achados)
+        Assert.Empty(Mensagens)
     End Sub
 
 End Class

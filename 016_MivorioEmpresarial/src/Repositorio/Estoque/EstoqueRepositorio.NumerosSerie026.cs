@@ -54,7 +54,7 @@ namespace Mivorio.Empresarial.Repositorio.Estoque
         public string ObterSqlPesquisaCaracteristica(object configuracaoPesquisa, bool qualquerTexto, bool promocao, bool caracteristica, string texto, string filtro)
         {
             var visao = promocao ? "SEL_MATERIAIS_PESQUISA_PROMOCAO" : "SEL_MATERIAIS_PESQUISA";
-            var condicao = filtro ?? "";
+            var condicao = string.IsNullOrWhiteSpace(filtro) ? "" : " AND " + filtro;
             if (qualquerTexto)
             {
                 var termo = "\"" + (texto ?? "").Trim().Replace("'", "''").Replace("\"", "") + "*\"";
