@@ -13,6 +13,12 @@ Partial Public Class frm_PesqMateriais
         Try
             Dim x_where As String
             Dim x_sql As String
+            ' Each typed value goes to the query as a parameter: Parametro keeps it, in the order of its "?".
+            Dim Valores As New List(Of Object)
+            Dim Parametro = Function(Valor As Object) As String
+                                Valores.Add(Valor)
+                                Return "?"
+                            End Function
 
             If Variaveis.frm_Chamou = "" Then Variaveis.frm_Chamou = Variaveis.frm_Nome
             Ds_Pesquisa = New DataSet
@@ -38,7 +44,7 @@ Partial Public Class frm_PesqMateriais
 
             Select Case Variaveis.frm_Chamou
                 Case "frm_Pedidos_Conferencia_Entrega"
-                    x_where = x_where + " AND (CD_CODBARRA = '" & frm_Pedidos_Conferencia_Entrega.txt_Produto.Text & "')"
+                    x_where = x_where + " AND (CD_CODBARRA = " & Parametro(frm_Pedidos_Conferencia_Entrega.txt_Produto.Text) & ")"
                 Case "frm_Pedidos_Itens"
                     x_where = x_where + Funcoes.Get_Entidade_Especifica_Filtro(frm_Pedidos.txt_Cliente.Text)
 
@@ -128,102 +134,102 @@ Partial Public Class frm_PesqMateriais
             If Trim(Me.txt_Texto.Text) <> "" Then
                 Select Case Me.cmb_Campos.SelectedIndex
                     Case 0
-                        x_where = x_where + " AND (CD_MATERIAL =" & Me.txt_Texto.Text & ")"
+                        x_where = x_where + " AND (CD_MATERIAL = " & Parametro(CLng(Val(Me.txt_Texto.Text))) & ")"
                     Case 1
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_MATERIAL Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MATERIAL Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_MATERIAL Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MATERIAL Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 2
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_MATERIAL_NF Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MATERIAL_NF Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_MATERIAL_NF Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MATERIAL_NF Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 3
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (CD_CODBARRA Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_CODBARRA Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (CD_CODBARRA Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_CODBARRA Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 4
                         If Me.X_Pesquisa_Cod_Identificacao_Vinculado = False Then
                             If Me.cmb_Metodo.SelectedIndex = 0 Then
-                                x_where = x_where + " AND (CD_IDENTIFICACAO Like '" & Me.txt_Texto.Text & "%')"
+                                x_where = x_where + " AND (CD_IDENTIFICACAO Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                             Else
-                                x_where = x_where + " AND (CD_IDENTIFICACAO Like '%" & Me.txt_Texto.Text & "%')"
+                                x_where = x_where + " AND (CD_IDENTIFICACAO Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                             End If
                         Else
                             If Me.cmb_Metodo.SelectedIndex = 0 Then
-                                x_where = x_where + " AND (CD_IDENTIFICACAO Like '" & Me.txt_Texto.Text & "%'" & Funcoes.Get_Materiais_Codigo_Identificacao(Me.txt_Texto.Text, True, False) & ")"
+                                x_where = x_where + " AND (CD_IDENTIFICACAO Like " & Parametro(Me.txt_Texto.Text & "%") & Funcoes.Get_Materiais_Codigo_Identificacao(Me.txt_Texto.Text, True, False) & ")"
                             Else
-                                x_where = x_where + " AND (CD_IDENTIFICACAO Like '%" & Me.txt_Texto.Text & "%'" & Funcoes.Get_Materiais_Codigo_Identificacao(Me.txt_Texto.Text, True, False) & ")"
+                                x_where = x_where + " AND (CD_IDENTIFICACAO Like " & Parametro("%" & Me.txt_Texto.Text & "%") & Funcoes.Get_Materiais_Codigo_Identificacao(Me.txt_Texto.Text, True, False) & ")"
                             End If
                         End If
                     Case 5
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_SUBGRUPO Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_SUBGRUPO Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_SUBGRUPO Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_SUBGRUPO Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 6
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_MARCA Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MARCA Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_MARCA Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MARCA Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 7
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_OBS Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_OBS Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_OBS Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_OBS Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 8
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (CD_INTELIGENTE Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_INTELIGENTE Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (CD_INTELIGENTE Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_INTELIGENTE Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 9
-                        x_where = x_where + " AND (CD_TIPO_ITEM = '" & Me.txt_Texto.Text & "')"
+                        x_where = x_where + " AND (CD_TIPO_ITEM = " & Parametro(Me.txt_Texto.Text) & ")"
                     Case 10
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_TIPO Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_TIPO Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_TIPO Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_TIPO Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 11
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_FORNECEDOR Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_FORNECEDOR Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_FORNECEDOR Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_FORNECEDOR Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 12
                         Procedures.Get_Produtos_Fornecedor(Me, Me.cmb_Metodo.SelectedIndex, Me.txt_Texto.Text, x_where)
                     Case 13
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_MEDIDA Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MEDIDA Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_MEDIDA Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_MEDIDA Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 14
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_COR Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_COR Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_COR Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_COR Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 15
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (DS_TAMANHO Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_TAMANHO Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (DS_TAMANHO Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (DS_TAMANHO Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 16
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = x_where + " AND (CD_NCM Like '" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_NCM Like " & Parametro(Me.txt_Texto.Text & "%") & ")"
                         Else
-                            x_where = x_where + " AND (CD_NCM Like '%" & Me.txt_Texto.Text & "%')"
+                            x_where = x_where + " AND (CD_NCM Like " & Parametro("%" & Me.txt_Texto.Text & "%") & ")"
                         End If
                     Case 17
                         Dim cest As String = Me.txt_Texto.Text.Replace(".", "")
@@ -233,21 +239,21 @@ Partial Public Class frm_PesqMateriais
                         End If
 
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = String.Format("{0} AND (CD_CEST Like '{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (CD_CEST Like {1})", x_where, Parametro(Me.txt_Texto.Text & "%"))
                         Else
-                            x_where = String.Format("{0} AND (CD_CEST Like '%{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (CD_CEST Like {1})", x_where, Parametro("%" & Me.txt_Texto.Text & "%"))
                         End If
                     Case 18
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = String.Format("{0} AND (DS_TIPO_EMBALAGEM Like '{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (DS_TIPO_EMBALAGEM Like {1})", x_where, Parametro(Me.txt_Texto.Text & "%"))
                         Else
-                            x_where = String.Format("{0} AND (DS_TIPO_EMBALAGEM Like '%{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (DS_TIPO_EMBALAGEM Like {1})", x_where, Parametro("%" & Me.txt_Texto.Text & "%"))
                         End If
                     Case 19
                         If Me.cmb_Metodo.SelectedIndex = 0 Then
-                            x_where = String.Format("{0} AND (DS_CARACTERISTICA Like '{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (DS_CARACTERISTICA Like {1})", x_where, Parametro(Me.txt_Texto.Text & "%"))
                         Else
-                            x_where = String.Format("{0} AND (DS_CARACTERISTICA Like '%{1}%')", x_where, Me.txt_Texto.Text)
+                            x_where = String.Format("{0} AND (DS_CARACTERISTICA Like {1})", x_where, Parametro("%" & Me.txt_Texto.Text & "%"))
                         End If
                 End Select
             Else
@@ -258,6 +264,8 @@ Partial Public Class frm_PesqMateriais
 
             If Me.cmb_Metodo.SelectedIndex = 1 Then
                 x_where = Funcoes.Monta_Filtro_Like(x_where, Me.txt_Texto)
+                ' The typed values, outside the filter, take the same change.
+                Valores = Valores.Select(Function(Valor) If(TypeOf Valor Is String, Funcoes.Monta_Filtro_Like(Valor, Me.txt_Texto), Valor)).ToList()
             End If
             x_where = Procedures.Filtro_Binding_Source_Pesquisa(x_where)
 
@@ -280,6 +288,8 @@ Partial Public Class frm_PesqMateriais
 
                 x_sql = _EstoqueRepositorio.ObterSqlPesquisaCaracteristica(
                     Funcoes.BuscarConfiguracaoPesquisaProdutos(), True, False, (Me.cmb_Campos.SelectedIndex = 19), Me.txt_Texto.Text, "")
+                ' This search leaves the filter out, and its values with it.
+                Valores.Clear()
 
             Else
 
@@ -291,7 +301,7 @@ Partial Public Class frm_PesqMateriais
 
 
             Me.st_Pesquisa.Text = "Aguarde... Pesquisando Dados."
-            Procedures.Set_Data_Pesquisa(x_sql, Ds_Pesquisa, "SEL_MATERIAIS_PESQUISA", 0)
+            Preencher_DataSet(Ds_Pesquisa, Executar_Consulta(x_sql, Valores.ToArray()), "SEL_MATERIAIS_PESQUISA")
             Me.Bs_Pesquisa.DataSource = Ds_Pesquisa
             Me.Bs_Pesquisa.DataMember = Ds_Pesquisa.Tables("SEL_MATERIAIS_PESQUISA").TableName
             Procedures.Ordenar_Dados_Configuracao_Usuario(Me.Bs_Pesquisa)

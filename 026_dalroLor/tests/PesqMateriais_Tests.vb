@@ -3,8 +3,9 @@ Imports dalroLor
 
 ''' <summary>
 ''' The product search (frm_PesqMateriais): the codes a multiple selection hands to the materials report, the stock
-''' totals beside the branch stock, and the search by description, against a schema of this test in the PostgreSQL test
-''' database (SQL Server's dialect translated: DBO., WITH (NOLOCK)). Each message box is answered by closing it.
+''' totals beside the branch stock, and the search by description, by code or by the calling screen's barcode, against
+''' a schema of this test in the PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK)). Each
+''' message box is answered by closing it.
 ''' </summary>
 Public Class PesqMateriais_Tests
 
@@ -125,6 +126,48 @@ Public Class PesqMateriais_Tests
                 End Using
             End Sub)
         Assert.Equal(2, Achados)
+        Assert.Empty(Mensagens)
+    End Sub
+
+    ''' <summary>
+    ''' The delivery check finds two products with barcode CX'12 and opens the search: it lists both, with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub Codigo_de_barras_da_conferencia_com_apostrofo_lista_os_produtos()
+        Dim Achados As Integer = -1
+        Dim Mensagens = Tela_Teste.Na_Filial("pesqmateriais_4", Produtos, AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Conferencia = Tela_Teste.Desenhada(Of frm_Pedidos_Conferencia_Entrega)()
+                    Padrao(Conferencia)
+                    Tela_Teste.Achar(Of TextBox)(Conferencia, "txt_Produto").Text = "CX'12"
+                    Variaveis.frm_Chamou = "frm_Pedidos_Conferencia_Entrega"
+                    Using Pesquisa As New frm_PesqMateriais
+                        Achados = Pesquisar(Pesquisa)
+                    End Using
+                    Padrao(Of frm_Pedidos_Conferencia_Entrega)(Nothing)
+                End Using
+            End Sub)
+        Assert.Equal(2, Achados)
+        Assert.Empty(Mensagens)
+    End Sub
+
+    ''' <summary>
+    ''' Text typed under another field stays when the user picks the code field: a search for code PARAFUSO finds no
+    ''' product, with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub Codigo_nao_numerico_nao_acha_produto_sem_erro()
+        Dim Achados As Integer = -1
+        Dim Mensagens = Tela_Teste.Na_Filial("pesqmateriais_5", Produtos, AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Variaveis.frm_Chamou = "frm_Rel_Materiais"
+                Using Pesquisa As New frm_PesqMateriais
+                    Tela_Teste.Achar(Of ComboBox)(Pesquisa, "cmb_Campos").SelectedIndex = 0
+                    Tela_Teste.Achar(Of TextBox)(Pesquisa, "txt_Texto").Text = "PARAFUSO"
+                    Achados = Pesquisar(Pesquisa)
+                End Using
+            End Sub)
+        Assert.Equal(0, Achados)
         Assert.Empty(Mensagens)
     End Sub
 
