@@ -608,4 +608,9 @@ Partial Public Module Funcoes
 
 #End Region
 
+    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
+    Friend Function Configuracao_Programa(ByVal Chave As String) As String
+        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
+    End Function
+
 End Module

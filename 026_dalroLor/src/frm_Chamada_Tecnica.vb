@@ -10,17 +10,12 @@ Public Class frm_Chamada_Tecnica
     Private CnBanco_Remoto As New ADODB.Connection
     Private X_Pesquisou As Boolean = False
 
-    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
-    Private Shared Function Configuracao(ByVal Chave As String) As String
-        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
-    End Function
-
     Private Function Conexao_Remota() As Boolean
         Try
             Dim Ds_Conexao As String = ""
 
-            Ds_Conexao = "Provider=SQLOLEDB.1;Password = " & Configuracao("ChamadaTecnica.Senha") & ";Persist Security Info = True; User ID = " & Configuracao("ChamadaTecnica.Usuario") & ";" & _
-                "Initial Catalog = CSQ; Data Source = " & Configuracao("ChamadaTecnica.Servidor")
+            Ds_Conexao = "Provider=SQLOLEDB.1;Password = " & Configuracao_Programa("ChamadaTecnica.Senha") & ";Persist Security Info = True; User ID = " & Configuracao_Programa("ChamadaTecnica.Usuario") & ";" & _
+                "Initial Catalog = CSQ; Data Source = " & Configuracao_Programa("ChamadaTecnica.Servidor")
             dalroLor.frm_Principal.st_Status.Text = "Aguarde... Abrindo Conexão Servidor Remoto."
             Application.DoEvents()
             If CnBanco_Remoto.State = 1 Then CnBanco_Remoto.Close()
@@ -114,10 +109,10 @@ Public Class frm_Chamada_Tecnica
             '===============================================================================
             Dim Crystal_ConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
             Crystal_ConnectionInfo.IntegratedSecurity = False
-            Crystal_ConnectionInfo.ServerName = Configuracao("ChamadaTecnicaRelatorio.Servidor")
+            Crystal_ConnectionInfo.ServerName = Configuracao_Programa("ChamadaTecnicaRelatorio.Servidor")
             Crystal_ConnectionInfo.DatabaseName = "CSQ"
-            Crystal_ConnectionInfo.UserID = Configuracao("ChamadaTecnicaRelatorio.Usuario")
-            Crystal_ConnectionInfo.Password = Configuracao("ChamadaTecnicaRelatorio.Senha")
+            Crystal_ConnectionInfo.UserID = Configuracao_Programa("ChamadaTecnicaRelatorio.Usuario")
+            Crystal_ConnectionInfo.Password = Configuracao_Programa("ChamadaTecnicaRelatorio.Senha")
             '===============================================================================
             'PASSO OS DADOS DE CONEXÃO PRO RELATÓRIO SE CONECTAR
             '===============================================================================

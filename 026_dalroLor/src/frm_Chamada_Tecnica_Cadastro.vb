@@ -18,11 +18,6 @@ Public Class frm_Chamada_Tecnica_Cadastro
     Dim TbPermissoes As ADODB.Recordset = New ADODB.RecordsetClass
     Dim Nr_CNPJ_Empresa As String, CnBanco_Remoto As ADODB.Connection = New ADODB.ConnectionClass
 
-    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
-    Private Shared Function Configuracao(ByVal Chave As String) As String
-        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
-    End Function
-
     Private Function Get_Email_Suporte() As String
         Try
             Dim Ds_Email_Envio As String = ""
@@ -72,7 +67,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
         Ds_Texto_Html = Ler_Texto.ReadToEnd
         Ler_Texto.Close()
 
-        Dim SMTP_Mail As New SmtpClient(Configuracao("EmailChamadaTecnica.Host"), "587")
+        Dim SMTP_Mail As New SmtpClient(Configuracao_Programa("EmailChamadaTecnica.Host"), "587")
         SMTP_Mail.EnableSsl = False
 
         Me.Cursor = Cursors.WaitCursor
@@ -124,7 +119,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
                 frm_Principal.st_Status.Text = "Aguarde... Carregando Credenciais de Envio."
                 Application.DoEvents()
 
-                Dim Nc_Credentials As Net.NetworkCredential = New Net.NetworkCredential(Configuracao("EmailChamadaTecnica.Username"), Configuracao("EmailChamadaTecnica.Password"), "")
+                Dim Nc_Credentials As Net.NetworkCredential = New Net.NetworkCredential(Configuracao_Programa("EmailChamadaTecnica.Username"), Configuracao_Programa("EmailChamadaTecnica.Password"), "")
                 SMTP_Mail.Credentials = Nc_Credentials
 
                 Mail.BodyEncoding = System.Text.Encoding.UTF8
@@ -162,8 +157,8 @@ Public Class frm_Chamada_Tecnica_Cadastro
         Try
 
             Dim Ds_Sql As String = ""
-            Ds_Sql = "Provider=SQLOLEDB.1;Password = " & Configuracao("ChamadaTecnica.Senha") & ";Persist Security Info = True; User ID = " & Configuracao("ChamadaTecnica.Usuario") & _
-                     ";Initial Catalog = CSQ; Data Source = " & Configuracao("ChamadaTecnica.Servidor")
+            Ds_Sql = "Provider=SQLOLEDB.1;Password = " & Configuracao_Programa("ChamadaTecnica.Senha") & ";Persist Security Info = True; User ID = " & Configuracao_Programa("ChamadaTecnica.Usuario") & _
+                     ";Initial Catalog = CSQ; Data Source = " & Configuracao_Programa("ChamadaTecnica.Servidor")
             st_Pesquisa.Text = "Aguarde... Abrindo Conexão Servidor Remoto."
             Application.DoEvents()
 
@@ -270,10 +265,10 @@ Public Class frm_Chamada_Tecnica_Cadastro
             Dim DbConexao As New CrystalDecisions.Shared.ConnectionInfo
 
             DbConexao.IntegratedSecurity = False
-            DbConexao.ServerName = Configuracao("ChamadaTecnicaRelatorio.Servidor")
+            DbConexao.ServerName = Configuracao_Programa("ChamadaTecnicaRelatorio.Servidor")
             DbConexao.DatabaseName = "CSQ"
-            DbConexao.UserID = Configuracao("ChamadaTecnicaRelatorio.Usuario")
-            DbConexao.Password = Configuracao("ChamadaTecnicaRelatorio.Senha")
+            DbConexao.UserID = Configuracao_Programa("ChamadaTecnicaRelatorio.Usuario")
+            DbConexao.Password = Configuracao_Programa("ChamadaTecnicaRelatorio.Senha")
 
             If Trim(Ds_Formula_Relatorio) <> "" Then
                 Rel_Configurar.DataDefinition.RecordSelectionFormula = Ds_Formula_Relatorio

@@ -9,11 +9,6 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
     Dim Nr_CNPJ_Empresa As String
     Dim CnBanco_Remoto As New ADODB.Connection
 
-    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
-    Private Shared Function Configuracao(ByVal Chave As String) As String
-        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
-    End Function
-
     Private Function Get_Email_Suporte() As String
         Try
             Dim Email = ""
@@ -62,7 +57,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
         BODY = sr.ReadToEnd
         sr.Close()
 
-        Dim smtp As New System.Net.Mail.SmtpClient(Configuracao("EmailChamadaTecnica.Host"), "587")
+        Dim smtp As New System.Net.Mail.SmtpClient(Configuracao_Programa("EmailChamadaTecnica.Host"), "587")
         smtp.EnableSsl = False
 
         Me.Cursor = Cursors.WaitCursor
@@ -116,7 +111,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
                 Application.DoEvents()
 
                 '' Configurando login, senha, porta e servidor de email
-                Dim Credencial As New System.Net.NetworkCredential(Configuracao("EmailChamadaTecnica.Username"), Configuracao("EmailChamadaTecnica.Password"), "") ' Trecho responsavel pela autenticacao de login no servidor de email.
+                Dim Credencial As New System.Net.NetworkCredential(Configuracao_Programa("EmailChamadaTecnica.Username"), Configuracao_Programa("EmailChamadaTecnica.Password"), "") ' Trecho responsavel pela autenticacao de login no servidor de email.
                 smtp.Credentials = Credencial
 
                 message.BodyEncoding = System.Text.Encoding.UTF8
@@ -153,8 +148,8 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
         Try
             Dim Str_Conexao As String = "" ' Configura a String de Conexão com o Banco de Dados.
 
-            Str_Conexao = "Provider=SQLOLEDB.1;Password = " & Configuracao("ChamadaTecnicaRelatorio.Senha") & ";Persist Security Info = True; User ID = " & Configuracao("ChamadaTecnicaRelatorio.Usuario") & _
-                ";Initial Catalog = CSQ; Data Source = " & Configuracao("ChamadaTecnicaRelatorio.Servidor")
+            Str_Conexao = "Provider=SQLOLEDB.1;Password = " & Configuracao_Programa("ChamadaTecnicaRelatorio.Senha") & ";Persist Security Info = True; User ID = " & Configuracao_Programa("ChamadaTecnicaRelatorio.Usuario") & _
+                ";Initial Catalog = CSQ; Data Source = " & Configuracao_Programa("ChamadaTecnicaRelatorio.Servidor")
 
             st_Pesquisa.Text = "Aguarde... Abrindo Conexão Servidor Remoto."
             Application.DoEvents()
@@ -287,10 +282,10 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             Dim ConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
             With ConnectionInfo
                 .IntegratedSecurity = False
-                .ServerName = Configuracao("ChamadaTecnicaRelatorio.Servidor")
+                .ServerName = Configuracao_Programa("ChamadaTecnicaRelatorio.Servidor")
                 .DatabaseName = "CSQ"
-                .UserID = Configuracao("ChamadaTecnicaRelatorio.Usuario")
-                .Password = Configuracao("ChamadaTecnicaRelatorio.Senha")
+                .UserID = Configuracao_Programa("ChamadaTecnicaRelatorio.Usuario")
+                .Password = Configuracao_Programa("ChamadaTecnicaRelatorio.Senha")
             End With
             ' SETA FILTROS DA PESQUISA
             If Trim(Ds_Formula_Relatorio) <> "" Then

@@ -52,7 +52,7 @@ Partial Public Class frm_Email
         Public Property AtivarSsl As Boolean = Configuracao("AtivarSsl").Equals("true", StringComparison.OrdinalIgnoreCase)
 
         Private Shared Function Configuracao(ByVal Nome As String) As String
-            Return If(System.Configuration.ConfigurationManager.AppSettings("EmailPadrao." & Nome), "")
+            Return Configuracao_Programa("EmailPadrao." & Nome)
         End Function
     End Class
 

@@ -18,11 +18,6 @@ Public Class frm_Entidades_Pedidos_Web
     Dim Vetor_Dados_Atual(0) As String
     Dim Vetor_Dados_Anterior(0) As String
 
-    ''' <summary>Valor da chave Chave das appSettings do programa; sem ela fica vazio.</summary>
-    Private Shared Function Configuracao(ByVal Chave As String) As String
-        Return If(System.Configuration.ConfigurationManager.AppSettings(Chave), "")
-    End Function
-
 #Region "Funções"
     Private Function Get_Permissao_User_OLD() As Byte
 
@@ -363,8 +358,8 @@ Public Class frm_Entidades_Pedidos_Web
             frm_Principal.st_Status.Text = "Aguarde! Acessando WEB..."
             Application.DoEvents()
 
-            Conexao_ADO = "Provider=SQLOLEDB.1;Password=" & Configuracao("PedidosWeb.Senha") & ";Persist Security Info=True;User ID=" & Configuracao("PedidosWeb.Usuario") & _
-                ";Initial Catalog=MasterWEB;Data Source=" & Configuracao("PedidosWeb.Servidor")
+            Conexao_ADO = "Provider=SQLOLEDB.1;Password=" & Configuracao_Programa("PedidosWeb.Senha") & ";Persist Security Info=True;User ID=" & Configuracao_Programa("PedidosWeb.Usuario") & _
+                ";Initial Catalog=MasterWEB;Data Source=" & Configuracao_Programa("PedidosWeb.Servidor")
 
             oCn = New ADODB.ConnectionClass
             With oCn

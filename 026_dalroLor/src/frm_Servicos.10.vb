@@ -7,7 +7,7 @@ Partial Public Class frm_Servicos
         Try
             If MsgBox("Confirma Unificar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
             ' A senha da unificação vem das appSettings do programa (chave "Servicos.SenhaUnificar"); sem ela nenhuma serve.
-            Dim Senha_Unificar As String = If(System.Configuration.ConfigurationManager.AppSettings("Servicos.SenhaUnificar"), "")
+            Dim Senha_Unificar As String = Configuracao_Programa("Servicos.SenhaUnificar")
             If InputBox("Digite a Senha : ", "Senha", "") = Senha_Unificar AndAlso Senha_Unificar <> "" Then
                 Dim Sql As String
                 Dim Itens As Long = 0
