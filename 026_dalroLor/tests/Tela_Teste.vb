@@ -16,6 +16,9 @@ Friend Module Tela_Teste
     ''' <summary>A dialog the test works itself (a search it picks a row in), which Executar leaves open.</summary>
     Public Conduzido As Form
 
+    ''' <summary>What the test types into the program's InputBox, which Executar then answers with OK; Nothing closes it.</summary>
+    Public Digitado As String
+
     Public Function Executar(Acao As Action) As List(Of String)
         Dim Mostradas As New List(Of String)
         Dim Falha As Exception = Nothing
@@ -29,7 +32,13 @@ Friend Module Tela_Teste
                                                                      ' The program's own dialogs (its error screen among them) are closed too.
                                                                      For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot Conduzido).ToArray()
                                                                          Mostradas.Add(Dialogo.Text)
-                                                                         Dialogo.Close()
+                                                                         Dim Entrada = If(Digitado Is Nothing, Nothing, Dialogo.Controls.OfType(Of TextBox)().FirstOrDefault())
+                                                                         If Entrada IsNot Nothing Then
+                                                                             Entrada.Text = Digitado
+                                                                             Dialogo.DialogResult = DialogResult.OK
+                                                                         Else
+                                                                             Dialogo.Close()
+                                                                         End If
                                                                      Next
                                                                  End Sub
                                         Relogio.Start()
