@@ -173,7 +173,7 @@ namespace GeradorCIOTShared
                     "application/json");
 
                 // Cria requisição usando JWT no header Authorization
-                var request = new HttpRequestMessage(HttpMethod.Post, $"{_apiBaseUrl}/gerar");
+                var request = new HttpRequestMessage(HttpMethod.Post, $"{_apiBaseUrl}/validar");
                 request.Headers.Add("Authorization", "Bearer " + _tokenAtual);
                 request.Content = content;
 

@@ -57,5 +57,15 @@ namespace GeradorCIOTShared.Tests
             Assert.Contains("HTTP 401", erro.Message);
             Assert.Single(api.Gerados);
         }
+
+        [Fact]
+        public void ValidarCIOT_DevolveOCodigoGeradoSemGerarOutro()
+        {
+            var servico = new GeradorCIOTService_v3();
+            var ciot = servico.GerarCIOT("12345678000195");
+
+            Assert.Equal(ciot, servico.ValidarCIOT("12345678000195"));
+            Assert.Single(api.Gerados);
+        }
     }
 }

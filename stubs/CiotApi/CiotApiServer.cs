@@ -1,6 +1,7 @@
 // Stand-in of the CIOT generator API that 014_GeradorCIOTShared calls: POST {base}/token with the header
 // "chave" hands out a token, POST {base}/gerar with that token as Bearer and {"Documentacao": cpf/cnpj}
-// generates a CIOT code for the document. It knows no real key: it refuses every key while RecusarChaves
+// generates a CIOT code for the document, POST {base}/validar with the same token and body answers the CIOT
+// last generated for the document (404 when there is none). It knows no real key: it refuses every key while RecusarChaves
 // is set, and refuses the tokens it handed out once they are revoked.
 using System;
 using System.Collections.Generic;
@@ -43,7 +44,7 @@ namespace CiotApi
                     TokensEmitidos++;
                     return LocalResponse.Text(200, new JObject { ["token"] = token, ["expiraEm"] = 3600 }.ToString());
                 }
-                if (rota.EndsWith("/gerar"))
+                if (rota.EndsWith("/gerar") || rota.EndsWith("/validar"))
                 {
                     var autorizacao = request.Header("Authorization") ?? "";
                     if (!autorizacao.StartsWith("Bearer ") || !tokens.Contains(autorizacao.Substring(7)))
@@ -51,6 +52,12 @@ namespace CiotApi
                     var documento = new string(((string)JObject.Parse(request.Body)["Documentacao"] ?? "").Where(char.IsDigit).ToArray());
                     if (documento.Length != 11 && documento.Length != 14)
                         return Erro(400, "documento deve ser CPF ou CNPJ");
+                    if (rota.EndsWith("/validar"))
+                    {
+                        var existente = gerados.LastOrDefault(g => g.Key == documento).Value;
+                        if (existente == null) return Erro(404, "nenhum CIOT para o documento");
+                        return LocalResponse.Text(200, new JObject { ["sucesso"] = true, ["dados"] = new JObject { ["ciot"] = existente, ["documentacao"] = documento } }.ToString());
+                    }
                     var ciot = (gerados.Count + 1).ToString("D12");
                     gerados.Add(new KeyValuePair<string, string>(documento, ciot));
                     return LocalResponse.Text(200, new JObject { ["sucesso"] = true, ["dados"] = new JObject { ["ciot"] = ciot, ["documentacao"] = documento } }.ToString());
