@@ -3,6 +3,7 @@ using System.Net;
 using System.Threading.Tasks;
 using Mivorio.Empresarial.ComunicaoRestSharp.Exemplos;
 using Mivorio.Empresarial.ComunicaoRestSharp.Implementacoes;
+using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using RestSApi;
 using Xunit;
@@ -79,6 +80,24 @@ namespace MivorioEmpresarialComunicaoRestS.Tests
 
             var removido = await cliente.DeleteAsync<JObject>($"posts/{criado.Id}");
             Assert.Equal(criado.Id, (int)removido["removido"]);
+        }
+
+        class PostComNomes
+        {
+            [JsonProperty("title")] public string Titulo { get; set; }
+            [JsonProperty("userId")] public int Autor { get; set; }
+        }
+
+        [Fact]
+        public async Task PutTipado_MandaCorpoComoOsOutrosMetodos()
+        {
+            var cliente = new MivorioRestClientAsync(api.BaseUrl);
+            var criado = await cliente.PostAsync<Post>("posts", null, new PostComNomes { Titulo = "p1", Autor = 5 });
+
+            var alterado = await cliente.PutAsync<Post>($"posts/{criado.Id}", new PostComNomes { Titulo = "p2", Autor = 5 });
+
+            Assert.Equal("p2", alterado.Title);
+            Assert.Equal(5, alterado.UserId);
         }
 
         [Fact]

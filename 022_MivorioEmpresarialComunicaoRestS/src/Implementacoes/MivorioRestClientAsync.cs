@@ -217,7 +217,7 @@ namespace Mivorio.Empresarial.ComunicaoRestSharp.Implementacoes
             var requisicao = new RestRequest(resource, Method.PUT);
             
             if (body != null)
-                requisicao.AddJsonBody(body);
+                requisicao.AddParameter("application/json", JsonConvert.SerializeObject(body), ParameterType.RequestBody);
 
             return await _apiRest.ExecutarRequisicaoAsync<T>(requisicao, cancellationToken);
         }
