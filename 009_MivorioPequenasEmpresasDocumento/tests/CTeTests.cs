@@ -172,6 +172,23 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>Um CT-e que não é Normal pode ir sem destinatário: é autorizado sem o grupo dest.</summary>
+        [Fact]
+        public void Um_CTe_complementar_sem_destinatario_vai_sem_o_grupo_dest()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                conhecimento.Identificacao.TipoCTe = (TipoCTE)1;
+                conhecimento.Identificacao.Tomador = (TipoTomador)0;
+                conhecimento.Destinatario = null;
+
+                Assert.Single(Cliente(servidor).TransmitirConhecimento(conhecimento).Protocolos);
+
+                Assert.Empty(System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(System.Xml.Linq.XName.Get("dest", Cte)));
+            }
+        }
+
         [Theory]
         [InlineData("comHora", "hProg")]
         [InlineData("noInter", "hIni")]

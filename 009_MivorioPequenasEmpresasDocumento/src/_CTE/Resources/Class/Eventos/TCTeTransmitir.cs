@@ -37,8 +37,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
 
         /// <summary>
         /// Each failed check adds a message to cteRetorno, and the structure is built whatever the
-        /// outcome. Later steps still read members such as Destinatario, Impostos and
-        /// Emitente.Endereco directly.
+        /// outcome. Later steps still read members such as Impostos and Emitente.Endereco
+        /// directly.
         /// </summary>
         private TCTe CTETransmitirIsValid(CTETransmitir cte)
         {
@@ -52,9 +52,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             // The recipient checks apply only to a Normal CT-e. Other types may leave these fields
             // empty and still pass.
             if (cte.Destinatario == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("Destinatário Inválido.");
-            if (cte.Destinatario.CNPJCPF == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("CPF/CNPJ do Destinatário Inválido.");
-            if (cte.Destinatario.Endereco == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("Endereço do Destinatário Inválido.");
-            if (cte.Destinatario.NomeRazaoSocial == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("Nome do Destinatário Inválido.");
+            if (cte.Destinatario?.CNPJCPF == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("CPF/CNPJ do Destinatário Inválido.");
+            if (cte.Destinatario?.Endereco == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("Endereço do Destinatário Inválido.");
+            if (cte.Destinatario?.NomeRazaoSocial == null && cte.Identificacao.TipoCTe == TipoCTE.Normal) cteRetorno.Mensagens.Add("Nome do Destinatário Inválido.");
 
             if (cte.ValorPrestacaoServico == null) cteRetorno.Mensagens.Add("Valores da Prestação de Serviço Inválidos");
             if (cte.Impostos == null) cteRetorno.Mensagens.Add("Detalhamento de Impostos Inválido");
@@ -1282,6 +1282,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
 
         private TCTeInfCteDest GetDestCTe(CTETransmitir cteTransmitir)
         {
+            if (cteTransmitir.Destinatario == null) return null;
+
             var dest = new TCTeInfCteDest();
 
             if (cteTransmitir.Destinatario.CNPJCPF.Length == 11)
