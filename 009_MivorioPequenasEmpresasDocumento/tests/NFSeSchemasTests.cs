@@ -299,6 +299,20 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.True(assinatura.CheckSignature(CertificadoTeste.Certificado, true));
         }
 
+        /// <summary>O DSF descreve o município da prestação, cujo código é o do prestador, com o nome do município do prestador.</summary>
+        [Fact]
+        public void O_municipio_da_prestacao_do_DSF_e_descrito_pelo_do_prestador()
+        {
+            var provedor = Provedor("NotaDSFNET");
+            var nota = Nota();
+            nota.Serie = "1";
+            nota.Prestador.Endereco.DescricaoMunicipio = "Pelotas";
+            nota.Tomador.Endereco.DescricaoMunicipio = "Rio Grande";
+            MontarEnvio(provedor, nota);
+
+            Assert.Equal("Pelotas", XmlUtils.GetXmlDocument(Xml(provedor)).GetElementsByTagName("MunicipioPrestacaoDescricao", "*")[0].InnerText);
+        }
+
         /// <summary>Caxias do Sul põe o pedido de situação do lote no corpo SOAP sem a declaração XML.</summary>
         [Fact]
         public void O_pedido_de_situacao_do_lote_de_Caxias_vai_sem_declaracao_XML()

@@ -236,7 +236,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET
             			AliquotaAtividade = NFSETransmitir.Servico.Aliquota,
             			TipoRecolhimento = GetRecolimento(),
             			MunicipioPrestacao = (uint)NFSETransmitir.Prestador.CodigoSiafi,
-            			MunicipioPrestacaoDescricao = NFSETransmitir.Tomador.Endereco.DescricaoMunicipio,
+            			MunicipioPrestacaoDescricao = NFSETransmitir.Prestador.Endereco.DescricaoMunicipio,
             			Operacao = tpOperacao.A,
             			Tributacao = GetTributacao(),
             			ValorPIS = NFSETransmitir.Servico.ValorPis,
