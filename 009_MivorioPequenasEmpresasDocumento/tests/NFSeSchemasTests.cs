@@ -345,5 +345,18 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal(2, CertificadoTeste.Conferir(XmlUtils.GetXmlDocument((string)parametros.Single())));
         }
+
+        /// <summary>O IsIss manda a CSLL em ValorCsll e as outras retenções da nota em OutrasRetencoes.</summary>
+        [Fact]
+        public void As_outras_retencoes_do_IsIss_sao_as_da_nota()
+        {
+            var nota = Nota();
+            nota.Servico.ValorCsll = 3m;
+            nota.Servico.OutrasRetencoes = 7m;
+
+            var documento = XmlUtils.GetXmlDocument((string)MontarEnvio(Provedor("NotaNotaIsIss"), nota).Single());
+
+            Assert.Equal(new[] { 3m, 7m }, new[] { "ValorCsll", "OutrasRetencoes" }.Select(n => decimal.Parse(documento.GetElementsByTagName(n, "*")[0].InnerText, System.Globalization.CultureInfo.InvariantCulture)));
+        }
     }
 }
