@@ -358,5 +358,17 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal(new[] { 3m, 7m }, new[] { "ValorCsll", "OutrasRetencoes" }.Select(n => decimal.Parse(documento.GetElementsByTagName(n, "*")[0].InnerText, System.Globalization.CultureInfo.InvariantCulture)));
         }
+
+        /// <summary>Fiorilli e Itaituba mandam a alíquota da nota (0,02), em percentual.</summary>
+        [Theory]
+        [InlineData("NotaFiorilli")]
+        [InlineData("NotaFiorilliItaituba")]
+        public void A_aliquota_do_Fiorilli_e_a_da_nota(string nome)
+        {
+            var provedor = Provedor(nome);
+            MontarEnvio(provedor, Nota());
+
+            Assert.Equal(2m, decimal.Parse(System.Text.RegularExpressions.Regex.Match(Xml(provedor), "Aliquota>([^<]*)<").Groups[1].Value, System.Globalization.CultureInfo.InvariantCulture));
+        }
     }
 }

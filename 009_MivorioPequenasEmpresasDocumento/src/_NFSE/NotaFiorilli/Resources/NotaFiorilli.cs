@@ -327,7 +327,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
                 ValorIr = NFSETransmitir.Servico.ValorIr,
                 ValorCsll = NFSETransmitir.Servico.ValorCsll,
                 ValorIss = NFSETransmitir.Servico.ValorIss,
-                Aliquota = 2.0025m,
+                Aliquota = NFSETransmitir.Servico.Aliquota * 100,
                 DescontoIncondicionado = NFSETransmitir.Servico.DescontoIncondicionado
             };
         }

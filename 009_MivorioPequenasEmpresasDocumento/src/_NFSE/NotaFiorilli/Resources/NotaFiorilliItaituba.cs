@@ -364,7 +364,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
 
                 ValorIss       = NFSETransmitir.Servico.ValorIss,
 
-                Aliquota = 2.0025m,
+                Aliquota = NFSETransmitir.Servico.Aliquota * 100,
 
                 DescontoIncondicionado = NFSETransmitir.Servico.DescontoIncondicionado
             };
