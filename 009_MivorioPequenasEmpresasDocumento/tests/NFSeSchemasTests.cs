@@ -370,5 +370,16 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal(2m, decimal.Parse(System.Text.RegularExpressions.Regex.Match(Xml(provedor), "Aliquota>([^<]*)<").Groups[1].Value, System.Globalization.CultureInfo.InvariantCulture));
         }
+
+        /// <summary>O EnvNfe do Pronin se serializa, com os valores em texto.</summary>
+        [Fact]
+        public void O_EnvNfe_do_Pronin_se_serializa()
+        {
+            var texto = new System.IO.StringWriter();
+            new System.Xml.Serialization.XmlSerializer(typeof(Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.Class.EnvNfe))
+                .Serialize(texto, new Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.Class.EnvNfe { Usuario = "usuario" });
+
+            Assert.Contains("<Usuario>usuario</Usuario>", texto.ToString());
+        }
     }
 }

@@ -354,7 +354,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Each element takes its name from the property name, not the backing field. Renaming a
         /// property renames the element the receiving service reads.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Usuario
         {
             get
@@ -371,7 +371,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Holds the submission password as plain text and writes it into the XML unchanged. Any
         /// serialized copy of this object carries it.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Senha
         {
             get
@@ -388,7 +388,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Elements appear in property declaration order. Moving a property in this file moves its
         /// element in the submitted XML.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string CnpjPrefeitura
         {
             get
@@ -401,7 +401,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string CnpjPrestador
         {
             get
@@ -418,7 +418,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// A null property is left out of the output entirely, while an empty string still writes
         /// an empty element. Callers choose between the two by what they assign.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Numero
         {
             get
@@ -431,7 +431,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string CnpjTomador
         {
             get
@@ -444,7 +444,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string RazaoSocial
         {
             get
@@ -457,7 +457,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string InscricaoEstadualTomador
         {
             get
@@ -470,7 +470,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string InscricaoMunicipalTomador
         {
             get
@@ -483,7 +483,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Endereco
         {
             get
@@ -496,7 +496,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EndNumero
         {
             get
@@ -509,7 +509,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EndComplemento
         {
             get
@@ -522,7 +522,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EndBairro
         {
             get
@@ -535,7 +535,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EndEstado
         {
             get
@@ -548,7 +548,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EndCep
         {
             get
@@ -561,7 +561,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string FoneTomador
         {
             get
@@ -574,7 +574,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string EmailTomador
         {
             get
@@ -590,7 +590,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// <summary>
         /// The date is passed through as text, so its format is set wholly by the caller.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataEmissao
         {
             get
@@ -607,7 +607,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Up to six instalments, each split into three properties: number, due date and value.
         /// Unused slots left null produce no elements, so fewer than six can be sent.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata1
         {
             get
@@ -620,7 +620,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento1
         {
             get
@@ -633,7 +633,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata1
         {
             get
@@ -646,7 +646,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata2
         {
             get
@@ -659,7 +659,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento2
         {
             get
@@ -672,7 +672,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata2
         {
             get
@@ -685,7 +685,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata3
         {
             get
@@ -698,7 +698,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento3
         {
             get
@@ -711,7 +711,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata3
         {
             get
@@ -724,7 +724,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata4
         {
             get
@@ -737,7 +737,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento4
         {
             get
@@ -750,7 +750,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata4
         {
             get
@@ -763,7 +763,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata5
         {
             get
@@ -776,7 +776,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento5
         {
             get
@@ -789,7 +789,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata5
         {
             get
@@ -802,7 +802,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string NumeroDuplicata6
         {
             get
@@ -815,7 +815,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DataDupVencimento6
         {
             get
@@ -828,7 +828,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorDuplicata6
         {
             get
@@ -845,7 +845,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Service items 1 to 3 sit here, while items 4 to 8 are declared further down after the
         /// withholding fields. Their elements follow the same split order in the output.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico1
         {
             get
@@ -858,7 +858,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico2
         {
             get
@@ -871,7 +871,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico3
         {
             get
@@ -888,7 +888,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Rates 1 to 3 pair with ItemListaServico1 to 3 only by their shared suffix. Nothing in
         /// this class checks that a filled item has its rate and value.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Aliquota1
         {
             get
@@ -901,7 +901,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Aliquota2
         {
             get
@@ -914,7 +914,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Aliquota3
         {
             get
@@ -931,7 +931,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Values 1 to 3 complete each item triple with ItemListaServico and Aliquota of the same
         /// number.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor1
         {
             get
@@ -944,7 +944,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor2
         {
             get
@@ -957,7 +957,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor3
         {
             get
@@ -970,7 +970,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string CodCidadeLocalidade
         {
             get
@@ -987,7 +987,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Free text with no fixed vocabulary enforced here. Whatever the caller assigns is sent as
         /// is.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ImpostoRetido
         {
             get
@@ -1000,7 +1000,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DescricaoServico
         {
             get
@@ -1017,7 +1017,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// ValorServico and ValorParaTributacao are independent strings. No discount or base is
         /// derived from them in this class, so the caller must keep them consistent.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorServico
         {
             get
@@ -1030,7 +1030,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorParaTributacao
         {
             get
@@ -1043,7 +1043,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorIss
         {
             get
@@ -1056,7 +1056,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorIssRetido
         {
             get
@@ -1072,7 +1072,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// <summary>
         /// Discounts are sent as given. They are not subtracted from any value here.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DescontoIncondicional
         {
             get
@@ -1085,7 +1085,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string DescontoOutros
         {
             get
@@ -1103,7 +1103,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// strings. For example, a base of 1000.00 at 1.50 gives 15.00 only if the caller computes
         /// and sets all three.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string BaseInss
         {
             get
@@ -1116,7 +1116,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string BaseIrrf
         {
             get
@@ -1129,7 +1129,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string BaseCsll
         {
             get
@@ -1142,7 +1142,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string BasePis
         {
             get
@@ -1155,7 +1155,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string BaseCofins
         {
             get
@@ -1168,7 +1168,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaInss
         {
             get
@@ -1181,7 +1181,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaIrrf
         {
             get
@@ -1194,7 +1194,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaCsll
         {
             get
@@ -1207,7 +1207,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaPis
         {
             get
@@ -1220,7 +1220,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaCofins
         {
             get
@@ -1233,7 +1233,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorInss
         {
             get
@@ -1246,7 +1246,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorIrrf
         {
             get
@@ -1259,7 +1259,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorCsll
         {
             get
@@ -1272,7 +1272,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorPis
         {
             get
@@ -1285,7 +1285,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ValorCofins
         {
             get
@@ -1302,7 +1302,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// Service items 4 to 8 start here, after all the withholding elements. This keeps items 1
         /// to 3 and 4 to 8 apart in the serialized order.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico4
         {
             get
@@ -1315,7 +1315,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico5
         {
             get
@@ -1328,7 +1328,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico6
         {
             get
@@ -1341,7 +1341,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico7
         {
             get
@@ -1354,7 +1354,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListaServico8
         {
             get
@@ -1370,7 +1370,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// <summary>
         /// Rate properties resume here at item 4. They run through item 8.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaItem4
         {
             get
@@ -1383,7 +1383,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaItem5
         {
             get
@@ -1396,7 +1396,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaItem6
         {
             get
@@ -1409,7 +1409,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaItem7
         {
             get
@@ -1422,7 +1422,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string AliquotaItem8
         {
             get
@@ -1438,7 +1438,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// <summary>
         /// Values 4 to 8 match ItemListaServico4 to 8 by suffix.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor4
         {
             get
@@ -1451,7 +1451,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor5
         {
             get
@@ -1464,7 +1464,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor6
         {
             get
@@ -1477,7 +1477,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor7
         {
             get
@@ -1490,7 +1490,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string Valor8
         {
             get
@@ -1507,7 +1507,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         /// This is a second group of eight items, each with a rate (AliquotaOp) and a value
         /// (ValorOp) matched by the same number.
         /// </summary>
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListServicoOp1
         {
             get
@@ -1520,7 +1520,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListServicoOp2
         {
             get
@@ -1533,7 +1533,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        [XmlElement(DataType="xsd:string")]
+        [XmlElement(DataType="string")]
         public string ItemListServicoOp3
         {
             get
