@@ -1174,5 +1174,17 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Equal(new DateTime(2024, 3, 15).ToString("dd/MM/yyyy"), (string)nfse.Element("NOTAS").Element("NOTA").Element("DATAVENCIMENTO"));
             }
         }
+
+        /// <summary>A resposta de erro do DbSeller (e de São Borja) volta com o seu código também quando traz a lista de mensagens.</summary>
+        [Theory]
+        [InlineData("NotaDbSeller")]
+        [InlineData("NotaSaoBorja")]
+        public void O_erro_com_a_lista_de_mensagens_volta_com_o_seu_codigo(string provedor)
+        {
+            var resposta = "<ErroWebServiceResposta xmlns=\"urn:DBSeller\"><CodigoErro>E500</CodigoErro><MensagemErro>Falha no servico</MensagemErro>" +
+                "<ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem></MensagemRetorno></ListaMensagemRetorno></ErroWebServiceResposta>";
+
+            Assert.Equal("Falha no servico", Assert.Contains("E500", (Dictionary<string, string>)Chamar(Provedor(provedor), "GetMensagensRetorno", resposta)));
+        }
     }
 }

@@ -10,8 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller.Resource
     public class CancelarNfseResposta
     {
         /// <summary>
-        /// Here the messages map to the ListaMensagemRetorno type, unlike the error reply, which
-        /// reads the same element name as a string.
+        /// Here the messages map to the ListaMensagemRetorno type, as in the error reply.
         /// </summary>
         [XmlElement(ElementName = "ListaMensagemRetorno", Namespace = "urn:DBSeller")]
         public ListaMensagemRetorno ListaMensagemRetorno { get; set; }

@@ -14,7 +14,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller.Resource
         [XmlElement(ElementName = "MensagemErro", Namespace = "urn:DBSeller")]
         public string MensagemErro { get; set; }
         [XmlElement(ElementName = "ListaMensagemRetorno", Namespace = "urn:DBSeller")]
-        public string ListaMensagemRetorno { get; set; }
+        public ListaMensagemRetorno ListaMensagemRetorno { get; set; }
         [XmlAttribute(AttributeName = "ii", Namespace = "http://www.w3.org/2000/xmlns/")]
         public string Ii { get; set; }
     }
