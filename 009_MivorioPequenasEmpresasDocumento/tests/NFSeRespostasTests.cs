@@ -1186,5 +1186,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal("Falha no servico", Assert.Contains("E500", (Dictionary<string, string>)Chamar(Provedor(provedor), "GetMensagensRetorno", resposta)));
         }
+
+        /// <summary>A consulta pelo RPS do Deiss, num provedor novo como o NFSE a faz, vai com o RPS e o prestador da consulta.</summary>
+        [Fact]
+        public void A_consulta_do_Deiss_vai_com_o_RPS_da_consulta()
+        {
+            var dados = new NFSEConsultar { Prestador = NFSeSchemasTests.Nota().Prestador };
+            dados.identificacaoRps.Numero = "88";
+            dados.identificacaoRps.Serie = "B";
+
+            var consulta = (string)((object[])Chamar(NFSeSchemasTests.Provedor("NotaDeiss"), "GetWebMethodParamsConsultar", dados))[1];
+
+            Assert.Contains("<Numero>88</Numero>", consulta);
+            Assert.Contains("11222333000181", consulta);
+        }
     }
 }

@@ -306,12 +306,16 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
 
         private string GetConsultarNfseRpsEnvio(NFSEConsultar nfseConsultar)
         {
-            // Only the passed object's use is shown through the caller. The RPS number, series and
-            // provider come from NFSETransmitir, not from nfseConsultar.
+            // The RPS number, series and provider come from nfseConsultar, so a lookup on a fresh
+            // instance needs nothing from a transmission.
             var dados = new ConsultarNfseRpsEnvio
             {
-                IdentificacaoRps = GetIdentificacaoRps(),
-                Prestador = GetIdentificacaoPrestador()
+                IdentificacaoRps = new tcIdentificacaoRps { Numero = nfseConsultar.identificacaoRps.Numero, Serie = nfseConsultar.identificacaoRps.Serie, Tipo = 1 },
+                Prestador = new tcIdentificacaoPrestador
+                {
+                    CpfCnpj = new tcCpfCnpj { ItemElementName = nfseConsultar.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf, Item = nfseConsultar.Prestador.CPFCNPJ },
+                    InscricaoMunicipal = nfseConsultar.Prestador.IM
+                }
             };
             return GetXml(dados);
         }
@@ -392,8 +396,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
                 {
                     CPFCNPJ = cpfCnpj,
                     IM = im
-                }
-
+                },
+                identificacaoRps = new IdentificacaoRps { Numero = NFSETransmitir.Numero, Serie = NFSETransmitir.Serie }
             };
             return nfseconsultar;
         }
