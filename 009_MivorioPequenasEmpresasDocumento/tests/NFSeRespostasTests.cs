@@ -1200,5 +1200,17 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.Contains("<Numero>88</Numero>", consulta);
             Assert.Contains("11222333000181", consulta);
         }
+
+        /// <summary>A consulta do SisNfe, num provedor novo como o NFSE a faz, vai com o prestador, a senha e o RPS da consulta.</summary>
+        [Fact]
+        public void A_consulta_do_SisNfe_vai_com_os_dados_da_consulta()
+        {
+            var dados = new NFSEConsultar { Prestador = NFSeSchemasTests.Nota().Prestador, Senha = "senha" };
+            dados.identificacaoRps.Numero = "88";
+
+            var consulta = (Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.SisNfe.tcDadosPrestador)Chamar(NFSeSchemasTests.Provedor("NotaSisNfe"), "GetDadosConsultaNota", dados);
+
+            Assert.Equal(new object[] { 12345, "11222333000181", "senha", "88" }, new object[] { consulta.ccm, consulta.cnpj, consulta.senha, consulta.idSisLegado });
+        }
     }
 }

@@ -121,15 +121,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.SisNfe
             return Rps;
         }
 
-        private tcDadosPrestador GetDadosConsultaNota()
+        private tcDadosPrestador GetDadosConsultaNota(NFSEConsultar dados)
         {
             tcDadosPrestador Rps = new tcDadosPrestador
             {
-                ccm = Convert.ToInt32(NFSETransmitir.Prestador.IM),
-                cnpj = NFSETransmitir.Prestador.CPFCNPJ,
-                senha = NFSETransmitir.Senha,
-                aliquota_simples = (NFSETransmitir.Servico.Aliquota * 100).ToString(),
-                idSisLegado = NFSETransmitir.Numero
+                ccm = Convert.ToInt32(dados.Prestador.IM),
+                cnpj = dados.Prestador.CPFCNPJ,
+                senha = dados.Senha,
+                aliquota_simples = (NFSETransmitir?.Servico.Aliquota * 100)?.ToString(),
+                idSisLegado = dados.identificacaoRps.Numero
             };
             return Rps;
         }
@@ -240,7 +240,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.SisNfe
 
         public override NFSERetorno Consultar(NFSEConsultar dados)
         {
-            var retornoWs = referenceWebService.ConsultarNotaPrestador(GetDadosConsultaNota(), 1, out retornoNota);
+            var retornoWs = referenceWebService.ConsultarNotaPrestador(GetDadosConsultaNota(dados), 1, out retornoNota);
             return GetNFSEConsultaRetorno(retornoWs, retornoNota);
         }
     }
