@@ -1212,5 +1212,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal(new object[] { 12345, "11222333000181", "senha", "88" }, new object[] { consulta.ccm, consulta.cnpj, consulta.senha, consulta.idSisLegado });
         }
+
+        /// <summary>Nova Itaberaba (Pronin) espera o lote pela Situacao da consulta (4, processado), não pelo protocolo que ela traz.</summary>
+        [Fact]
+        public void O_Pronin_espera_o_lote_pela_situacao_da_consulta()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["RecepcionarLoteRps"] = new Queue<string>(new[] { Aceito }),
+                ["ConsultarLoteRps"] = new Queue<string>(new[] { "<ConsultarLoteRpsResposta><Situacao>4</Situacao><Protocolo>20240315000000000001</Protocolo></ConsultarLoteRpsResposta>" }) };
+
+            using (var servico = new Servico("http://nfse2.patobranco.pr.gov.br/", null, 0, respostas))
+            {
+                var retorno = new NFSE(MunicipioNFSe.NovaItaberaba, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao()).Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Equal("PROT-5301", retorno.Protocolo);
+                Assert.Equal(2, servico.Pedidos.Count(p => p.Key == "ConsultarLoteRps"));
+            }
+        }
     }
 }

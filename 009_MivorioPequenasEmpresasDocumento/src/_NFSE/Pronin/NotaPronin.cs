@@ -56,10 +56,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin
 				// GetWebService reads CurrentOperation, so the operation set above decides which
 				// service each poll calls.
 				result = ThreadUtils.WaitAndExecute(() => GetWebService().ExecuteMethod<object>("ConsultarLoteRps", GetConsultarLoteRps()), (i == 0) ? 0 : 5000);
-				// A reply without a Protocolo node parses as 3, which ends the loop at once.
+				// A reply without a Situacao node parses as 3, which ends the loop at once.
 				// Otherwise the loop polls at most five times and stops when the value reaches 3
 				// or more.
-				sit = int.Parse(XDocumentUtils.GetNodeValueNullable(result.ToXDocument(), "Protocolo".ToXPathElement()) ?? "3");
+				sit = int.Parse(XDocumentUtils.GetNodeValueNullable(result.ToXDocument(), "Situacao".ToXPathElement()) ?? "3");
 			} while (sit < 3 && i < 5);
 		}
 
