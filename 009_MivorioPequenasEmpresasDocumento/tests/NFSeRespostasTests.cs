@@ -1228,5 +1228,26 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Equal(2, servico.Pedidos.Count(p => p.Key == "ConsultarLoteRps"));
             }
         }
+
+        /// <summary>
+        /// A espera do lote do Pronin 2, a que o serviço responde sempre sem o resultado da consulta (uma recusa),
+        /// para depois de cinco consultas, como a do Pronin.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.SistemaPronin)]
+        public void A_espera_do_lote_do_Pronin_para_depois_de_cinco_consultas(MunicipioNFSe municipio)
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["RecepcionarLoteRps"] = new Queue<string>(new[] { Aceito }),
+                ["ConsultarLoteRps"] = new Queue<string>(new[] { "<ListaMensagemRetorno><MensagemRetorno><Codigo>E4</Codigo><Mensagem>Lote nao encontrado</Mensagem></MensagemRetorno></ListaMensagemRetorno>" }) };
+
+            using (var servico = new Servico("http://pronin.teste/", null, 0, respostas))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://pronin.teste/" });
+                var envio = System.Threading.Tasks.Task.Run(() => nfse.Transmitir(NFSeSchemasTests.Nota()));
+
+                Assert.True(envio.Wait(TimeSpan.FromSeconds(60)));
+                Assert.Equal(5, servico.Pedidos.Count(p => p.Key == "ConsultarLoteRps"));
+            }
+        }
     }
 }

@@ -38,6 +38,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
         private object AguardarProcessamentoLote(string protocolo)
         {
             object retorno = null;
+            int i = 0;
 
             NFSEConsultar dados = new NFSEConsultar();
             dados.Protocolo = protocolo;
@@ -47,12 +48,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
 
             do
             {
+                i++;
                 // ThreadUtils.WaitAndExecute is given 5000 ms, so each status query runs after a
                 // 5-second wait. The loop keeps going until the response text contains
-                // ConsultarLoteRpsResposta, and only that response is returned.
+                // ConsultarLoteRpsResposta, at most five times; the last response is returned.
                 retorno = ThreadUtils.WaitAndExecute<object>(() => GetWebService().ExecuteMethod<string>(ConsultarWebServiceMethodName, new object[] { GetConsultarLoteRpsEnvio(protocolo) }), 5000);
             }
-            while (!retorno.ToString().Contains("ConsultarLoteRpsResposta"));
+            while (!retorno.ToString().Contains("ConsultarLoteRpsResposta") && i < 5);
 
             return retorno;
         }
