@@ -1230,11 +1230,12 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         /// <summary>
-        /// A espera do lote do Pronin 2, a que o serviço responde sempre sem o resultado da consulta (uma recusa),
+        /// A espera do lote do Pronin 2 e 3, a que o serviço responde sempre sem o resultado da consulta (uma recusa),
         /// para depois de cinco consultas, como a do Pronin.
         /// </summary>
         [Theory]
         [InlineData(MunicipioNFSe.SistemaPronin)]
+        [InlineData(MunicipioNFSe.SistemaProninV202)]
         public void A_espera_do_lote_do_Pronin_para_depois_de_cinco_consultas(MunicipioNFSe municipio)
         {
             var respostas = new Dictionary<string, Queue<string>> { ["RecepcionarLoteRps"] = new Queue<string>(new[] { Aceito }),

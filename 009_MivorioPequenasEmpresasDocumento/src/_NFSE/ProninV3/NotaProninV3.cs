@@ -21,13 +21,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
 
         /// <summary>
         /// Keeps querying the lote by protocol until a response contains
-        /// "ConsultarLoteRpsResposta", and returns only then. The loop has no attempt count and no
-        /// overall time limit.
+        /// "ConsultarLoteRpsResposta", at most five times, and returns the last response.
         /// </summary>
         private Object AguardarProcessamentoLote(String protocolo)
         {
             Object webMethodReturn = null;
             Object webMethod = null;
+            int i = 0;
 
             var dados = new NFSEConsultar();
             dados.Protocolo = protocolo;
@@ -37,6 +37,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
 
             do
             {
+                i++;
                 // Every pass builds a new web service and a new query envelope. The 5000 is handed
                 // to ThreadUtils.WaitAndExecute on each pass.
                 webMethodReturn = ThreadUtils.WaitAndExecute(delegate
@@ -44,7 +45,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
                     return GetWebService().ExecuteMethod<String>(ConsultarWebServiceMethodName, new Object[] { GetXmlConsultarLoteRpsEnvio(dados) });
                 }, 5000);
 
-            } while (!webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"));
+            } while (!webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta") && i < 5);
 
 
             if (webMethod != null)
