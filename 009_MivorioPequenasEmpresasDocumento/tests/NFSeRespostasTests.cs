@@ -542,6 +542,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>A consulta do lote do Prodata que o serviço dá como processado com erro (ConsultarLoteRpsResposta, situação 3) volta com os seus códigos.</summary>
+        [Fact]
+        public void O_lote_do_Prodata_processado_com_erro_volta_com_as_mensagens()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["Execute"] = new Queue<string>(new[] { "<EnviarLoteRpsResposta" + Abrasf + "><Protocolo>PROT-5301</Protocolo></EnviarLoteRpsResposta>",
+                "<ConsultarLoteRpsResposta" + Abrasf + "><Situacao>3</Situacao>" + Recusa + "</ConsultarLoteRpsResposta>" }) };
+
+            using (new Servico("http://gestaoluziania.com.br/", null, 0, respostas))
+            {
+                var retorno = new NFSE(MunicipioNFSe.SistemaProdata, CertificadoTeste.Certificado, Ambiente.Producao, new NFSEConfiguracao()).Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Equal(new[] { "E79", "E10" }, retorno.Mensagens.Keys);
+            }
+        }
+
         /// <summary>O segundo cancelamento da nota no Prodata volta ao chamador com o E79 da resposta.</summary>
         [Fact]
         public void O_segundo_cancelamento_do_Prodata_volta_com_o_E79()

@@ -200,6 +200,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata
                     xmlWebMethodReturn.Deserializar<EnviarLoteRpsResposta>().Items :
                     xmlWebMethodReturn.Contains("ConsultarNfseRpsResposta ") ?
                     xmlWebMethodReturn.Deserializar<ConsultarNfseRpsResposta>().Item :
+                    xmlWebMethodReturn.Contains("ConsultarLoteRpsResposta") ?
+                    xmlWebMethodReturn.Deserializar<ConsultarLoteRpsResposta>().Item :
                     xmlWebMethodReturn.Deserializar<CancelarNfseResposta>().Item;
         }
 

@@ -22,6 +22,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
         public string Protocolo { get; set; }
     }
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
+    public partial class ConsultarLoteRpsResposta
+    {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
+        public object[] Item { get; set; }
+    }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class ConsultarNfseRpsResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
