@@ -1216,6 +1216,15 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.Contains("11222333000181", consulta);
         }
 
+        /// <summary>A recusa da consulta pelo RPS do Deiss, cuja raiz vem sem atributos, volta com as mensagens.</summary>
+        [Fact]
+        public void A_recusa_da_consulta_do_Deiss_sem_atributos_volta_com_as_mensagens()
+        {
+            var resposta = "<ConsultarNfseRpsResposta><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem></MensagemRetorno></ListaMensagemRetorno></ConsultarNfseRpsResposta>";
+
+            Assert.StartsWith("RPS já informado", Assert.Contains("E10", (Dictionary<string, string>)Chamar(Provedor("NotaDeiss"), "GetMensagensRetorno", resposta)));
+        }
+
         /// <summary>A consulta do SisNfe, num provedor novo como o NFSE a faz, vai com o prestador, a senha e o RPS da consulta.</summary>
         [Fact]
         public void A_consulta_do_SisNfe_vai_com_os_dados_da_consulta()

@@ -270,7 +270,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
             // that matches neither of the first two checks is read as a cancel reply.
             if (xmlWebMethodReturn.Contains("GerarNfseResposta"))
                 return xmlWebMethodReturn.Deserializar<GerarNfseResposta>().Item;
-            return xmlWebMethodReturn.Contains("ConsultarNfseRpsResposta ") ? xmlWebMethodReturn.Deserializar<ConsultarNfseRpsResposta>().Item : xmlWebMethodReturn.Deserializar<CancelarNfseResposta>().Item;
+            return xmlWebMethodReturn.Contains("ConsultarNfseRpsResposta") ? xmlWebMethodReturn.Deserializar<ConsultarNfseRpsResposta>().Item : xmlWebMethodReturn.Deserializar<CancelarNfseResposta>().Item;
         }
 
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
