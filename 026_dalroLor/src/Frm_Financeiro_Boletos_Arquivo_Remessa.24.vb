@@ -147,10 +147,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Rst_Cedente_Financeiro, SQL)
                         SQL = String.Empty
 
-                        ' With no agreement row, the message is shown and no record is written.
-                        ' Execution still continues past the End If.
+                        ' With no agreement row, a message is shown, the empty file is removed and the
+                        ' counter and the titles stay as they were.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                            .Close()
+                            sw.Close()
+                            File.Delete(dialog.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
 
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."

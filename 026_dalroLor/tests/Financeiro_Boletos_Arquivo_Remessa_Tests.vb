@@ -107,6 +107,44 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     End Sub
 
     ''' <summary>
+    ''' Banco do Nordeste, agreement 9 (remittance number 41) with no row in the agreement view and title 700/1 ticked: the
+    ''' user is told there is nothing to generate, and no file is left, the remittance number stays 41 and the title is not
+    ''' marked as sent.
+    ''' </summary>
+    <Fact>
+    Public Sub Nordeste_sem_convenio_nao_deixa_arquivo_nem_marca_titulos()
+        Dim Pasta = Path.Combine(Path.GetTempPath(), "nordeste_remessa_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Pasta)
+        Dim Arquivo = Path.Combine(Pasta, "remessa.txt")
+        Dim Remessa As String() = Nothing, Gerou As String() = Nothing
+        Try
+            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "nordeste_sem_convenio",
+                "CREATE TABLE TBL_FINANCEIRO_BOLETOS_CONVENIOS (CD_CONVENIO INT, DS_CAMINHO_REMESSA VARCHAR(200), NR_REMESSA INT); " &
+                "INSERT INTO TBL_FINANCEIRO_BOLETOS_CONVENIOS VALUES (9, '" & Pasta & "', 41); " &
+                "CREATE TABLE SRE_FINANCEIRO_BOLETOS_CONVENIO (CD_CONVENIO INT); " &
+                "CREATE TABLE TMP_FINANCEIRO_BOLETOS_REMESSA (CD_USUARIO INT, CD_LANCAMENTO INT, NR_PARCELA INT, X_BAIXAR INT); " &
+                "INSERT INTO TMP_FINANCEIRO_BOLETOS_REMESSA VALUES (1, 700, 1, 1); " &
+                "CREATE TABLE TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS (CD_LANCAMENTO INT, NR_PARCELA INT, X_GEROU_REMESSA INT, " &
+                "CD_USUARIO_GEROU_REMESSA INT, DT_GERACAO_REMESSA TIMESTAMP); " &
+                "INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS VALUES (700, 1, 0, NULL, NULL)",
+                Sub()
+                    Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Boletos_Arquivo_Remessa)()
+                        Tela_Teste.Achar(Of TextBox)(Tela, "txt_Convenio").Text = "9"
+                        Tela_Teste.Chamar(Tela, "Gera_Arquivo_BancoDoNordeste")
+                    End Using
+                    Remessa = Tela_Teste.Linhas("SELECT NR_REMESSA FROM TBL_FINANCEIRO_BOLETOS_CONVENIOS")
+                    Gerou = Tela_Teste.Linhas("SELECT X_GEROU_REMESSA FROM TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS")
+                End Sub)
+            Assert.Equal({"Nenhum Boleto à Gerar."}, Mostradas.ToArray())
+            Assert.Equal({"41"}, Remessa)
+            Assert.Equal({"0"}, Gerou)
+            Assert.False(File.Exists(Arquivo))
+        Finally
+            Directory.Delete(Pasta, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Sicoob CNAB 240, agreement 7 (remittance 41), with title 700/1 of 15.000.000,00 sent for write-off, its payer in
     ''' bairro CENTRO, then title 701/1 of 10.000.000,00 whose payer has no bairro: the file holds 8 records (file and
     ''' batch headers, P and Q of each title, batch and file trailers), the batch trailer counts 6 records, 2 titles
