@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Globalization
+Imports System.Reflection
 Imports System.Threading
 Imports dalroLor
 
@@ -91,6 +92,44 @@ Public Class Financeiro_Renegociacao_Tests
                                              "FROM TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS")
             End Sub)
         Assert.Equal({"8.00 4.00 8.00 4.00"}, Gravados)
+    End Sub
+
+    ''' <summary>
+    ''' Searching with 2% interest, 1% fine and 5 days of tolerance on 12/01/2026: instalment 1 of title 5 (1.000,00, of which 400,00
+    ''' were paid) falls due on 10/01/2026, still within the tolerance, so its total with interest is its open balance, 600,00.
+    ''' </summary>
+    <Fact>
+    Public Sub Pesquisa_com_juros_dentro_da_tolerancia_totaliza_o_saldo_em_aberto()
+        Dim Totais As String() = Nothing
+        Tela_Teste.Na_Filial("renegociacao_tolerancia", "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, X_PESQUISA_TITULOS_CR INT); INSERT INTO TBL_USUARIOS VALUES (1, 1); " &
+                  "CREATE TABLE SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA (CD_LANCAMENTO INT, X_BOLETO_AGRUPADO INT, CD_CARTEIRA INT, CD_FORMA_PAGAMENTO INT, CD_ID INT, " &
+                  "CD_CLIENTE INT, DS_CLIENTE VARCHAR(60), DT_EMISSAO DATE, DT_VENCIMENTO DATE, NR_PARCELA INT, NR_DOCUMENTO INT, VL_PARCELA NUMERIC(12,2), " &
+                  "VL_SALDO NUMERIC(12,2), VL_TITULO NUMERIC(12,2), VL_JUROS_CALCULADO NUMERIC(12,2), VL_MULTA_CALCULADO NUMERIC(12,2)); " &
+                  "INSERT INTO SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA VALUES (5, 0, 1, 1, 50, 7, 'CLIENTE', '2025-12-10', '2026-01-10', 1, 5, 1000, 600, 1000, NULL, NULL); " &
+                  "CREATE TABLE TMP_FINANCEIRO_RENEGOCIACAO (CD_USUARIO INT, CD_CARTEIRA INT, CD_FORMA_PAGAMENTO INT, CD_ID_PARCELA INT, CD_LANCAMENTO INT, CD_ENTIDADE INT, " &
+                  "DS_ENTIDADE VARCHAR(60), DT_EMISSAO DATE, DT_VENCIMENTO DATE, NR_PARCELA INT, NR_DOCUMENTO INT, VL_PARCELA NUMERIC(12,2), VL_DESCONTO NUMERIC(12,2), " &
+                  "VL_JUROS_MENSAL NUMERIC(12,2), VL_MULTA_MENSAL NUMERIC(12,2), VL_SALDO_JUROS NUMERIC(12,2), VL_SALDO NUMERIC(12,2), VL_TITULO NUMERIC(12,2), VL_RECEBIDO NUMERIC(12,2)); " &
+                  "CREATE FUNCTION DATEDIFF(Parte TEXT, Inicio DATE, Fim DATE) RETURNS INT LANGUAGE SQL AS 'SELECT Fim - Inicio'",
+            Function(Sql) Replace(Replace(Replace(Replace(Replace(Replace(Tela_Teste.Sem_Dialeto(Sql), "ISNULL(", "COALESCE("), "DELETE TMP_", "DELETE FROM TMP_"),
+                                  "DATEDIFF(DAY,", "DATEDIFF('DAY',"), "CONVERT(DATETIME, '", "CAST('"), "CONVERT(DATETIME,'", "CAST('"), "', 102)", "' AS DATE)"),
+            Sub()
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
+                Variaveis.Dt_Servidor_Login = "12/01/2026"
+                Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Renegociacao)()
+                    ' The list of grouped instalments, which the constructor creates.
+                    Dim Lista = GetType(frm_Financeiro_Renegociacao).GetField("listaLancamentosGrid", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    Lista.SetValue(Tela, Activator.CreateInstance(Lista.FieldType))
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_PrJuros_Mensal").Text = "2"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_PrMulta_Mensal").Text = "1"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_PrDesconto").Text = "0"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_NrDias_Tolerancia").Text = "5"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtBase_Juros").Text = "12/01/2026"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_VlFinal").Text = "0"
+                    Tela.Contas_AReceber()
+                End Using
+                Totais = Tela_Teste.Linhas("SELECT CAST(VL_SALDO_JUROS AS VARCHAR) FROM TMP_FINANCEIRO_RENEGOCIACAO")
+            End Sub)
+        Assert.Equal({"600.00"}, Totais)
     End Sub
 
 End Class
