@@ -261,7 +261,7 @@ Partial Class FrmEmpresaIntegracaoConfiguracao
         Me.cmbImportarLancamentos.Name = "cmbImportarLancamentos"
         Me.cmbImportarLancamentos.Size = New System.Drawing.Size(85, 21)
         Me.cmbImportarLancamentos.TabIndex = 314
-        Me.cmbImportarLancamentos.Tag = "X_AGRUPAR_DUPLICATAS_CARTAO"
+        Me.cmbImportarLancamentos.Tag = "X_IMPORTAR_LANCAMENTO_SEM_DUPLICATA"
         '
         'cmbAgruparDuplicatasCartao
         '
