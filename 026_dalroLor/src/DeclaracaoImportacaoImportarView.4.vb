@@ -18,9 +18,8 @@ Partial Public Class DeclaracaoImportacaoImportarView
     Dim Codigo_Ncm_Nacional As Integer
 
     Try
-      ' This takes every row of the declaration grid, not just the selected ones. Only the
-      ' selected rows of the product grid are used.
-      declaracoes = dgvPesquisa.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao)).ToList()
+      ' Only the selected rows of the declaration grid and of the product grid are used.
+      declaracoes = dgvPesquisa.SelectedRows().Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao)).ToList()
       mercadoriass = dgvProdutos.SelectedRows().Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, calviFen.DeclaracaoImportacao.Entities.Mercadoria)).ToList()
       If declaracoes.Count > 0 Then
         If mercadoriass.Count > 0 Then
