@@ -9,6 +9,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
     ''' entries, splits cost centres, then settles advances.
     ''' </summary>
     Private Sub Baixar_Titulos_Via_Modelo_Baixa()
+        Dim Transacao As Boolean = False
         Try
             Dim obj As New Object
             ' One dummy sender and one CancelEventArgs are shared by every Validating call. Cancel
@@ -225,6 +226,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 Select Case tab_Principal.SelectedTab.Text
                     Case "Contas a Receber"
                         If dgv_Titulos.RowCount <= 0 Then Exit Sub
+                        CnBanco.BeginTrans()
+                        Transacao = True
                         Dim i As Integer = 0
                         Dim Sql_Baixas As String = ""
                         Dim SqlSCARBXA As New Recordset
@@ -408,6 +411,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                         Call Loading_Fim(False)
                     Case "Contas a Pagar"
                         If dgv_Titulos.RowCount <= 0 Then Exit Sub
+                        CnBanco.BeginTrans()
+                        Transacao = True
                         Dim i As Integer = 0
                         Dim SqlSCPPGT As New Recordset
                         Dim Sql_Baixas2 As String = ""
@@ -538,6 +543,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     Case Else
                         Call Gerar_Baixa_Adiantamento()
                 End Select
+                If Transacao Then CnBanco.CommitTrans()
+                Transacao = False
             Next
             ' Reached only after every model item completes. An Exit Sub in a later item leaves
             ' earlier items' payment rows saved with no success message.
@@ -549,8 +556,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
             End If
             Me.Dispose()
         Catch exc As Exception
-            ' Any conversion or database error ends the whole run here. Rows already saved by
-            ' earlier Update calls are not undone by this handler.
+            ' Any conversion or database error ends the whole run here. The rows of the model item
+            ' being saved are rolled back; items finished earlier stay saved.
+            If Transacao Then CnBanco.RollbackTrans()
             Call Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
