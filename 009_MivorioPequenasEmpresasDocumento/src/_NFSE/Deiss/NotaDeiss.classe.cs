@@ -73,7 +73,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
                 Rps = GetInfRps(),
                 Competencia = NFSETransmitir.DataCompetencia.Date,
                 Servico = GetServico(),
-                Prestador = GetIdentificacaoPrestador(),
+                Prestador = GetIdentificacaoPrestador(NFSETransmitir.Prestador),
                 Tomador = GetDadosTomador(),
                 RegimeEspecialTributacao = (sbyte)NFSETransmitir.RegimeEspecialTributacao,
                 OptanteSimplesNacional = (sbyte)NFSETransmitir.OptanteSimplesNacional,
@@ -113,7 +113,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
         {
             var dados = new tcDadosPrestador
             {
-                IdentificacaoPrestador = GetIdentificacaoPrestador(),
+                IdentificacaoPrestador = GetIdentificacaoPrestador(NFSETransmitir.Prestador),
                 RazaoSocial = NFSETransmitir.Prestador.RazaoSocial,
                 Endereco = new tcEndereco
                 {
@@ -150,17 +150,17 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
             return dados;
         }
 
-        private tcIdentificacaoPrestador GetIdentificacaoPrestador()
+        private tcIdentificacaoPrestador GetIdentificacaoPrestador(Prestador prestador)
 
         {
             var dados = new tcIdentificacaoPrestador
             {
                 CpfCnpj = new tcCpfCnpj
                 {
-                    ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf,
-                    Item = NFSETransmitir.Prestador.CPFCNPJ
+                    ItemElementName = prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf,
+                    Item = prestador.CPFCNPJ
                 },
-                InscricaoMunicipal = NFSETransmitir.Prestador.IM
+                InscricaoMunicipal = prestador.IM
             };
             return dados;
         }
@@ -244,7 +244,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
         {
             var dados = new tcInfRps
             {
-                IdentificacaoRps = GetIdentificacaoRps(),
+                IdentificacaoRps = GetIdentificacaoRps(NFSETransmitir.Numero, NFSETransmitir.Serie),
                 DataEmissao = NFSETransmitir.DataEmissao.Date,
                 Status = (sbyte)NFSETransmitir.Status,
                 Id = NFSETransmitir.Numero
@@ -252,13 +252,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
             return dados;
         }
 
-        private tcIdentificacaoRps GetIdentificacaoRps()
+        private tcIdentificacaoRps GetIdentificacaoRps(string numero, string serie)
 
         {
             var dados = new tcIdentificacaoRps
             {
-                Numero = NFSETransmitir.Numero,
-                Serie = NFSETransmitir.Serie,
+                Numero = numero,
+                Serie = serie,
                 Tipo = 1
             };
             return dados;
@@ -310,12 +310,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
             // instance needs nothing from a transmission.
             var dados = new ConsultarNfseRpsEnvio
             {
-                IdentificacaoRps = new tcIdentificacaoRps { Numero = nfseConsultar.identificacaoRps.Numero, Serie = nfseConsultar.identificacaoRps.Serie, Tipo = 1 },
-                Prestador = new tcIdentificacaoPrestador
-                {
-                    CpfCnpj = new tcCpfCnpj { ItemElementName = nfseConsultar.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf, Item = nfseConsultar.Prestador.CPFCNPJ },
-                    InscricaoMunicipal = nfseConsultar.Prestador.IM
-                }
+                IdentificacaoRps = GetIdentificacaoRps(nfseConsultar.identificacaoRps.Numero, nfseConsultar.identificacaoRps.Serie),
+                Prestador = GetIdentificacaoPrestador(nfseConsultar.Prestador)
             };
             return GetXml(dados);
         }
