@@ -52,14 +52,9 @@ namespace CiotApi
                     var documento = new string(((string)JObject.Parse(request.Body)["Documentacao"] ?? "").Where(char.IsDigit).ToArray());
                     if (documento.Length != 11 && documento.Length != 14)
                         return Erro(400, "documento deve ser CPF ou CNPJ");
-                    if (rota.EndsWith("/validar"))
-                    {
-                        var existente = gerados.LastOrDefault(g => g.Key == documento).Value;
-                        if (existente == null) return Erro(404, "nenhum CIOT para o documento");
-                        return LocalResponse.Text(200, new JObject { ["sucesso"] = true, ["dados"] = new JObject { ["ciot"] = existente, ["documentacao"] = documento } }.ToString());
-                    }
-                    var ciot = (gerados.Count + 1).ToString("D12");
-                    gerados.Add(new KeyValuePair<string, string>(documento, ciot));
+                    var ciot = rota.EndsWith("/validar") ? gerados.LastOrDefault(g => g.Key == documento).Value : (gerados.Count + 1).ToString("D12");
+                    if (ciot == null) return Erro(404, "nenhum CIOT para o documento");
+                    if (rota.EndsWith("/gerar")) gerados.Add(new KeyValuePair<string, string>(documento, ciot));
                     return LocalResponse.Text(200, new JObject { ["sucesso"] = true, ["dados"] = new JObject { ["ciot"] = ciot, ["documentacao"] = documento } }.ToString());
                 }
             }
