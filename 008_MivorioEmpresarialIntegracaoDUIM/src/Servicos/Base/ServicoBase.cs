@@ -55,11 +55,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
             }
 
             // The portal sends the tokens in the Set-Token and X-CSRF-Token headers.
-            return new Tokens
-            {
-                AuthorizationToken = resposta.Headers.First(h => string.Equals(h.Name, "Set-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString(),
-                XCSRFToken = resposta.Headers.First(h => string.Equals(h.Name, "X-CSRF-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString()
-            };
+            return TokensDaResposta(resposta);
         }
         
         private Tokens Autenticar(string clientId, string clientSecret)
@@ -78,6 +74,11 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
             }
 
             // As with the certificate, the tokens come in the Set-Token and X-CSRF-Token headers.
+            return TokensDaResposta(resposta);
+        }
+
+        private static Tokens TokensDaResposta(IRestResponse resposta)
+        {
             return new Tokens
             {
                 AuthorizationToken = resposta.Headers.First(h => string.Equals(h.Name, "Set-Token", StringComparison.OrdinalIgnoreCase)).Value.ToString(),
