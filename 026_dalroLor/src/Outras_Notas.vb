@@ -281,7 +281,7 @@ Public Class Outras_Notas
                     .Fields("CD_USUARIO").Value = Me.CD_USUARIO
                     .Fields("CD_USUARIOAT").Value = Me.CD_USUARIOAT
                     .Fields("CD_ORIGEM_DADOS").Value = 0
-                    .Fields("CD_EMPRESA").Value = Me.CD_FILIAL
+                    .Fields("CD_EMPRESA").Value = Me.CD_EMPRESA
                     .Fields("CD_FILIAL").Value = Me.CD_FILIAL
                     .Fields("CD_ENTIDADE").Value = Me.CD_ENTIDADE
                     .Fields("CD_VENDEDOR").Value = Me.CD_VENDEDOR

@@ -7,11 +7,11 @@ Public Class Outras_Notas_Tests
 
     ''' <summary>
     ''' A note saved without its portfolio is refused; once the portfolio is filled in, saving the same note again
-    ''' writes it.
+    ''' writes it, under its own company (2) and branch (1).
     ''' </summary>
     <Fact>
     Public Sub Nota_recusada_e_corrigida_e_gravada()
-        Dim Nota As New Outras_Notas With {.CD_EMPRESA = 1, .CD_FILIAL = 1, .CD_ENTIDADE = 7, .CD_VENDEDOR = 3, .CD_FORMA_PAGAMENTO = 2,
+        Dim Nota As New Outras_Notas With {.CD_EMPRESA = 2, .CD_FILIAL = 1, .CD_ENTIDADE = 7, .CD_VENDEDOR = 3, .CD_FORMA_PAGAMENTO = 2,
                                            .CD_USUARIO = 1, .CD_USUARIOAT = 1, .DT_EMISSAO = #1/15/2024#, .DT_ATUALIZACAO = #1/15/2024#}
         Dim Recusa As Exception = Nothing
         Dim Gravadas As String() = Nothing
@@ -28,14 +28,14 @@ Public Class Outras_Notas_Tests
             Recusa = Nota.FALHA_VALIDACAO
             Nota.CD_CARTEIRA = 5
             Nota.Gravar()
-            Gravadas = Tela_Teste.Linhas("SELECT CD_ENTIDADE || ':' || CD_CARTEIRA FROM dbo.TBL_NOTAS_EMITIDAS")
+            Gravadas = Tela_Teste.Linhas("SELECT CD_EMPRESA || ':' || CD_FILIAL || ':' || CD_ENTIDADE || ':' || CD_CARTEIRA FROM dbo.TBL_NOTAS_EMITIDAS")
         Finally
             ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS dbo.TBL_NOTAS_EMITIDAS")
             ConexaoBd.CnBanco.Close()
         End Try
         Assert.NotNull(Recusa)
         Assert.Null(Nota.FALHA_VALIDACAO)
-        Assert.Equal({"7:5"}, Gravadas)
+        Assert.Equal({"2:1:7:5"}, Gravadas)
     End Sub
 
 End Class
