@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
@@ -28,6 +29,37 @@ Public Class Projecao_Custos_Receitas_Tests
             End Sub)
         Assert.True(Segurou)
         Assert.Equal("Nenhum Registro com este Código.", Erro)
+    End Sub
+
+    ''' <summary>
+    ''' Cost entry 4 of contract 30 was created by user 1 (ANA) and last updated by user 2 (BETO): loading it shows ANA as
+    ''' its creator and BETO as the user who updated it.
+    ''' </summary>
+    <Fact>
+    Public Sub Custo_carregado_mostra_o_usuario_que_o_atualizou()
+        Dim Criou As String = Nothing, Atualizou As String = Nothing
+        Tela_Teste.Na_Filial("projecao_usuario_atualizacao",
+            "CREATE TABLE TBL_CONTRATOS_GESTAO_CUSTOS (CD_ID INT, CD_ITEM INT, CD_CONTRATO INT, CD_EMPRESA INT, CD_CENTRO_CUSTO INT, CD_CONTA_GERENCIAL INT, " &
+            "CD_VEICULO INT, VL_PERCENTUAL NUMERIC(12,2), VL_CUSTO NUMERIC(12,2), CD_OBRA INT, CD_ENTIDADE INT, DS_COMPLEMENTO VARCHAR(60), " &
+            "CD_USUARIO INT, CD_USUARIOAT INT, DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP); " &
+            "INSERT INTO TBL_CONTRATOS_GESTAO_CUSTOS VALUES (4, 1, 30, 1, NULL, NULL, NULL, 100, 50, NULL, NULL, NULL, 1, 2, NULL, NULL); " &
+            "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, DS_LOGIN VARCHAR(20)); INSERT INTO TBL_USUARIOS VALUES (1, 'ANA'), (2, 'BETO'); " &
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60)); CREATE TABLE TBL_ENTIDADES_VEICULOS (CD_VEICULO INT, DS_VEICULO VARCHAR(60)); " &
+            "CREATE TABLE TBL_OBRAS (CD_OBRA INT, DS_OBRA VARCHAR(60)); CREATE TABLE TBL_CUSTOS_CENTRO_CUSTOS (CD_CENTRO_CUSTO INT, CD_EMPRESA INT, DS_CENTRO_CUSTO VARCHAR(60)); " &
+            "CREATE TABLE TBL_CONTABIL_PLANO_CONTAS_GERENCIAL (CD_CONTA_GERENCIAL INT, CD_EMPRESA INT, DS_CONTA_GERENCIAL VARCHAR(60))",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frmProjecaoCustosReceitas)()
+                    Tela_Teste.Definir(Tela, "TbDesdobramento", New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco})
+                    Tela_Teste.Definir(Tela, "CodigoItem", 4)
+                    Variaveis.Codigo_Pesquisado = 30
+                    Tela_Teste.Chamar(Tela, "Localizar")
+                    Criou = CType(GetType(frmProjecaoCustosReceitas).GetProperty("lblUsuario", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela), ToolStripStatusLabel).Text
+                    Atualizou = CType(GetType(frmProjecaoCustosReceitas).GetProperty("lblUsuarioAt", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela), ToolStripStatusLabel).Text
+                End Using
+            End Sub)
+        Assert.Equal("ANA", Criou)
+        Assert.Equal("BETO", Atualizou)
     End Sub
 
 End Class
