@@ -178,9 +178,9 @@ Public Class frmNotasFaturamentoTalroLix
         ' The repository is created in Load, so this click relies on Load having run first.
         Dim configuracoesFinanceiroFaturamento = _repositorioFinanceiro.ObterConfiguracoesFaturamento(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
 
-        ' The cash-book prompt appears only when a DARF current account code above zero is
-        ' configured.
-        If (configuracoesFinanceiroFaturamento.CodigoContaCorrenteDarf > 0) AndAlso (MsgBox("Gerar Lançamento em Caixa?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3, Microsoft.VisualBasic.MsgBoxStyle), My.Application.Info.Title) = MsgBoxResult.Yes) Then
+        ' The cash-book prompt appears only when the payment was written and a DARF current
+        ' account code above zero is configured.
+        If codigoLancamentoTalroLix.HasValue AndAlso (configuracoesFinanceiroFaturamento.CodigoContaCorrenteDarf > 0) AndAlso (MsgBox("Gerar Lançamento em Caixa?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3, Microsoft.VisualBasic.MsgBoxStyle), My.Application.Info.Title) = MsgBoxResult.Yes) Then
             GerarLançamentoCaixa(txtLancamento.Text, txtNumeroDarf.Text, txtValor.Text)
         End If
 
