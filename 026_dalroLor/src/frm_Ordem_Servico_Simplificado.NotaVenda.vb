@@ -76,14 +76,13 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         dicionario.Add("CD_CST_IBS_CBS                           ", FormatarTexto(classificacaoTributaria?.CodigoCstIbsCbs))
         dicionario.Add("CD_CLASSIFICACAO_TRIBUTARIA_IBS_CBS      ", FormatarTexto(classificacaoTributaria?.CodigoClassificacaoTributaria))
 
-        ' Exactly one of these two columns is added, chosen by the configuration read above.
+        ' The item observation goes to the additional information only when the configuration
+        ' read above asks for it; the warehouse is always copied.
         If statusInformacaoAdicional Then
             dicionario.Add("DS_INFO_ADICIONAL_NFE                    ", "DS_OBS")
         End If
 
-        If Not statusInformacaoAdicional Then
-            dicionario.Add("CD_ALMOXARIFADO                          ", "CD_ALMOXARIFADO")
-        End If
+        dicionario.Add("CD_ALMOXARIFADO                          ", "CD_ALMOXARIFADO")
 
         ' Only the staged rows of the current user and this item are copied.
         Return GerarScriptSqlInsertPorSelect(dicionario, tabelaOrigemSelect, tabelaDestinoInsert, $"CD_USUARIO = {Codigo_Usuario} AND CD_ITEM = {codigoItem}")

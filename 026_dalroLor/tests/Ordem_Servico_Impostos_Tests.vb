@@ -3,8 +3,8 @@ Imports dalroLor
 
 ''' <summary>
 ''' The service order screen (frm_Ordem_Servico): the tax rates its invoices and orders take for a service and for a
-''' product, and the link to the return invoice, against a schema of this test in the PostgreSQL test database (SQL
-''' Server's dialect translated: DBO., WITH (NOLOCK)).
+''' product, the invoice items it generates and the link to the return invoice, against a schema of this test in the
+''' PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK)).
 ''' </summary>
 Public Class Ordem_Servico_Impostos_Tests
 
@@ -94,6 +94,32 @@ Public Class Ordem_Servico_Impostos_Tests
                 End Using
             End Sub)
         Assert.Equal({"Nenhum Lançamento de Saida Localizado para a NF Informada!"}, Mensagens)
+    End Sub
+
+    ''' <summary>
+    ''' With the company's configuration sending the item observation to the invoice's additional information, the invoice
+    ''' items the order generates take the observation and still the staged item's warehouse.
+    ''' </summary>
+    <Fact>
+    Public Sub Itens_da_nota_levam_o_almoxarifado_com_a_observacao_na_informacao_adicional()
+        Dim Sql As String = Nothing
+        Com_Banco("CREATE TABLE TBL_CONFIGURACOES_ORDEM_SERVICO (CD_EMPRESA INT, CD_FILIAL INT, X_IMPORTAR_OBS_ITEM_OS_PARA_NF INT); " &
+                  "INSERT INTO TBL_CONFIGURACOES_ORDEM_SERVICO VALUES (1, 1, 1); " &
+                  "DROP TABLE IF EXISTS public.TBL_MATERIAIS_KARDEX_CUSTO; " &
+                  "CREATE TABLE public.TBL_MATERIAIS_KARDEX_CUSTO (CD_EMPRESA INT, CD_FILIAL INT, CD_MATERIAL INT, CD_CONTADOR INT, VL_CUSTO_MEDIO NUMERIC(15,4))",
+            Sub()
+                ' The average cost is read on the program's connection entry, whose search path is public.
+                Try
+                    Using Tela = Tela_Teste.Desenhada(Of frm_Ordem_Servico)()
+                        Tela_Teste.Definir(Tela, "_materialRepositorio", New Mivorio.Empresarial.Repositorio.Materiais.MaterialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia))
+                        Sql = CStr(Chamar(Tela, "GerarScriptSqlInserirDadosNotasFaturamentoItens", "12", 1, "0", "", "7", Nothing))
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS public.TBL_MATERIAIS_KARDEX_CUSTO")
+                End Try
+            End Sub)
+        Assert.Contains("DS_INFO_ADICIONAL_NFE", Sql)
+        Assert.Contains("CD_ALMOXARIFADO", Sql)
     End Sub
 
 End Class

@@ -146,4 +146,24 @@ Public Class Ordem_Servico_Simplificado_Tests
         Assert.Equal("18", CStr(Aliquota))
     End Sub
 
+    ''' <summary>
+    ''' With the company's configuration sending the item observation to the invoice's additional information, the invoice
+    ''' items the order generates take the observation and still the staged item's warehouse.
+    ''' </summary>
+    <Fact>
+    Public Sub Itens_da_nota_levam_o_almoxarifado_com_a_observacao_na_informacao_adicional()
+        Dim Sql As String = Nothing
+        Tela_Teste.Na_Filial("os_simplificado_almoxarifado",
+            "CREATE TABLE TBL_CONFIGURACOES_ORDEM_SERVICO (CD_EMPRESA INT, CD_FILIAL INT, X_IMPORTAR_OBS_ITEM_OS_PARA_NF INT); " &
+            "INSERT INTO TBL_CONFIGURACOES_ORDEM_SERVICO VALUES (1, 1, 1)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Ordem_Servico_Simplificado)()
+                    Sql = CStr(Chamar(Tela, "GerarScriptSqlInserirDadosNotasFaturamentoItens", "12", 1, "0", "", Nothing))
+                End Using
+            End Sub)
+        Assert.Contains("DS_INFO_ADICIONAL_NFE", Sql)
+        Assert.Contains("CD_ALMOXARIFADO", Sql)
+    End Sub
+
 End Class
