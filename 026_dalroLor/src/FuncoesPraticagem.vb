@@ -458,6 +458,7 @@ Public Module FuncoesPraticagem
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "TMP_IMPORTAR_LANCAMENTOS")
             Return False
         End Try
+        Return True
     End Function
 
     Public Function GerarMensagemValidacaoPraticosOrdemServico(codigoOrdem As String) As Boolean

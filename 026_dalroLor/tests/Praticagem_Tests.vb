@@ -2,9 +2,9 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Pilotage screens (maneuvers of a service order, boat maintenance orders) as a user drives them, against a
-''' schema of this test in the PostgreSQL test database (SQL Server's dialect translated). The screens are built
-''' as their designer builds them; each message box is read and closed.
+''' Pilotage screens (maneuvers of a service order and their import into the invoice, boat maintenance orders) as a
+''' user drives them, against a schema of this test in the PostgreSQL test database (SQL Server's dialect translated).
+''' The screens are built as their designer builds them; each message box is read and closed.
 ''' </summary>
 Public Class Praticagem_Tests
 
@@ -53,6 +53,39 @@ Public Class Praticagem_Tests
             End Sub)
         Assert.False(Valida)
         Assert.Contains(Mensagens, Function(m) m IsNot Nothing AndAlso m.Contains("Existem serviços sem práticos!"))
+    End Sub
+
+    ''' <summary>
+    ''' Order 10 has one maneuver (item 1) and its last service is item 2: importing it into the invoice stages the maneuver
+    ''' as item 3 and reports success.
+    ''' </summary>
+    <Fact>
+    Public Sub Importar_manobras_para_a_nota_informa_o_sucesso()
+        Dim Importou As Object = Nothing
+        Dim Itens As String() = Nothing
+        Tela_Teste.Na_Filial("manobras_nota",
+            "CREATE TABLE SEL_ORDEM_SERVICO_SERVICOS (CD_ORDEM INT, CD_ITEM INT); INSERT INTO SEL_ORDEM_SERVICO_SERVICOS VALUES (10, 2); " &
+            "CREATE TABLE TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS (CD_ORDEM INT, CD_ITEM INT, CD_MATERIAL INT, CD_PRATICAGEM_NAVIO INT, DT_INICIO TIMESTAMP, " &
+            "HR_INICIO VARCHAR(5), NR_QUANTIDADE INT, VL_TOTAL NUMERIC(12,2), VL_DESCONTO NUMERIC(12,2), PR_DESCONTO NUMERIC(6,2)); " &
+            "INSERT INTO TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS VALUES (10, 1, 7, 4, NULL, NULL, 1, 500, 0, 0); " &
+            "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), CD_UNIDADE INT); INSERT INTO TBL_MATERIAIS VALUES (7, 'MANOBRA', 1); " &
+            "CREATE TABLE TBL_MATERIAIS_UNIDADE (CD_UNIDADE INT, DS_ABREVIATURA VARCHAR(6)); INSERT INTO TBL_MATERIAIS_UNIDADE VALUES (1, 'UN'); " &
+            "CREATE TABLE TBL_PRATICAGEM_NAVIO (CD_PRATICAGEM_NAVIO INT, DS_PRATICAGEM_NAVIO VARCHAR(40), VL_GRT NUMERIC(12,2), CD_PRATICAGEM_BANDEIRA INT); " &
+            "INSERT INTO TBL_PRATICAGEM_NAVIO VALUES (4, 'AURORA', 900, 2); " &
+            "CREATE TABLE TBL_PRATICAGEM_BANDEIRA (CD_PRATICAGEM_BANDEIRA INT, DS_PRATICAGEM_BANDEIRA VARCHAR(40)); INSERT INTO TBL_PRATICAGEM_BANDEIRA VALUES (2, 'BRASIL'); " &
+            "CREATE TABLE TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO (CD_ORDEM INT, CD_ITEM_ORDEM INT, CD_PRATICAGEM_PRATICO INT, PR_PARTICIPACAO NUMERIC(6,2)); " &
+            "CREATE TABLE TBL_PRATICAGEM_PRATICO (CD_PRATICAGEM_PRATICO INT, X_FATURAMENTO INT); " &
+            "CREATE TABLE TMP_IMPORTAR_LANCAMENTOS (CD_LANCAMENTO INT, CD_IMPORTACAO INT, CD_ITEM INT, CD_MATERIAL INT, CD_USUARIO INT, CD_VENDEDOR INT, " &
+            "NR_QUANTIDADE NUMERIC(12,2), VL_UNITARIO NUMERIC(12,2), VL_TOTAL NUMERIC(12,2), PR_COMISSAO NUMERIC(6,2), AL_ISS NUMERIC(6,2), PR_DESCONTO NUMERIC(6,2), " &
+            "VL_DESCONTO NUMERIC(12,2), DS_MATERIAL VARCHAR(40), DS_UNIDADE VARCHAR(6), X_SERVICO INT, DS_OBS VARCHAR(300), VL_UNITARIO_MOEDA NUMERIC(12,2), " &
+            "VL_TOTAL_MOEDA NUMERIC(12,2), CD_OBRA INT)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Importou = FuncoesPraticagem.ImportarOrdemServicoManobraParaNota("10", "")
+                Itens = Tela_Teste.Linhas("SELECT CD_ITEM || ':' || CD_MATERIAL FROM TMP_IMPORTAR_LANCAMENTOS")
+            End Sub)
+        Assert.Equal({"3:7"}, Itens)
+        Assert.Equal(True, Importou)
     End Sub
 
 End Class
