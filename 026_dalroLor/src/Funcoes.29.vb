@@ -77,6 +77,7 @@ Partial Public Module Funcoes
                         .Close()
                         rst_Itens = Nothing
                     End With
+                    GravarMD5($"CD_PEDIDO = {frm_Pedidos.lbl_Cod.Text}", "TBL_PEDIDOS_ITENS", "")
 
                 Case "frm_Orcamentos"
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Itens do Orçamento."
@@ -159,6 +160,7 @@ Partial Public Module Funcoes
                         .Close()
                         rst_Itens = Nothing
                     End With
+                    GravarMD5($"CD_ORCAMENTO = {frm_Orcamentos.lbl_Cod.Text}", "TBL_ORCAMENTOS_ITENS", "")
 
                 Case "frm_Orcamentos_Balcao"
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Itens do Orçamento."
@@ -257,6 +259,7 @@ Partial Public Module Funcoes
                     End If
                     rst_Itens.Close()
                     rst_Itens = Nothing
+                    GravarMD5($"CD_ORCAMENTO = {frm_Orcamentos_Balcao.lbl_Cod.Text}", "TBL_ORCAMENTOS_ITENS", "")
             End Select
 
             If Atualizou Then
@@ -268,8 +271,6 @@ Partial Public Module Funcoes
             Else
                 If X_Verificar_Existe_Tabela_Preco Then MsgBox("Os valores dos produtos não foram atualizados - Não existe tabela de preço vinculada para os produtos!", MsgBoxStyle.Information, My.Application.Info.Title)
             End If
-
-            GravarMD5($"CD_ORCAMENTO = {frm_Orcamentos.lbl_Cod.Text}", "TBL_ORCAMENTOS_ITENS", "")
 
             Return Atualizou
         Catch ex As Exception
