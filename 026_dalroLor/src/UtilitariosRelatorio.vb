@@ -39,13 +39,13 @@ Public Class UtilitariosRelatorio
 
         If Not String.IsNullOrEmpty(relatorio.FileName) Then
 
-            ' Printing happens only when the user has ImpressoraPadraoDanfe set. True collates the
-            ' copies.
+            ' Printing happens only when the user has ImpressoraPadraoDanfe set, and on that
+            ' printer. True collates the copies.
             If Not String.IsNullOrEmpty(usuarioBanco.ImpressoraPadraoDanfe) Then
 
                 Dim pd As New PrintDialog
 
-                relatorio.PrintOptions.PrinterName = pd.PrinterSettings.PrinterName
+                relatorio.PrintOptions.PrinterName = usuarioBanco.ImpressoraPadraoDanfe
 
                 relatorio.PrintToPrinter(pd.PrinterSettings.Copies, True, pd.PrinterSettings.FromPage, pd.PrinterSettings.ToPage)
 
