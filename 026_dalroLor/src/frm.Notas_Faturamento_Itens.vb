@@ -38,7 +38,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         Impostos_Produtos.Aliquota_ICMS_ST = Lancamento.AliquotaIcmsSubstituto
         Impostos_Produtos.Pr_Reducao_ICMS = Lancamento.PercentualReducaoIcms
         Impostos_Produtos.Pr_Reducao_ICMS_ST = Lancamento.PercentualReducaoIcmsSt
-        Impostos_Produtos.Pr_Aliquota_Ipi = Lancamento.AliquotaPis
+        Impostos_Produtos.Pr_Aliquota_Ipi = retornarValorConsulta(Of Decimal)($"SELECT AL_IPI FROM TBL_MATERIAIS WHERE CD_MATERIAL = {Impostos_Produtos.Produto}", Decimal.Zero, False)
       Else
         BusarDadosImpostosProduto(Impostos_Produtos)
       End If
