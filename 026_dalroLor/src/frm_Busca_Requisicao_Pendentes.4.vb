@@ -169,9 +169,9 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
             '   Inicia Transação
             If Transacao_Iniciar(Me) = False Then Exit Sub
 
-            ' Everything from here on runs inside the transaction. The temporary table load above
-            ' is outside it and is not rolled back. If the transaction cannot start, the method
-            ' leaves without writing an invoice.
+            ' Everything from here to the commit before the invoice screen opens runs inside the
+            ' transaction. The temporary table load above is outside it and is not rolled back. If
+            ' the transaction cannot start, the method leaves without writing an invoice.
             frm_Principal.st_Status.Text = "Aguarde... Gerando Cabeçalho Nota Fiscal."
             Application.DoEvents()
 
@@ -726,6 +726,8 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                 GravarMD5($"CD_LANCAMENTO = {x_Nota_Fatura}", "TBL_NOTAS_FATURAMENTO", "")
 
             End If
+
+            If Not Transacao_Finalizar(Me) Then Exit Sub
 
             Variaveis.frm_Nome = "CHAMOU_CADASTRO"
 
