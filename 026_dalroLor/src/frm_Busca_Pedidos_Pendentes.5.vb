@@ -1219,6 +1219,7 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
                                 Do While Not rItensPedidos.EOF
                                     frm_Principal.st_Status.Text = "Aguarde... Verificando se Produto é Fracionado."
                                     Application.DoEvents()
+                                    tProduto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL_FICHA_TECNICA", "TBL_MATERIAIS_FICHA_TECNICA", "X_PRODUTO_NF = 1 AND X_USADO_PRODUCAO = 0 AND CD_MATERIAL = " & rItensPedidos.Fields("CD_MATERIAL").Value, "", "")
                                     If IsNumeric(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL_FRACIONADO", "TBL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")) Then
                                         tDescricao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "DS_MATERIAL", "TBL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")
                                         tUnidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "DS_ABREVIATURA", "SEL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")
@@ -1263,6 +1264,7 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
                                 Do While Not rItensPedidos.EOF
                                     frm_Principal.st_Status.Text = "Aguarde... Verificando se Produto é Fracionado."
                                     Application.DoEvents()
+                                    tProduto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL_FICHA_TECNICA", "TBL_MATERIAIS_FICHA_TECNICA", "X_PRODUTO_NF = 1 AND X_USADO_PRODUCAO = 0 AND CD_MATERIAL = " & rItensPedidos.Fields("CD_MATERIAL").Value, "", "")
                                     tProdutoFracionado = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL_FRACIONADO", "TBL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")
                                     tDensidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_DENSIDADE", "TBL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")
                                     If IsNumeric(tProdutoFracionado) Then
