@@ -653,11 +653,16 @@ Continua:
                             Ir_Nf = "0,00"
                         End If
 
-                        ' Pis and Cofins are reset for every row. The grade below only overwrites
-                        ' them when its rate is above zero, so without the reset one product's
+                        ' Pis, Cofins, ST, MVA and the reduction are reset for every row. The grade
+                        ' below only overwrites Pis and Cofins when its rate is above zero, sets ST
+                        ' and MVA only when it has a row, and Validar_Reducao keeps the value passed
+                        ' in for a product it does not find, so without the reset one product's
                         ' rates would carry over to the next.
                         Cofins = "0"
                         Pis = "0"
+                        ST_Nf = "0"
+                        MVA_Nf = "0"
+                        Reducao_Nf = "0"
                         If rsListar.Fields("X_SERVICO").Value = False Then
                             '*************************************************************************************************************************************************
                             'TABELAS DE ENQUADRAMENTO DO PRODUTO NFX
