@@ -108,7 +108,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                     If CDbl(Tipo_Tributacao) = 1 Then
                         Pr_Pis = .Fields("PR_PIS_LUCRO_REAL").Value
                         Pr_Cofins = .Fields("PR_COFINS_LUCRO_REAL").Value
-                    ElseIf CDbl(Tipo_Tributacao) = 1 Then
+                    ElseIf CDbl(Tipo_Tributacao) = 2 Then
                         Pr_Pis = .Fields("PR_PIS_PRESUMIDO").Value
                         Pr_Cofins = .Fields("PR_COFINS_PRESUMIDO").Value
                     Else

@@ -87,4 +87,28 @@ Public Class Compras_Ordem_Compra_Itens_Tests
         Assert.Equal({"10.00:5.00:2.00"}, Ordem)
     End Sub
 
+    ''' <summary>
+    ''' Company 1 taxed on presumed profit (code 2), PIS/COFINS 1,65/7,60 on real profit and 0,65/3,00 on presumed profit:
+    ''' the item screen takes the presumed-profit rates.
+    ''' </summary>
+    <Fact>
+    Public Sub Empresa_do_lucro_presumido_leva_pis_e_cofins_do_presumido()
+        Dim Pis As Double = -1, Cofins As Double = -1
+        Tela_Teste.Na_Filial("oc_presumido",
+            "CREATE TABLE TBL_EMPRESAS (CD_EMPRESA INT, CD_TRIBUTACAO INT); INSERT INTO TBL_EMPRESAS VALUES (1, 2); " &
+            "CREATE TABLE TBL_IMPOSTOS (CD_EMPRESA INT, PR_PIS_LUCRO_REAL NUMERIC(5,2), PR_COFINS_LUCRO_REAL NUMERIC(5,2), PR_PIS_PRESUMIDO NUMERIC(5,2), " &
+            "PR_COFINS_PRESUMIDO NUMERIC(5,2)); INSERT INTO TBL_IMPOSTOS VALUES (1, 1.65, 7.6, 0.65, 3)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Compras_Ordem_Compra_Itens)()
+                    Tela_Teste.Chamar(Tela, "Get_Aliquota_Impostos")
+                    Dim Campo = Function(Nome As String) GetType(frm_Compras_Ordem_Compra_Itens).GetField(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela)
+                    Pis = CDbl(Campo("Pr_Pis"))
+                    Cofins = CDbl(Campo("Pr_Cofins"))
+                End Using
+            End Sub)
+        Assert.Equal(0.65, Pis)
+        Assert.Equal(3.0, Cofins)
+    End Sub
+
 End Class
