@@ -116,7 +116,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
                 If TipoEmpresa = 1 Then '--> Lucro Real
                     Pr_Pis = rstImpostos.Fields("PR_PIS_LUCRO_REAL").Value
                     Pr_Cofins = rstImpostos.Fields("PR_COFINS_LUCRO_REAL").Value
-                ElseIf TipoEmpresa = 1 Then '--> Lucro Presumido
+                ElseIf TipoEmpresa = 2 Then '--> Lucro Presumido
                     Pr_Pis = rstImpostos.Fields("PR_PIS_PRESUMIDO").Value
                     Pr_Cofins = rstImpostos.Fields("PR_COFINS_PRESUMIDO").Value
                 Else
