@@ -105,7 +105,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
                     If tipoTributacaoEmpresa = 1 Then ' LUCRO REAL
                         percentualPis = .Fields("PR_PIS_LUCRO_REAL").Value
                         percentualCofins = .Fields("PR_COFINS_LUCRO_REAL").Value
-                    ElseIf tipoTributacaoEmpresa = 1 Then ' LUCRO PRESUMIDO
+                    ElseIf tipoTributacaoEmpresa = 2 Then ' LUCRO PRESUMIDO
                         percentualPis = .Fields("PR_PIS_PRESUMIDO").Value
                         percentualCofins = .Fields("PR_COFINS_PRESUMIDO").Value
                     Else

@@ -33,4 +33,9 @@ Public Class Compras_Cotacao_Solicitacao_Itens_Tests
         Assert.Equal("0.65|3", Aliquotas(Of frm_Compras_Cotacao_Itens)("cotacao_presumido", "Get_Aliquota_Impostos", "Pr_Pis", "Pr_Cofins"))
     End Sub
 
+    <Fact>
+    Public Sub Solicitacao_do_lucro_presumido_leva_pis_e_cofins_do_presumido()
+        Assert.Equal("0.65|3", Aliquotas(Of frm_Compras_Solicitacao_Itens)("solicitacao_presumido", "BuscarAliquotaImpostos", "percentualPis", "percentualCofins"))
+    End Sub
+
 End Class
