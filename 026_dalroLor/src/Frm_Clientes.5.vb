@@ -202,6 +202,9 @@ Partial Public Class frm_Clientes
                 ' always hold a number, even 0.
                 .Fields("VL_LIMITE_CREDITO_CONVENIO").Value = CDbl(txt_VlLimite_Credito.Text)
                 If Trim(txt_IE.Text) = "" Then .Fields("NR_IE").Value = "ISENTO" Else .Fields("NR_IE").Value = txt_IE.Text
+                ' A CNPJ/CPF that differs from the stored one unlinks the client from its e-Doc id,
+                ' cleared below once the save has gone through.
+                Dim Cnpj_Alterado As Boolean = IsNumeric(lbl_Cod.Text) AndAlso .Fields("NR_CPFCNPJ").Value.ToString() <> txt_NrCNPJ.Text
                 .Fields("NR_CPFCNPJ").Value = txt_NrCNPJ.Text
                 ' The unformatted copy strips ".", "/" and "-". For example, "12.345.678/0001-90"
                 ' becomes "12345678000190".
@@ -502,6 +505,7 @@ Partial Public Class frm_Clientes
                 ' after this line (code read-back, accounts, payment methods) runs on a row that
                 ' is already saved.
                 .Update()
+                If Cnpj_Alterado Then CnBanco.Execute($"UPDATE TBL_ENTIDADES SET ID_CLIENTE_EDOC = NULL WHERE CD_ENTIDADE = {CLng(lbl_Cod.Text)}")
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."

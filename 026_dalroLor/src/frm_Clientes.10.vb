@@ -266,8 +266,7 @@ Partial Public Class frm_Clientes
                 Exit Sub
             End If
 
-            ' When the box holds txt_DescCampo rather than user input, validation and the database
-            ' update below are skipped.
+            ' When the box holds txt_DescCampo rather than user input, validation is skipped.
             If txt_NrCNPJ.Text = txt_DescCampo Then Exit Sub
 
             ' Punctuation is removed so the length counts digits only, e.g. "123.456.789-01"
@@ -327,17 +326,6 @@ Partial Public Class frm_Clientes
                 ' not.
                 grb5PessoaFisica.Enabled = False
                 grb6Conjuge.Enabled = False
-            End If
-
-            If txt_Codigo.Text <> "" Then
-                Dim cdEntidade As Long
-                If Long.TryParse(txt_Codigo.Text, cdEntidade) Then
-                    ' Every pass that gets past the empty and hint checks clears ID_CLIENTE_EDOC
-                    ' in the database right away. This happens even when the number is invalid or
-                    ' unchanged, and before the record is saved. Only a parsed Long goes into the
-                    ' SQL text, so a non-numeric code skips the update.
-                    CnBanco.Execute($"UPDATE TBL_ENTIDADES SET ID_CLIENTE_EDOC = NULL WHERE CD_ENTIDADE = {cdEntidade}")
-                End If
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)

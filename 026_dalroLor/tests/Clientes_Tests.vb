@@ -53,4 +53,27 @@ Public Class Clientes_Tests
         Assert.True(Segurou)
     End Sub
 
+    ''' <summary>
+    ''' Client 5, linked to e-Doc id 77, on screen: typing another valid CPF and leaving the box, without saving, leaves
+    ''' the stored e-Doc id as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub Cpf_digitado_sem_salvar_nao_apaga_o_vinculo_edoc()
+        Dim Vinculo As String() = Nothing
+        Tela_Teste.Na_Filial("cliente_edoc",
+            "CREATE FUNCTION LIMPAR_CNPJ_ALFANUMERICO(VARCHAR) RETURNS VARCHAR AS 'SELECT $1' LANGUAGE SQL; " &
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_CPFCNPJ VARCHAR(20), DS_ENTIDADE VARCHAR(60), NR_IE VARCHAR(20), " &
+            "DS_FILIAL_ENTIDADE VARCHAR(20), ID_CLIENTE_EDOC VARCHAR(20)); " &
+            "INSERT INTO TBL_ENTIDADES VALUES (5, '111.444.777-35', 'MARIA', '', NULL, '77')",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Clientes)()
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_Codigo").Text = "5"
+                    Tela_Teste.Sair_Do_Campo(Tela_Teste.Achar(Of TextBox)(Tela, "txt_NrCNPJ"), "52998224725")
+                End Using
+                Vinculo = Tela_Teste.Linhas("SELECT COALESCE(ID_CLIENTE_EDOC, '') FROM TBL_ENTIDADES")
+            End Sub)
+        Assert.Equal({"77"}, Vinculo)
+    End Sub
+
 End Class
