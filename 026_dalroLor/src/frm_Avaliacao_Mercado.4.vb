@@ -271,7 +271,7 @@ Partial Public Class frm_Avaliacao_Mercado
                         ' Average cost comes from the stock cost ledger rather than the product
                         ' row. Only origins 1 or 2 with CD_CONTADOR above zero count, and DESC
                         ' with TOP 1 takes the newest entry by DT_LANCAMENTO.
-                        strSQL = "(CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Empresa & ") AND (CD_ORIGEM = 1 OR CD_ORIGEM = 2)" &
+                        strSQL = "(CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial & ") AND (CD_ORIGEM = 1 OR CD_ORIGEM = 2)" &
                             "AND (CD_MATERIAL = " & Rst.Fields("CD_MATERIAL").Value & ") AND CD_CONTADOR > 0 ORDER BY DT_LANCAMENTO DESC "
 
                         Custo_Medio = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "VL_CUSTO_MEDIO", "TBL_MATERIAIS_KARDEX_CUSTO", strSQL, "TOP 1 VL_CUSTO_MEDIO", "")

@@ -3,7 +3,8 @@ Imports dalroLor
 ''' <summary>
 ''' The ECF audit's daily cash entry of a sale's services, posted on a schema of this test in the
 ''' PostgreSQL test database (SQL Server's dialect translated: NOLOCK, DBO., @@IDENTITY), and the market
-''' evaluation's competitor and margin labels when a price or the average cost goes back to zero.
+''' evaluation's competitor and margin labels when a price or the average cost goes back to zero, and the average cost it
+''' reads for a product.
 ''' </summary>
 Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
 
@@ -109,6 +110,29 @@ Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
                 Valores = Tela_Teste.Linhas("SELECT DISTINCT CAST(VL_MEDIO_MERCADO AS VARCHAR(20)) FROM TMP_AVALIACAO_MERCADO WHERE CD_USUARIO = 1")
             End Sub)
         Assert.Equal({"105.00"}, Valores)
+    End Sub
+
+    ''' <summary>
+    ''' Product 50 looked up on branch 2 of company 1, whose stock cost ledger has average cost 80.00 on branch 2 and 55.00
+    ''' on branch 1: the evaluation shows the branch's 80.00.
+    ''' </summary>
+    <Fact>
+    Public Sub Custo_medio_do_produto_vem_da_filial_logada()
+        Dim Custo As String = Nothing
+        Tela_Teste.Na_Filial("avaliacao_custo_filial",
+            "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(60), VL_VENDA NUMERIC(14,2), VL_MINIMO_VENDA NUMERIC(14,2), VL_CUSTO_REPOSICAO NUMERIC(14,2)); " &
+            "INSERT INTO TBL_MATERIAIS VALUES (50, 'PARAFUSO', 100, 90, 70); " &
+            Tela_Teste.Tabela_Relatorio("TBL_MATERIAIS_KARDEX_CUSTO", "CD_EMPRESA, CD_FILIAL, CD_ORIGEM, CD_MATERIAL, CD_CONTADOR, DT_LANCAMENTO, VL_CUSTO_MEDIO") &
+            "INSERT INTO TBL_MATERIAIS_KARDEX_CUSTO VALUES (1, 1, 1, 50, 1, '2026-03-01', 55), (1, 2, 1, 50, 1, '2026-03-01', 80)",
+            Function(Sql) Replace(Traducao(Sql), "TOP 1 ", ""),
+            Sub()
+                Variaveis.Codigo_Filial = 2
+                Using Tela As New frm_Avaliacao_Mercado
+                    Tela_Teste.Sair_Do_Campo(Tela_Teste.Achar(Of TextBox)(Tela, "txt_Produto"), "50")
+                    Custo = Tela_Teste.Achar(Of Control)(Tela, "txt_VlCustoMedio").Text
+                End Using
+            End Sub)
+        Assert.Equal(80.0, CDbl(Custo))
     End Sub
 
 End Class
