@@ -39,7 +39,7 @@ Partial Public Class frm_Avaliacao_Mercado
         Else
             If IsNumeric(Me.txt_Cd_Avaliador.Text) = True Then
                 Dim Cancela As New CancelEventArgs
-                txt_Produto_Validating(Me, Cancela)
+                txt_Cd_Avaliador_Validating(Me, Cancela)
                 ' Focus returns to the evaluator box after the check, since the CancelEventArgs
                 ' built here cannot hold it there.
                 Me.txt_Cd_Avaliador.Focus()

@@ -135,4 +135,25 @@ Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
         Assert.Equal(80.0, CDbl(Custo))
     End Sub
 
+    ''' <summary>
+    ''' Back from the evaluator registration opened by its link with evaluator 3 (employee ANA) typed in the box: the
+    ''' evaluator's name is looked up and shown.
+    ''' </summary>
+    <Fact>
+    Public Sub Avaliador_digitado_ao_voltar_do_cadastro_e_validado()
+        Dim Nome As String = Nothing
+        Tela_Teste.Na_Filial("avaliacao_avaliador",
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), X_FUNCIONARIO INT); INSERT INTO TBL_ENTIDADES VALUES (3, 'ANA', 1)",
+            AddressOf Traducao,
+            Sub()
+                Using Tela As New frm_Avaliacao_Mercado
+                    Variaveis.txt_DescCampo = ""
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_Cd_Avaliador").Text = "3"
+                    Tela_Teste.Chamar(Tela, "lkb_Avaliador_LinkClicked", Tela, Nothing)
+                    Nome = Tela_Teste.Achar(Of Control)(Tela, "lbl_Avaliador").Text
+                End Using
+            End Sub)
+        Assert.Equal("ANA", Nome)
+    End Sub
+
 End Class
