@@ -188,12 +188,13 @@ Public Class frm_Backup
                 Dim ic_SQl As String = ""
 
                 'COLOCA O BANCO EM MODO DE USUÁRIO ÚNICO IMEDIATAMENTE, E RESTAURA O BANCO
-                ic_SQl = "USE MASTER ALTER DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " SET SINGLE_USER WITH ROLLBACK IMMEDIATE " & "RESTORE DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " FROM DISK = '" & Replace(ed_Arquivo.Text, "'", "''") & "' WITH MOVE 'nGestao_Data' TO 'C:\nMivorioEmp\Database\nGestao_Data.MDF'," & "MOVE 'nGestao_Log' TO 'C:\nMivorioEmp\Database\nGestao_Log.LDF',REPLACE ALTER DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " SET MULTI_USER"
+                ic_SQl = "USE MASTER ALTER DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " SET SINGLE_USER WITH ROLLBACK IMMEDIATE " & "RESTORE DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " FROM DISK = '" & Replace(ed_Arquivo.Text, "'", "''") & "' WITH MOVE 'nGestao_Data' TO '" & My.Application.Info.DirectoryPath & "\Database\nGestao_Data.MDF'," & "MOVE 'nGestao_Log' TO '" & My.Application.Info.DirectoryPath & "\Database\nGestao_Log.LDF',REPLACE ALTER DATABASE " & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & " SET MULTI_USER"
 
                 ' Runs as one batch. It switches to master, forces single-user mode with immediate
                 ' rollback to drop other sessions, and overwrites the database with REPLACE. The
                 ' backup's logical files must be named nGestao_Data and nGestao_Log for the MOVE
-                ' clauses to apply. Multi-user mode is set again at the end.
+                ' clauses to apply; they place the files in the application's Database folder, beside
+                ' the Backup folder of the safety copy. Multi-user mode is set again at the end.
                 Call ConexaoBd.CnBanco.Execute(ic_SQl)
 
                 ' Blocks the UI thread for ten seconds before the connection is reopened.
