@@ -107,6 +107,7 @@ Partial Public Class frm_Fornecedor
                 ' form's Name as well as the code, so renaming the form would leave them
                 ' unmatched. The linked rows go before the TBL_ENTIDADES row.
                 Call Loading_Inicia(False)
+                Transacao_Iniciar(Me)
 
                 'excluir arquivos relacionados
                 Deleta_Dados("TBL_BIBLIOTECA_DOCUMENTOS", "(DS_FORM = '" + Name + "' AND CD_REFERENCIA = " & CLng(lbl_Cod.Text) & ")")
@@ -114,6 +115,13 @@ Partial Public Class frm_Fornecedor
                 Deleta_Dados("TBL_MATERIAIS_FORNECEDOR", "(CD_FORNECEDOR = " & CLng(lbl_Cod.Text) & ")")
                 'excluir dados da tabela entidade
                 Deleta_Dados("TBL_ENTIDADES", "(CD_ENTIDADE = " & CLng(lbl_Cod.Text) & ")")
+                ' Deleta_Dados reports its own errors: a supplier still stored was not deleted, so its
+                ' documents and materials are put back and the entry stays on screen.
+                If Verifica_Localizar(lbl_Cod.Text, "TBL_ENTIDADES", "CD_ENTIDADE") Then
+                    Transacao_Cancelar(Me)
+                    Exit Sub
+                End If
+                Transacao_Finalizar(Me)
 
             Else
                 If MsgBox("Cancelar Cadastro?",

@@ -85,4 +85,30 @@ Public Class Fornecedor_Tests
         Assert.Equal("123", Conta)
     End Sub
 
+    ''' <summary>
+    ''' Supplier 5 has a document and a material linked, and an entry note still names it, so its entity row can't be
+    ''' deleted: deleting the supplier leaves the document and the material in place as well.
+    ''' </summary>
+    <Fact>
+    Public Sub Fornecedor_que_nao_pode_ser_excluido_mantem_documentos_e_materiais()
+        Dim Vinculados As String() = Nothing
+        Tela_Teste.Na_Filial("fornecedor_excluir",
+            "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT PRIMARY KEY, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); INSERT INTO TBL_ENTIDADES VALUES (5, 0, NULL); " &
+            "CREATE TABLE TBL_NOTAS_ENTRADA (CD_LANCAMENTO INT, CD_FORNECEDOR INT REFERENCES TBL_ENTIDADES); INSERT INTO TBL_NOTAS_ENTRADA VALUES (1, 5); " &
+            "CREATE TABLE TBL_BIBLIOTECA_DOCUMENTOS (DS_FORM VARCHAR(60), CD_REFERENCIA INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); " &
+            "CREATE TABLE TBL_MATERIAIS_FORNECEDOR (CD_MATERIAL INT, CD_FORNECEDOR INT, CD_USUARIOAT INT, DT_ATUALIZACAO TIMESTAMP); INSERT INTO TBL_MATERIAIS_FORNECEDOR VALUES (8, 5, 0, NULL)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Fornecedor)()
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_BIBLIOTECA_DOCUMENTOS VALUES ('" & Tela.Name & "', 5, 0, NULL)")
+                    CType(GetType(frm_Fornecedor).GetProperty("btn_Excluir", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela), ToolStripButton).Enabled = True
+                    Tela_Teste.Achar(Of Label)(Tela, "lbl_Cod").Text = "5"
+                    Tela_Teste.Chamar(Tela, "Excluir")
+                End Using
+                Vinculados = Tela_Teste.Linhas("SELECT 'documentos ' || COUNT(*) FROM TBL_BIBLIOTECA_DOCUMENTOS UNION ALL SELECT 'materiais ' || COUNT(*) FROM TBL_MATERIAIS_FORNECEDOR")
+            End Sub)
+        Assert.Equal({"documentos 1", "materiais 1"}, Vinculados)
+    End Sub
+
 End Class
