@@ -121,6 +121,10 @@ Partial Public Class frm_Grade_Tributaria_Manutencao
                                     End Select
                                 End If
 
+                                ' Other numeric columns (smallint, bigint, money, float...) take the value as typed.
+                                Executar_Consulta("UPDATE DBO.TBL_GRADE_TRIBUTARIA_ITENS SET DT_ATUALIZACAO = GETDATE(), " & Grade_Atual.Ds_Campo_Tabela & " = ?, CD_USUARIOAT = ? WHERE CD_ID = ?",
+                                                  CDbl(txt_Para.Text), Codigo_Usuario, CLng(dgv_Pesquisa.Rows(I).Cells("CD_ID").Value))
+
                         End Select
 
                         frm_Principal.st_Status.Text = "Aguarde... Buscando Código do Formulário."
