@@ -221,7 +221,11 @@ Partial Public Class frm_Financeiro_Conta_Corrente
 
                 If btn_Editar.Enabled = False Then
 
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Call Gravar(0)
+                        ' A save that did not complete leaves Salvar enabled: the entry is kept.
+                        If btn_Salvar.Enabled = True Then Exit Sub
+                    End If
 
                 End If
 
