@@ -79,6 +79,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
 
                 'VALOR JA LANÇADO
                 vlJaLancado = _contratosServico.BuscarValorTotalContratoValoresFixos(frm_Contratos_Gestao.txt_Codigo.Text, txt_Servico.Text)
+                ' An entry being edited is already in that sum: its stored value gives way to the one being saved.
+                If IsNumeric(lbl_Cod.Text) Then vlJaLancado -= CDec(Executar_Consulta("SELECT COALESCE(SUM(VL_VALOR), 0) FROM DBO.TBL_CONTRATOS_GESTAO_VALORES_FIXOS WHERE CD_VALOR_FIXO = ? AND CD_CONTRATO = ? AND CD_SERVICO = ?",
+                                                                          CLng(lbl_Cod.Text), CLng(frm_Contratos_Gestao.txt_Codigo.Text), CLng(txt_Servico.Text)).Fields(0).Value)
 
                 ' A contract service total of zero disables the balance check entirely.
                 If vlTotalServicoContrato > 0 Then
