@@ -392,9 +392,8 @@ Partial Public Class frm_Montagem_Cargas
             Select Case Comando
                 Case 0
 
-                    ' Comando 0 ignores the selection in its filter and accepts any load code
-                    ' above zero. Only the selected loads were copied, though.
-                    Ds_Formula_Relatorio = "{SEL_CARGAS.CD_CARGA} > 0"
+                    ' Same filter as case 1: only the selected loads were copied.
+                    Ds_Formula_Relatorio = "{SEL_CARGAS.CD_CARGA} = " & Cd_Cargas.ToString.Replace(";", " OR {SEL_CARGAS.CD_CARGA} = ")
 
                     Centra_Relatorio("rel_Cargas.lay", "RELATÓRIO DA CARGA", "Relatórios da Carga.", Nothing, "", 0)
 
@@ -474,7 +473,7 @@ Partial Public Class frm_Montagem_Cargas
 
         Try
 
-            ' The print key always runs report mode 0, which is the all-loads filter.
+            ' The print key always runs report mode 0, the full load report of the selected loads.
             If e.KeyCode = Cd_Imprimir And e.Shift = 0 Then
 
                 ' The key is left unhandled on purpose, so other handlers still receive it.

@@ -94,4 +94,40 @@ Public Class Montagem_Cargas_Tests
         Assert.Equal(100D, Janeiro)
     End Sub
 
+    ''' <summary>
+    ''' Loads 5 and 7 listed, only 7 selected: the print key's report (mode 0) is filtered on load 7, whose notes and items
+    ''' were copied, not on every load.
+    ''' </summary>
+    <Fact>
+    Public Sub Tecla_de_impressao_filtra_so_as_cargas_selecionadas()
+        Dim Notas = "CD_LANCAMENTO, CD_CARGA, CD_USUARIO, NR_SEQUENCIA, CD_ORIGEM, CD_VEICULO, CD_CLIENTE, CD_RESPONSAVEL, CD_CARTEIRA, CD_STATUS, " &
+            "CD_FORMA_PAGAMENTO, CD_VENDEDOR, DT_EMISSAO_NF, NR_DOCUMENTO, NR_PESO_BRUTO, NR_PESO_LIQUIDO, NR_DDD_CLIENTE, NR_TELEFONE_CLIENTE, " &
+            "NR_FAX_CLIENTE, NR_CELULAR_CLIENTE, NR_CPFCNPJ_CLIENTE, NR_IE_CLIENTE, NR_CEP_CLIENTE, NR_NUMERO_CLIENTE, VL_FRETE, VL_SEGURO, VL_OUTRAS, " &
+            "VL_DESCONTO, VL_PRODUTOS, VL_TOTAL, VL_BASE_ICMS, VL_BASE_ICMS_SUBST, VL_BASE_IPI, Vl_ICMS, Vl_ICMS_SUBST, Vl_IPI, DS_ORIGEM, DS_CLIENTE, " &
+            "DS_VEICULO, DS_RESPONSAVEL, DS_ENDERECO_CLIENTE, DS_BAIRRO_CLIENTE, DS_LETRA_CLIENTE, DS_COMPLEMENTO_CLIENTE, DS_CIDADE_CLIENTE, " &
+            "DS_UF_CLIENTE, DS_FORMA_PAGAMENTO, DS_VENDEDOR, DS_STATUS, DS_CARTEIRA"
+        Dim Itens = "CD_LANCAMENTO, CD_CARGA, CD_USUARIO, CD_CLIENTE, CD_ITEM, CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, CD_IDENTIFICACAO, DS_TIPO_EMBALAGEM, " &
+            "DT_EMISSAO_NF, NR_DOCUMENTO, NR_PESO_BRUTO, NR_PESO_LIQUIDO, NR_QUANTIDADE, VL_FRETE, VL_SEGURO, VL_OUTRAS, VL_DESCONTO, VL_PRODUTOS, " &
+            "VL_TOTAL, VL_BASE_ICMS, VL_BASE_ICMS_SUBST, VL_BASE_IPI, Vl_ICMS, Vl_ICMS_SUBST, Vl_IPI, VL_UNITARIO, VL_TOTAL_ITEM, VL_DESCONTO_ITEM, " &
+            "CD_ORIGEM, DS_ORIGEM, DS_CLIENTE"
+        Dim Formula As String = Nothing
+        Com_Banco(Tela_Teste.Tabela_Relatorio("TMP_CARGAS_NOTAS_FISCAIS", Notas) & Tela_Teste.Tabela_Relatorio("TMP_CARGAS_NOTAS_FISCAIS_ITENS", Itens) &
+                  String.Concat({"NF_FATURAMENTO", "NF_EMITIDAS", "PEDIDOS"}.Select(Function(Origem) "CREATE TABLE SEL_CARGAS_" & Origem &
+                      " (LIKE TMP_CARGAS_NOTAS_FISCAIS); CREATE TABLE SEL_CARGAS_" & Origem & "_ITENS (LIKE TMP_CARGAS_NOTAS_FISCAIS_ITENS); ")),
+            Sub()
+                Variaveis.Ds_Formula_Relatorio = ""
+                Using Tela = Tela_Teste.Desenhada(Of frm_Montagem_Cargas)()
+                    Dim Grade = Achar(Of DataGridView)(Tela, "dgv_Pesquisa")
+                    Grade.Rows.Add(2)
+                    Grade.Rows(0).Cells("CD_CARGA").Value = 5
+                    Grade.Rows(1).Cells("CD_CARGA").Value = 7
+                    Grade.Rows(0).Selected = False
+                    Grade.Rows(1).Selected = True
+                    Tela_Teste.Chamar(Tela, "Relatorio", 0L)
+                End Using
+                Formula = Variaveis.Ds_Formula_Relatorio
+            End Sub)
+        Assert.Equal("{SEL_CARGAS.CD_CARGA} = 7", Formula)
+    End Sub
+
 End Class
