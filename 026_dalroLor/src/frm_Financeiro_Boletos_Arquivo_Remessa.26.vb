@@ -43,7 +43,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Dim conta As ContaCorrente = _repositorioFinanceiro.ObterPercentualDiasDescontoBoleto(codigoConvenio)
             ' True means at least one of the four settings is zero; False only when the entity and
             ' the account both have them all.
-            If entidade.PercentualDescontoBoleto = 0 OrElse entidade.NumerodiasDescontoBoleto = 0 OrElse conta.PorcentagemJurosBoleto = 0 OrElse conta.NumeroDiasDescontoBoleto = 0 Then
+            If entidade.PercentualDescontoBoleto = 0 OrElse entidade.NumerodiasDescontoBoleto = 0 OrElse _repositorioFinanceiro.BuscaValorDescontoPorConvenio(codigoConvenio, Codigo_Empresa, Codigo_Filial) = 0 OrElse conta.NumeroDiasDescontoBoleto = 0 Then
                 Return True
             Else
                 Return False
