@@ -73,9 +73,9 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Texto_RecordSetAux001 = "SELECT LANCAMENTOSCONTABEIS.*, TMP_LCTOCONTABIL.* " & _
-                                        "FROM " & Codigo_Usuario & ".LANCAMENTOSCONTABEIS , TMP_LCTOCONTABIL " & _
-                                        "WHERE LANCAMENTOSCONTABEIS.DOCUMENTO <> 'ABE' "
+                Texto_RecordSetAux001 = "SELECT TMP_LCTOCONTABIL.* " & _
+                                        "FROM " & Codigo_Usuario & ".TMP_LCTOCONTABIL " & _
+                                        "WHERE TMP_LCTOCONTABIL.DOCUMENTO <> 'ABE' "
 
                 .Open(Texto_RecordSetAux001, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 

@@ -101,4 +101,26 @@ Public Class Integracao_Mivorio_Tributario_Tests
         Assert.Equal("MERCADO CENTRAL", Cliente)
     End Sub
 
+    <Fact>
+    Public Sub Inventario_gera_um_registro_por_lancamento_do_periodo_da_filial_e_da_empresa()
+        ' The user's own copy of the entries is named by the user's code (1 here), which PostgreSQL can't take.
+        Dim Mensagens = Tela_Teste.Na_Filial(Esquema,
+            "CREATE TABLE LANCAMENTOSCONTABEIS (DATALCTO DATE, FILIAL INT, EMPRESA INT, DOCUMENTO VARCHAR(3), POST_CD INT);" &
+            "CREATE TABLE TMP_LCTOCONTABIL (DATALCTO DATE, FILIAL INT, EMPRESA INT, DOCUMENTO VARCHAR(3), POST_CD INT);" &
+            "CREATE TABLE PARAMETROS_INTEGRACAO (EMPRESA INT, FILIAL INT, EXTENSAO_INVENTARIO VARCHAR(5));" &
+            "CREATE TABLE Business_View_WS_Mivorio_Inventario (CodMaterial INT, Cod_Empresa INT, Cod_Filial VARCHAR(5));" &
+            "INSERT INTO LANCAMENTOSCONTABEIS VALUES ('2026-12-05', 2, 1, 'NF', 7), ('2025-12-05', 2, 1, 'NF', 8), ('2026-12-05', 3, 1, 'NF', 9)",
+            Function(Sql) Tela_Teste.Sem_Dialeto(Replace(Replace(Sql, " 1.TMP_LCTOCONTABIL", " TMP_LCTOCONTABIL"), " 1.LANCAMENTOSCONTABEIS", " LANCAMENTOSCONTABEIS")),
+            Sub()
+                Using Tela As New frm_Integracao_Mivorio_Tributario
+                    Tela.CreateControl()
+                    Preencher(Tela)
+                    Executar_Opcoes(Tela, 8)
+                End Using
+            End Sub)
+        ' Only the entry of the period, branch 2 and company 1 is exported (the view holds no stock for it).
+        Assert.Equal({"Confirma a criação do Arquivo Textos do Inventário ? ", "Não Há Itens nesta nota. Nenhum Estoque Foi Gerado.",
+                      "Fim do Processo Gerou o Arquivo Textos do Inventário ... "}, Mensagens.ToArray())
+    End Sub
+
 End Class
