@@ -150,6 +150,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                 Dim totalLancamentoAtual As Decimal = CalcularValorAtual()
 
                 Dim totalzaVariavel As Decimal = _contratosServico.BuscarValorTotalContratoValoresVariaveis(frm_Contratos_Gestao.txt_Codigo.Text, txt_Servico.Text)
+                ' An entry being edited is already in that sum: its stored value gives way to the one being saved.
+                If IsNumeric(lbl_Cod.Text) Then totalzaVariavel -= CDec(Executar_Consulta("SELECT COALESCE(SUM(VL_UNITARIO * NR_QUANTIDADE), 0) FROM DBO.TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS WHERE CD_VALOR_VARIAVEL = ? AND CD_CONTRATO = ? AND CD_SERVICO = ?",
+                                                                             CLng(lbl_Cod.Text), CLng(frm_Contratos_Gestao.txt_Codigo.Text), CLng(txt_Servico.Text)).Fields(0).Value)
 
                 ' A contracted total of zero means no limit. Otherwise the variable entries
                 ' already posted plus this entry must not exceed it: with 1000 contracted, 700
