@@ -228,10 +228,10 @@ Partial Public Class frm_Importar_NFCom
 
     Private Sub InserirCabecalhoTituloAReceberOutras(codigoNota As String)
         Dim querySql As New StringBuilder()
-        querySql.AppendLine("INSERT INTO dbo.TBL_FINANCEIRO_TITULOS_APAGAR(" &
+        querySql.AppendLine("INSERT INTO dbo.TBL_FINANCEIRO_TITULOS_ARECEBER(" &
                             "CD_EMPRESA, " &
                             "CD_FILIAL, " &
-                            "CD_FORNECEDOR, " &
+                            "CD_CLIENTE, " &
                             "CD_CARTEIRA, " &
                             "CD_FORMA_PAGAMENTO, " &
                             "CD_NOTA_EMITIDA, " &

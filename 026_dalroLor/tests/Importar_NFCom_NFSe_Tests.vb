@@ -8,7 +8,8 @@ Imports dalroLor
 ''' frm_Importar_NFSe_NotaFiscal_Entrada) as a user fills them: the import check with the management
 ''' account and cost centre made mandatory and filled in, the management account field after a valid
 ''' code is changed to one that does not exist, the city field against the branch's default city, and
-''' the duplicate check of an entry already written.
+''' the duplicate check of an entry already written; and the NFCom import screen (frm_Importar_NFCom): the
+''' receivable title of a note.
 ''' Database cases run on a schema of this test; the program writes SQL Server's dialect, and the test
 ''' connection takes dbo for the schema.
 ''' </summary>
@@ -191,6 +192,49 @@ Public Class Importar_NFCom_NFSe_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal({True, False}, Duplicadas.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Note 9 of entity 40, for 150,00, imported as an operation that receives: its receivable title's header is written
+    ''' to the receivables with the entity as the client, and nothing goes to the payables.
+    ''' </summary>
+    <Fact>
+    Public Sub Titulo_a_receber_da_nota_importada_vai_para_o_contas_a_receber()
+        Dim Gravados As String() = Nothing
+        Dim Colunas As String = "CD_EMPRESA INT, CD_FILIAL INT, CD_CLIENTE INT, CD_FORNECEDOR INT, CD_CARTEIRA INT, CD_FORMA_PAGAMENTO INT, CD_NOTA_EMITIDA INT, " &
+                                "CD_ORIGEM_DADOS INT, CD_USUARIO INT, CD_USUARIOAT INT, DT_EMISSAO TIMESTAMP, DT_LANCAMENTO TIMESTAMP, NR_PARCELAS INT, " &
+                                "DS_OBS VARCHAR(60), NR_DOCUMENTO VARCHAR(20), VL_TITULO NUMERIC(15,2), DS_ESPECIE VARCHAR(10), CD_TABELA_CONTABIL INT"
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                ' The titles are written on the program's connection entry, whose search path is public, as the screen
+                ' names them (dbo. on the receivables and payables, none on the notes).
+                ConexaoBd.CnBanco.Execute("CREATE SCHEMA IF NOT EXISTS dbo")
+                ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS dbo.TBL_FINANCEIRO_TITULOS_ARECEBER, dbo.TBL_FINANCEIRO_TITULOS_APAGAR, public.TBL_NOTAS_EMITIDAS")
+                ConexaoBd.CnBanco.Execute("CREATE TABLE dbo.TBL_FINANCEIRO_TITULOS_ARECEBER (" & Colunas & ")")
+                ConexaoBd.CnBanco.Execute("CREATE TABLE dbo.TBL_FINANCEIRO_TITULOS_APAGAR (" & Colunas & ")")
+                ConexaoBd.CnBanco.Execute("CREATE TABLE public.TBL_NOTAS_EMITIDAS (CD_NOTA INT, CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, CD_CARTEIRA INT, " &
+                                          "CD_FORMA_PAGAMENTO INT, DT_EMISSAO TIMESTAMP, DT_LANCAMENTO TIMESTAMP, NR_PARCELAS INT, DS_OBS VARCHAR(60), " &
+                                          "NR_DOCUMENTO VARCHAR(20), VL_TOTAL NUMERIC(15,2), DS_ESPECIE VARCHAR(10), CD_TABELA_CONTABIL INT)")
+                ConexaoBd.CnBanco.Execute("INSERT INTO public.TBL_NOTAS_EMITIDAS VALUES (9, 1, 1, 40, 2, 3, '2026-03-10', '2026-03-10', 1, NULL, '123', 150, 'NFCOM', NULL)")
+                Try
+                    Using Tela = Tela_Teste.Desenhada(Of frm_Importar_NFCom)()
+                        Tela_Teste.Definir(Tela, "_repositorioBase", New Mivorio.Empresarial.Repositorio.RepositorioBase())
+                        Tela_Teste.Chamar(Tela, "InserirCabecalhoTituloAReceberOutras", "9")
+                    End Using
+                    Gravados = Tela_Teste.Linhas("SELECT 'ARECEBER:' || CD_CLIENTE || ':' || VL_TITULO FROM dbo.TBL_FINANCEIRO_TITULOS_ARECEBER " &
+                                                 "UNION ALL SELECT 'APAGAR:' || CD_FORNECEDOR || ':' || VL_TITULO FROM dbo.TBL_FINANCEIRO_TITULOS_APAGAR")
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS dbo.TBL_FINANCEIRO_TITULOS_ARECEBER, dbo.TBL_FINANCEIRO_TITULOS_APAGAR, public.TBL_NOTAS_EMITIDAS")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"ARECEBER:40:150.00"}, Gravados)
     End Sub
 
 End Class
