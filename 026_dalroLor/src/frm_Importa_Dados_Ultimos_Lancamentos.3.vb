@@ -13,6 +13,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
     ''' failure ends in the Catch below.
     ''' </summary>
     Private Sub Gerar_Orcamento()
+        Dim Transacao_Aberta As Boolean = False
         Try
             If dgv_Pesquisa.RowCount <= 0 Then Exit Sub
 
@@ -72,6 +73,8 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
             Tabela_Orcamento.DT_EMISSAO = New Validar_Valores().Date_Validate(New Opcoes_Validar_Valores(Dt_Servidor_Login))
             Tabela_Orcamento.DT_ENTREGA = New Validar_Valores().Date_Validate(New Opcoes_Validar_Valores(txt_DtEntrega_Gerar.Text))
             Tabela_Orcamento.DT_ATUALIZACAO = Busca_DataHora_Servidor(4)
+            ' The header and its lines are saved in one transaction: a line refused or failing takes them all back.
+            ConexaoBd.CnBanco.BeginTrans() : Transacao_Aberta = True
             Tabela_Orcamento.Gravar()
 
             ' Validation failures are checked before FALHA. A validation failure only warns and
@@ -137,9 +140,8 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
 
                             Itens_Orcamentos.Gravar()
 
-                            ' Returning here does not undo anything. The header and the lines
-                            ' already passed to Gravar stay as they are, and this method does
-                            ' nothing further with them.
+                            ' Returning here rolls back the header and the lines already passed
+                            ' to Gravar (Finally), so running it again makes no duplicate.
                             If Itens_Orcamentos.FALHA_VALIDACAO IsNot Nothing Then
                                 MsgBox(Itens_Orcamentos.FALHA_VALIDACAO.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 Exit Sub
@@ -183,6 +185,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                     End If
                 End If
             Next
+            ConexaoBd.CnBanco.CommitTrans() : Transacao_Aberta = False
 
             ' The success message, the hand-off of the new code in Codigo_Pesquisado and the form
             ' close all happen only when the header code is positive. Otherwise the form stays
@@ -197,6 +200,8 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
             ' The method name is appended so the handler's message shows which generation step
             ' failed.
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If Transacao_Aberta Then ConexaoBd.CnBanco.RollbackTrans()
         End Try
     End Sub
 
@@ -205,6 +210,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
     ''' the line keys through properties instead of a constructor.
     ''' </summary>
     Private Sub Gerar_Pedido()
+        Dim Transacao_Aberta As Boolean = False
         Try
             If dgv_Pesquisa.RowCount <= 0 Then Exit Sub
 
@@ -258,6 +264,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
             ElseIf IsNumeric(Cod_Frete_Padrao) Then
                 Tabela_Pedido.CD_FRETE = New Validar_Valores().Integer_Validate(New Opcoes_Validar_Valores(Cod_Frete_Padrao))
             End If
+            ConexaoBd.CnBanco.BeginTrans() : Transacao_Aberta = True
             Tabela_Pedido.Gravar()
 
             If Tabela_Pedido.FALHA_VALIDACAO IsNot Nothing Then
@@ -354,6 +361,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                     End If
                 End If
             Next
+            ConexaoBd.CnBanco.CommitTrans() : Transacao_Aberta = False
 
             ' Same closing rule as the quote: success requires a positive CD_PEDIDO.
             If Tabela_Pedido.CD_PEDIDO > 0 Then
@@ -364,6 +372,8 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If Transacao_Aberta Then ConexaoBd.CnBanco.RollbackTrans()
         End Try
     End Sub
 End Class
