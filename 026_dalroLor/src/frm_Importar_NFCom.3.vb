@@ -197,7 +197,7 @@ Sair:
 
             AtualizarStatusProcessamento("Aguarde... Pesquisando Histórico Contábil.")
 
-            BuscaNomePesquisaSecundaria(txt_Historico.Text, "TBL_CONTABIL_PLANO_CONTAS", lbl_Historico, txt_Historico, "DS_HISTORICO", "CD_HISTORICO", "X_ATIVO = 1", True, False)
+            BuscaNomePesquisaSecundaria(txt_Historico.Text, "TBL_CONTABIL_HISTORICO", lbl_Historico, txt_Historico, "DS_HISTORICO", "CD_HISTORICO", "X_ATIVO = 1", True, False)
 Sair:
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' account and cost centre made mandatory and filled in, the management account field after a valid
 ''' code is changed to one that does not exist, the city field against the branch's default city, and
 ''' the duplicate check of an entry already written; and the NFCom import screen (frm_Importar_NFCom): the
-''' receivable title of a note.
+''' accounting history field, and the receivable title of a note.
 ''' Database cases run on a schema of this test; the program writes SQL Server's dialect, and the test
 ''' connection takes dbo for the schema.
 ''' </summary>
@@ -192,6 +192,35 @@ Public Class Importar_NFCom_NFSe_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal({True, False}, Duplicadas.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' On the NFCom import screen the user types history code 5, registered as "PAGAMENTO FORNECEDOR", and leaves
+    ''' the field: the history's description is shown and the field is not marked.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(frm_Importar_NFCom))>
+    Public Sub Historico_contabil_digitado_mostra_a_descricao_do_historico(Tipo As Type)
+        Dim Visto As String = Nothing
+        Dim Mensagens = Tela_Teste.Na_Filial(Esquema,
+            "DROP TABLE IF EXISTS public.TBL_CONTABIL_HISTORICO; " &
+            "CREATE TABLE public.TBL_CONTABIL_HISTORICO (CD_HISTORICO INT, DS_HISTORICO VARCHAR(40), X_ATIVO INT); " &
+            "INSERT INTO public.TBL_CONTABIL_HISTORICO VALUES (5, 'PAGAMENTO FORNECEDOR', 1)",
+            AddressOf Traducao,
+            Sub()
+                ' The history is read on the program's connection entry, whose search path is public.
+                Try
+                    Using Tela = CType(GetType(Tela_Teste).GetMethod("Desenhada").MakeGenericMethod(Tipo).Invoke(Nothing, Nothing), Form)
+                        Dim Historico = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Historico")
+                        Tela_Teste.Sair_Do_Campo(Historico, "5")
+                        Visto = Tela_Teste.Achar(Of Label)(Tela, "lbl_Historico").Text & "|" & Tela_Teste.Erros_Principal().GetError(Historico)
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS public.TBL_CONTABIL_HISTORICO")
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal("PAGAMENTO FORNECEDOR|", Visto)
     End Sub
 
     ''' <summary>
