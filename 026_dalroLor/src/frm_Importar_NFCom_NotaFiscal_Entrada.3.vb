@@ -153,7 +153,7 @@ Partial Class frm_Importar_NFCom_NotaFiscal_Entrada
             Else
 
                 AtualizarStatusProcessamento("Aguarde... Pesquisando Histórico Contábil.")
-                FuncoesPraticagem.BuscaNomePesquisaSecundaria(txt_Historico.Text, "TBL_CONTABIL_PLANO_CONTAS", lbl_Historico, txt_Historico, "DS_HISTORICO", "CD_HISTORICO", "X_ATIVO = 1", True, False)
+                FuncoesPraticagem.BuscaNomePesquisaSecundaria(txt_Historico.Text, "TBL_CONTABIL_HISTORICO", lbl_Historico, txt_Historico, "DS_HISTORICO", "CD_HISTORICO", "X_ATIVO = 1", True, False)
 
             End If
 

@@ -8,8 +8,8 @@ Imports dalroLor
 ''' frm_Importar_NFSe_NotaFiscal_Entrada) as a user fills them: the import check with the management
 ''' account and cost centre made mandatory and filled in, the management account field after a valid
 ''' code is changed to one that does not exist, the city field against the branch's default city, and
-''' the duplicate check of an entry already written; and the NFCom import screen (frm_Importar_NFCom): the
-''' accounting history field, and the receivable title of a note.
+''' the duplicate check of an entry already written; and the NFCom import screens (frm_Importar_NFCom and
+''' frm_Importar_NFCom_NotaFiscal_Entrada): the accounting history field, and the receivable title of a note.
 ''' Database cases run on a schema of this test; the program writes SQL Server's dialect, and the test
 ''' connection takes dbo for the schema.
 ''' </summary>
@@ -195,11 +195,12 @@ Public Class Importar_NFCom_NFSe_Tests
     End Sub
 
     ''' <summary>
-    ''' On the NFCom import screen the user types history code 5, registered as "PAGAMENTO FORNECEDOR", and leaves
+    ''' On both NFCom import screens the user types history code 5, registered as "PAGAMENTO FORNECEDOR", and leaves
     ''' the field: the history's description is shown and the field is not marked.
     ''' </summary>
     <Theory>
     <InlineData(GetType(frm_Importar_NFCom))>
+    <InlineData(GetType(frm_Importar_NFCom_NotaFiscal_Entrada))>
     Public Sub Historico_contabil_digitado_mostra_a_descricao_do_historico(Tipo As Type)
         Dim Visto As String = Nothing
         Dim Mensagens = Tela_Teste.Na_Filial(Esquema,
