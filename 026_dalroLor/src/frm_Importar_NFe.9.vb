@@ -964,7 +964,6 @@ Partial Public Class frm_Importar_NFe
                         rs_ParcelasNota = Nothing
 
                         frm_Principal.st_Status.Text = "Pronto. Titulos Gerados com Sucesso."
-                        Cd_Lancamento = 0
 
                     End If
 
