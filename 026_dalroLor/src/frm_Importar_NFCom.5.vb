@@ -409,7 +409,7 @@ Partial Public Class frm_Importar_NFCom
     End Sub
 
     Private Function ObterValorRetencaoParaParcela(codigoLancamento As Integer, codigoFormaPagamento As Integer) As Decimal
-        Dim descontarRetencaoParcelas As Boolean = Me._repositorioBase.BuscarPorQueryGerador(Of Mivorio.Empresarial.BD.Tabelas.FormaPagamento)(codigoFormaPagamento).DescontarRetencaoParcelas
+        Dim descontarRetencaoParcelas As Boolean = Me._repositorioBase.BuscarPorQueryGerador(Of Mivorio.Empresarial.BD.Tabelas.FormaPagamento)($"CD_FORMA_PAGAMENTO = {codigoFormaPagamento}").DescontarRetencaoParcelas
         Dim descontarRetido As Boolean? = Me._configuracoesCompras?.DescontarRetidoConformeConfiguracaoFormaPagamento
         ' Withheld taxes are deducted only when both the purchase configuration and the payment
         ' form allow it. A missing purchase configuration yields Nothing, which If treats as
