@@ -88,9 +88,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 						' after a space. SQL LEN ignores trailing blanks, so an all-blank note
 						' counts as empty. A note that already holds the text, e.g. on a reprint,
 						' is left as it is.
-						Dim Cmd_Obs As New ADODB.Command With {.ActiveConnection = ConexaoBd.CnBanco, .CommandText = "SELECT DS_OBS FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = ?"}
-						Cmd_Obs.Parameters.Append(Cmd_Obs.CreateParameter("", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 0, CInt(Cod_Lancamento)))
-						If InStr("" & Cmd_Obs.Execute().Fields("DS_OBS").Value, Texto) = 0 Then
+						If InStr("" & Executar_Consulta("SELECT DS_OBS FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = ?", CInt(Cod_Lancamento)).Fields("DS_OBS").Value, Texto) = 0 Then
 							ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = CASE WHEN LEN(DS_OBS) IS NULL OR LEN(DS_OBS) <= 0 THEN '" & Texto & "' ELSE DS_OBS + ' " & Texto & "' END WHERE CD_LANCAMENTO = " & CInt(Cod_Lancamento))
 
 							' Runs only when DS_OBS was just updated, straight after the update.

@@ -268,10 +268,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 ' stops the process, and the entry gets back the status it had before.
                 If Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_TIPO_PAGAMENTO", "TBL_FINANCEIRO_FORMAS_PAGAMENTO", "CD_FORMA_PAGAMENTO = " & ToInteger(txt_FrPagto.Text, 0), "", "") = 1 Then
                     If Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS", "CD_ENTRADA = " & lbl_Cod.Text) <= 0 Then
-                        Dim Cmd_Status As New ADODB.Command With {.ActiveConnection = ConexaoBd.CnBanco, .CommandText = "UPDATE DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = ? WHERE CD_ENTRADA = ?"}
-                        Cmd_Status.Parameters.Append(Cmd_Status.CreateParameter("", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 0, CInt(ed_Status.Text)))
-                        Cmd_Status.Parameters.Append(Cmd_Status.CreateParameter("", DataTypeEnum.adBigInt, ParameterDirectionEnum.adParamInput, 0, CLng(lbl_Cod.Text)))
-                        Cmd_Status.Execute()
+                        Executar_Consulta("UPDATE DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = ? WHERE CD_ENTRADA = ?", CInt(ed_Status.Text), CLng(lbl_Cod.Text))
                         MsgBox("Parcelas Financeiras não foram Geradas!" & vbNewLine &
                                "Verifique o detalhamento de Parcelas. Processo não Pode Continuar.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                         Call Loading_Fim(False) : Exit Sub
