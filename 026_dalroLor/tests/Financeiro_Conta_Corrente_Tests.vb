@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Threading
 Imports dalroLor
 
 ''' <summary>
@@ -15,59 +14,35 @@ Public Class Financeiro_Conta_Corrente_Tests
     <Fact>
     Public Sub Novo_com_gravacao_recusada_mantem_os_dados_digitados()
         Dim Conta_CTB As String = Nothing
-        Dim Mostradas = Salvando(
-            Sub()
-                Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Conta_Corrente)()
-                    For Each Botao In {"btn_Novo", "btn_Salvar"}
-                        Botao_Da(Tela, Botao).Enabled = True
-                    Next
-                    Botao_Da(Tela, "btn_Editar").Enabled = False
-                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_Conta_CTB").Text = "1.1.01"
-                    Tela_Teste.Chamar(Tela, "Novo", CByte(0))
-                    Conta_CTB = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Conta_CTB").Text
-                End Using
-            End Sub)
+        Dim Mostradas As List(Of String)
+        Tela_Teste.Respondido = "Salvar Registro?"
+        Try
+            Mostradas = Tela_Teste.Executar(
+                Sub()
+                    Tela_Teste.Principal_Sem_Login()
+                    Try
+                        Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Conta_Corrente)()
+                            For Each Botao In {"btn_Novo", "btn_Salvar"}
+                                Botao_Da(Tela, Botao).Enabled = True
+                            Next
+                            Botao_Da(Tela, "btn_Editar").Enabled = False
+                            Tela_Teste.Achar(Of TextBox)(Tela, "txt_Conta_CTB").Text = "1.1.01"
+                            Tela_Teste.Chamar(Tela, "Novo", CByte(0))
+                            Conta_CTB = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Conta_CTB").Text
+                        End Using
+                    Finally
+                        Tela_Teste.Definir_Principal(Nothing)
+                    End Try
+                End Sub)
+        Finally
+            Tela_Teste.Respondido = Nothing
+        End Try
         Assert.Contains("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", Mostradas)
         Assert.Equal("1.1.01", Conta_CTB)
     End Sub
 
     Private Shared Function Botao_Da(Tela As Form, Nome As String) As ToolStripButton
         Return CType(Tela.GetType().GetProperty(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela), ToolStripButton)
-    End Function
-
-    ''' <summary>Tela_Teste.Executar with the main window built, but "Salvar Registro?" is answered Yes; gives the texts of the boxes shown.</summary>
-    Private Shared Function Salvando(Acao As Action) As List(Of String)
-        Dim Mostradas As New List(Of String)
-        Dim Falha As Exception = Nothing
-        Dim Linha As New Thread(
-            Sub()
-                Using Relogio As New System.Windows.Forms.Timer With {.Interval = 20}
-                    AddHandler Relogio.Tick,
-                        Sub()
-                            For Each Janela In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
-                                Dim Texto = CStr(Janela.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(Janela))
-                                Mostradas.Add(If(Texto, Janela.Text))
-                                If Texto = "Salvar Registro?" Then Janela.DialogResult = DialogResult.Yes Else Janela.Close()
-                            Next
-                        End Sub
-                    Relogio.Start()
-                    Try
-                        Tela_Teste.Principal_Sem_Login()
-                        Acao()
-                    Catch ex As Exception
-                        Falha = ex
-                    Finally
-                        Tela_Teste.Definir_Principal(Nothing)
-                    End Try
-                End Using
-            End Sub)
-        Linha.SetApartmentState(ApartmentState.STA)
-        Linha.Start()
-        Linha.Join()
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-        If Falha IsNot Nothing Then Throw New Exception(Falha.Message, Falha)
-        Return Mostradas
     End Function
 
 End Class

@@ -19,6 +19,9 @@ Friend Module Tela_Teste
     ''' <summary>What the test types into the program's InputBox, which Executar then answers with OK; Nothing closes it.</summary>
     Public Digitado As String
 
+    ''' <summary>The text of a message box that Executar answers Yes; every other box is closed.</summary>
+    Public Respondido As String
+
     Public Function Executar(Acao As Action) As List(Of String)
         Dim Mostradas As New List(Of String)
         Dim Falha As Exception = Nothing
@@ -26,8 +29,9 @@ Friend Module Tela_Teste
                                     Using Relogio As New System.Windows.Forms.Timer With {.Interval = 20}
                                         AddHandler Relogio.Tick, Sub()
                                                                      For Each Caixa In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
-                                                                         Mostradas.Add(CStr(Caixa.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(Caixa)))
-                                                                         Caixa.Close()
+                                                                         Dim Texto = CStr(Caixa.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(Caixa))
+                                                                         Mostradas.Add(Texto)
+                                                                         If Respondido IsNot Nothing AndAlso Texto = Respondido Then Caixa.DialogResult = DialogResult.Yes Else Caixa.Close()
                                                                      Next
                                                                      ' The program's own dialogs (its error screen among them) are closed too.
                                                                      For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot Conduzido).ToArray()
