@@ -269,26 +269,14 @@ Public Class Importar_NFCom_NFSe_Tests
     End Sub
 
     ''' <summary>
-    ''' Cash purchase 77 paid with payment form 5, which deducts withheld taxes, with the purchase configuration
-    ''' deducting them too: 30,00 of IRRF withheld, items 1 (100,00) and 2 (200,00) each with its accounting account.
-    ''' Runs Acao on frm_Importar_NFCom with its repository and configuration set, and gives the cash entries written.
+    ''' Purchase 77 paid with payment form 5, which deducts withheld taxes, with the purchase configuration deducting them
+    ''' too: the 30,00 of IRRF withheld are read through the payment form.
     ''' </summary>
-    Private Shared Function Compra_a_vista_com_retencao(Acao As Action(Of Form)) As String()
-        Dim Lancamentos As String() = Nothing
+    <Fact>
+    Public Sub Retencao_da_compra_e_lida_pela_forma_de_pagamento()
+        Dim Retencao As Object = Nothing
         Dim Mensagens = Tela_Teste.Na_Filial(Esquema,
-            "CREATE FUNCTION GETDATE () RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
             "CREATE FUNCTION ISNULL (NUMERIC, NUMERIC) RETURNS NUMERIC LANGUAGE SQL AS 'SELECT COALESCE($1, $2)'; " &
-            "CREATE TABLE TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS (CD_LANCAMENTO SERIAL, CD_ENTIDADE INT, CD_CONTA_SAIDA INT, CD_ORIGEM_DADOS INT, " &
-            "CD_EMPRESA INT, CD_FILIAL INT, CD_CONTA_CORRENTE INT, CD_USUARIO INT, CD_USUARIOAT INT, CD_HISTORICO INT, DT_LANCAMENTO TIMESTAMP, DT_CONTABIL TIMESTAMP, " &
-            "DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP, DS_REFERENTE VARCHAR(60), DS_OBS VARCHAR(60), NR_DOCUMENTO VARCHAR(20), VL_SAIDA NUMERIC(15,2), CD_ENTRADA_COMPRA INT); " &
-            "CREATE TABLE TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS (CD_ENTRADA INT, CD_ITEM INT, CD_CONTA_CONTABIL INT); " &
-            "INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS VALUES (77, 1, 31), (77, 2, 32); " &
-            "CREATE TABLE SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS (CD_ENTRADA INT, CD_ITEM INT, CD_CONTA_CONTABIL INT, CD_HISTORICO INT, CD_FORNECEDOR INT, CD_EMPRESA INT, " &
-            "CD_FILIAL INT, DT_ENTRADA TIMESTAMP, DS_OBS_NF VARCHAR(60), NR_DOCUMENTO VARCHAR(20), VL_TOTAL_ITEM NUMERIC(15,2)); " &
-            "INSERT INTO SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS VALUES (77, 1, 31, NULL, 40, 1, 1, '2026-03-10', NULL, '123', 100), (77, 2, 32, NULL, 40, 1, 1, '2026-03-10', NULL, '123', 200); " &
-            "CREATE TABLE SEL_GERA_CAIXA_COMPRA_NOTAFISCAL_ENTRADA (CD_ENTRADA INT, CD_CONTA_CORRENTE INT, CD_HISTORICO INT, CD_CONTA_ENTRADA INT); " &
-            "INSERT INTO SEL_GERA_CAIXA_COMPRA_NOTAFISCAL_ENTRADA VALUES (77, 3, 4, 30); " &
-            "CREATE TABLE TBL_USUARIOS (CD_CODUSUARIO INT, CD_CONTA_CORRENTE INT); " &
             "CREATE TABLE TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO (CD_ENTRADA INT, VL_INSS NUMERIC(15,2), VL_ISSQN NUMERIC(15,2), VL_IRRF NUMERIC(15,2), " &
             "VL_PIS NUMERIC(15,2), VL_COFINS NUMERIC(15,2), VL_CSLL NUMERIC(15,2)); " &
             "INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO VALUES (77, NULL, NULL, 30, NULL, NULL, NULL); " &
@@ -299,31 +287,20 @@ Public Class Importar_NFCom_NFSe_Tests
             "PR_INDICE_VENDA NUMERIC(15,2), X_VERIFICA_PARCELAS BOOLEAN, X_GERAR_CR_ENTIDADE_TEF_NOTA_VENDA BOOLEAN, PR_ADMINISTRADORA_TEF NUMERIC(15,2), " &
             "X_DESCONTA_RETENCAO_PARCELAS BOOLEAN, X_DESCONTA_RETENCOES_PRIMEIRA_PARCELA BOOLEAN); " &
             "INSERT INTO public.TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (5, 'A VISTA', NULL, 1, 0, 0, FALSE, FALSE, 0, FALSE, TRUE, NULL, NULL, 0, 0, FALSE, FALSE, 0, TRUE, FALSE)",
-            Function(Sql) Replace(Traducao(Sql), "@@IDENTITY", "lastval()"),
+            AddressOf Traducao,
             Sub()
                 ' The payment form is read on the program's connection entry, whose search path is public.
                 Try
                     Using Tela = Tela_Teste.Desenhada(Of frm_Importar_NFCom)()
                         Tela_Teste.Definir(Tela, "_repositorioBase", New Mivorio.Empresarial.Repositorio.RepositorioBase())
                         Tela_Teste.Definir(Tela, "_configuracoesCompras", New Mivorio.Empresarial.Entities.Compras.ConfiguracoesCompras With {.DescontarRetidoConformeConfiguracaoFormaPagamento = True})
-                        Acao(Tela)
+                        Retencao = Tela_Teste.Chamar(Tela, "ObterValorRetencaoParaParcela", 77, 5)
                     End Using
                 Finally
                     ConexaoBd.CnBanco.Execute("DROP TABLE IF EXISTS public.TBL_FINANCEIRO_FORMAS_PAGAMENTO")
                 End Try
-                Lancamentos = Tela_Teste.Linhas("SELECT CD_CONTA_SAIDA || ':' || VL_SAIDA FROM TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS ORDER BY CD_LANCAMENTO")
             End Sub)
         Assert.Empty(Mensagens)
-        Return Lancamentos
-    End Function
-
-    ''' <summary>
-    ''' The withheld taxes of the purchase are read through its payment form, which deducts them: 30,00.
-    ''' </summary>
-    <Fact>
-    Public Sub Retencao_da_compra_e_lida_pela_forma_de_pagamento()
-        Dim Retencao As Object = Nothing
-        Compra_a_vista_com_retencao(Sub(Tela) Retencao = Tela_Teste.Chamar(Tela, "ObterValorRetencaoParaParcela", 77, 5))
         Assert.Equal(30D, CDec(Retencao))
     End Sub
 
